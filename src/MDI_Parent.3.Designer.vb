@@ -1,0 +1,54 @@
+Partial Class MDI_Parent
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuLTBS_Nasabah As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDepositoLap As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLTBJ_Nasabah As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLPB_Tunggakan As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDepositoTrx As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTBJ_Transaksi As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTBJ_Bunga As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLPB_Angsuran As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLTBS_Bunga As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLTBJ_Bunga As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLTBS_Transaksi As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuUser As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPerusahaan As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLTBJ_JT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPB_TW As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLPB_Nominatif As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AktivaTetapToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAnggota As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAnggota_Simpanan As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents footerWeb As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents mnuLPB_Realisasi As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SemuaNasabahToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PerNasabahToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SemuaNasabahToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PerNasabahToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPB_Penyesuaian As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTBJ_Bunga_List As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Timer As System.Windows.Forms.Timer
+    Friend WithEvents Timer_Foot As System.Windows.Forms.Timer
+    Friend WithEvents ToolStripStatusLabel8 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents mnuServerSetting As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuImageList As System.Windows.Forms.ImageList
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem13 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem14 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BantuanToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Hlp As System.Windows.Forms.HelpProvider
+    Friend WithEvents btnSwitch As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PerUserToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PerUserToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+End Class
