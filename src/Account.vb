@@ -1,0 +1,3 @@
+Public Class Account
+
+End Class

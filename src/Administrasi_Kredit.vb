@@ -1,0 +1,3 @@
+Public Class Administrasi_Kredit
+
+End Class

@@ -1,0 +1,3 @@
+Public Class AktivaPenyusutan_List
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Aktiva_Jenis
+
+End Class

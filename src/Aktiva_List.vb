@@ -1,0 +1,3 @@
+Public Class Aktiva_List
+
+End Class

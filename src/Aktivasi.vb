@@ -1,0 +1,3 @@
+Public Class Aktivasi
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Anggota_List
+
+End Class

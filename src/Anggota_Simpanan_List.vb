@@ -1,0 +1,3 @@
+Public Class Anggota_Simpanan_List
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Arus_Kas
+
+End Class

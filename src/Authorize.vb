@@ -1,0 +1,3 @@
+Public Class Authorize
+
+End Class

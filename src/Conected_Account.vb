@@ -1,0 +1,3 @@
+Public Class Conected_Account
+
+End Class

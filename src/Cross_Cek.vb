@@ -1,0 +1,3 @@
+Public Class Cross_Cek
+
+End Class

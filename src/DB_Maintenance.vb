@@ -1,0 +1,3 @@
+Public Class DB_Maintenance
+
+End Class

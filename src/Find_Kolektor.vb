@@ -1,0 +1,3 @@
+Public Class Find_Kolektor
+
+End Class

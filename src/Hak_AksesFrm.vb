@@ -1,0 +1,3 @@
+Public Class Hak_AksesFrm
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Import_Data
+
+End Class

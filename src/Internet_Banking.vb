@@ -1,0 +1,3 @@
+Public Class Internet_Banking
+
+End Class

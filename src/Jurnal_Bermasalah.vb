@@ -1,0 +1,3 @@
+Public Class Jurnal_Bermasalah
+
+End Class

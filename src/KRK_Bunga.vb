@@ -1,0 +1,3 @@
+Public Class KRK_Bunga
+
+End Class

@@ -1,0 +1,3 @@
+Public Class KRK_Nasabah_List
+
+End Class

@@ -1,0 +1,3 @@
+Public Class KRK_Pemindahan_Saldo
+
+End Class

@@ -1,0 +1,3 @@
+Public Class KRK_Perpanjang_List
+
+End Class

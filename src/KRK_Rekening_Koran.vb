@@ -1,0 +1,3 @@
+Public Class KRK_Rekening_Koran
+
+End Class

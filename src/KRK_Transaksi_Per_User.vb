@@ -1,0 +1,3 @@
+Public Class KRK_Transaksi_Per_User
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Kesehatan
+
+End Class

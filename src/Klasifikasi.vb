@@ -1,0 +1,3 @@
+Public Class Klasifikasi
+
+End Class

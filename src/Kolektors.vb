@@ -1,0 +1,3 @@
+Public Class Kolektors
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Log_List
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Menu_Utama
+
+End Class

@@ -1,0 +1,3 @@
+Public Class MoPul_ListTransaksi
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Nasabah_List
+
+End Class

@@ -1,0 +1,3 @@
+Public Class PB_Alokasi
+
+End Class

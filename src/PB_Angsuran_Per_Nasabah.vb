@@ -1,0 +1,3 @@
+Public Class PB_Angsuran_Per_Nasabah
+
+End Class

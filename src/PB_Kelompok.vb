@@ -1,0 +1,3 @@
+Public Class PB_Kelompok
+
+End Class

@@ -1,0 +1,3 @@
+Public Class PB_Nasabah_List
+
+End Class

@@ -1,0 +1,3 @@
+Public Class PB_Penyesuaian_List
+
+End Class

@@ -1,0 +1,3 @@
+Public Class PB_Sektor
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Pengurus
+
+End Class

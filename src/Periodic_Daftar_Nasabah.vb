@@ -1,0 +1,3 @@
+Public Class Periodic_Daftar_Nasabah
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Postpaid_List
+
+End Class

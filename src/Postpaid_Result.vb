@@ -1,0 +1,3 @@
+Public Class Postpaid_Result
+
+End Class

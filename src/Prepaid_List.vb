@@ -1,0 +1,3 @@
+Public Class Prepaid_List
+
+End Class

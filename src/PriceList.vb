@@ -1,0 +1,3 @@
+Public Class PriceList
+
+End Class

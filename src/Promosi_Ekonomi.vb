@@ -1,0 +1,3 @@
+Public Class Promosi_Ekonomi
+
+End Class

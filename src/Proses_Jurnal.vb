@@ -1,0 +1,3 @@
+Public Class Proses_Jurnal
+
+End Class

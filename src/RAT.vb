@@ -1,0 +1,3 @@
+Public Class RAT
+
+End Class

@@ -1,0 +1,3 @@
+Public Class SMS_Blast
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Saham_Proses
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Saham_Tahunan
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Sandi_Kesehatan
+
+End Class

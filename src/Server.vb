@@ -1,0 +1,3 @@
+Public Class Server
+
+End Class

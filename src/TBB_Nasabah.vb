@@ -1,0 +1,3 @@
+Public Class TBB_Nasabah
+
+End Class

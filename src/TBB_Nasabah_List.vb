@@ -1,0 +1,3 @@
+Public Class TBB_Nasabah_List
+
+End Class

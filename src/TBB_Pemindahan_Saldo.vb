@@ -1,0 +1,3 @@
+Public Class TBB_Pemindahan_Saldo
+
+End Class

@@ -1,0 +1,3 @@
+Public Class TBB_Perpanjang
+
+End Class

@@ -1,0 +1,3 @@
+Public Class TBB_Tabel
+
+End Class

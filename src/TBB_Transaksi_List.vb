@@ -1,0 +1,3 @@
+Public Class TBB_Transaksi_List
+
+End Class

@@ -1,0 +1,3 @@
+Public Class TBB_Transaksi_Per_Kolektor
+
+End Class

@@ -1,0 +1,3 @@
+Public Class TBJ_Auto_Bunga_List
+
+End Class

@@ -1,0 +1,3 @@
+Public Class TBJ_Nasabah_List
+
+End Class

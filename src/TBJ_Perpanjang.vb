@@ -1,0 +1,3 @@
+Public Class TBJ_Perpanjang
+
+End Class

@@ -1,0 +1,3 @@
+Public Class TBJ_Perubahan_Bunga
+
+End Class

@@ -1,0 +1,3 @@
+Public Class TBJ_Transaksi_List
+
+End Class

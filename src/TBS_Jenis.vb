@@ -1,0 +1,3 @@
+Public Class TBS_Jenis
+
+End Class

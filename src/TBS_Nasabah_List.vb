@@ -1,0 +1,3 @@
+Public Class TBS_Nasabah_List
+
+End Class

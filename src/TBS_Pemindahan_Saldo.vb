@@ -1,0 +1,3 @@
+Public Class TBS_Pemindahan_Saldo
+
+End Class

@@ -1,0 +1,3 @@
+Public Class TBS_Transaksi_Per_Kolektor
+
+End Class

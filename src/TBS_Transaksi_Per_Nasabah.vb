@@ -1,0 +1,3 @@
+Public Class TBS_Transaksi_Per_Nasabah
+
+End Class

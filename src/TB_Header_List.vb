@@ -1,0 +1,3 @@
+Public Class TB_Header_List
+
+End Class

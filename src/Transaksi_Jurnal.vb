@@ -1,0 +1,3 @@
+Public Class Transaksi_Jurnal
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Transaksi_Kas_Keluar
+
+End Class

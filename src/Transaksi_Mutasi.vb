@@ -1,0 +1,3 @@
+Public Class Transaksi_Mutasi
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Tutup_Buku
+
+End Class

@@ -1,0 +1,3 @@
+Public Class UbahPassword
+
+End Class

@@ -1,0 +1,3 @@
+Public Class Update_Downloader
+
+End Class

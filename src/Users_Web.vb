@@ -1,0 +1,3 @@
+Public Class Users_Web
+
+End Class

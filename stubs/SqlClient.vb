@@ -1,0 +1,383 @@
+' Stand-in for Microsoft SQL Server and System.Data.SqlClient: SQL Server can't run on this machine.
+' The called members of SqlConnection, SqlCommand, SqlParameterCollection, SqlParameter,
+' SqlDataReader and SqlDataAdapter hand on to SQLite through Mono.Data.Sqlite. The database named by
+' "Initial Catalog" is kept as a file (a relative name lies beside SP.exe); a missing file is created
+' by running db/SP.sql. The T-SQL that SQLite lacks is translated by SqlTranslator, only as far as the
+' program uses it.
+Imports System.Data.Common
+Imports System.IO
+Imports Mono.Data.Sqlite
+
+Namespace Global.System.Data.SqlClient
+
+    Public Class SqlConnection
+        Implements IDisposable
+
+        Private _ConnectionString As String
+        Friend Inner As SqliteConnection
+
+        Public Sub New()
+        End Sub
+
+        Public Sub New(ByVal connectionString As String)
+            _ConnectionString = connectionString
+        End Sub
+
+        Public Property ConnectionString As String
+            Get
+                Return _ConnectionString
+            End Get
+            Set(value As String)
+                _ConnectionString = value
+            End Set
+        End Property
+
+        ''' <summary>The database file named by Initial Catalog, beside SP.exe when relative.</summary>
+        Public ReadOnly Property DatabaseFile As String
+            Get
+                Dim Name As String = ""
+                For Each Part As String In _ConnectionString.Split(";"c)
+                    Dim kv() As String = Part.Split(New Char() {"="c}, 2)
+                    If kv.Length = 2 AndAlso kv(0).Trim.ToLowerInvariant = "initial catalog" Then Name = kv(1).Trim
+                Next
+                If Name = "" Then Name = "SP.db"
+                Return Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, Name))
+            End Get
+        End Property
+
+        Public ReadOnly Property State As ConnectionState
+            Get
+                If Inner Is Nothing Then Return ConnectionState.Closed
+                Return Inner.State
+            End Get
+        End Property
+
+        Public Sub Open()
+            If State = ConnectionState.Open Then Return
+            Dim DbFile As String = DatabaseFile
+            Dim IsNew As Boolean = Not File.Exists(DbFile)
+            Inner = New SqliteConnection("Data Source=" & DbFile & ";Version=3;")
+            Inner.Open()
+            If IsNew Then CreateDatabase()
+        End Sub
+
+        ''' <summary>Runs db/SP.sql, found beside SP.exe, on a database file that did not exist.</summary>
+        Private Sub CreateDatabase()
+            Dim Script As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "db", "SP.sql")
+            Using cmd As SqliteCommand = Inner.CreateCommand()
+                cmd.CommandText = File.ReadAllText(Script)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Sub
+
+        Public Sub Close()
+            If Inner IsNot Nothing Then
+                Inner.Close()
+                Inner.Dispose()
+                Inner = Nothing
+            End If
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Close()
+        End Sub
+    End Class
+
+    Public Class SqlParameter
+        Public Property ParameterName As String
+        Public Property Value As Object
+        Public Property SqlDbType As SqlDbType
+
+        Public Sub New()
+        End Sub
+
+        Public Sub New(ByVal parameterName As String, ByVal value As Object)
+            Me.ParameterName = parameterName
+            Me.Value = value
+        End Sub
+    End Class
+
+    Public Class SqlParameterCollection
+        Inherits List(Of SqlParameter)
+
+        Public Function AddWithValue(ByVal parameterName As String, ByVal value As Object) As SqlParameter
+            Dim p As New SqlParameter(parameterName, value)
+            MyBase.Add(p)
+            Return p
+        End Function
+
+        Public Overloads Function Add(ByVal parameterName As String, ByVal dbType As SqlDbType) As SqlParameter
+            Dim p As New SqlParameter(parameterName, Nothing)
+            p.SqlDbType = dbType
+            MyBase.Add(p)
+            Return p
+        End Function
+
+        Default Public Overloads ReadOnly Property Item(ByVal parameterName As String) As SqlParameter
+            Get
+                Return Find(Function(p) String.Equals(p.ParameterName, parameterName, StringComparison.OrdinalIgnoreCase))
+            End Get
+        End Property
+    End Class
+
+    Public Class SqlCommand
+        Implements IDisposable
+
+        Public Property CommandText As String
+        Public Property Connection As SqlConnection
+        Public Property CommandType As CommandType = CommandType.Text
+        Public Property CommandTimeout As Integer = 30
+        Public ReadOnly Property Parameters As New SqlParameterCollection
+
+        Public Sub New()
+        End Sub
+
+        Public Sub New(ByVal cmdText As String)
+            CommandText = cmdText
+        End Sub
+
+        Public Sub New(ByVal cmdText As String, ByVal connection As SqlConnection)
+            CommandText = cmdText
+            Me.Connection = connection
+        End Sub
+
+        ''' <summary>The SQLite command that runs this one, with the text translated and the values bound.</summary>
+        Friend Function Build() As SqliteCommand
+            If Connection Is Nothing OrElse Connection.Inner Is Nothing Then
+                Throw New InvalidOperationException("ExecuteReader: Connection property has not been initialized or is closed.")
+            End If
+            Dim cmd As SqliteCommand = Connection.Inner.CreateCommand()
+            cmd.CommandText = SqlTranslator.Translate(CommandText, Connection)
+            For Each p As SqlParameter In Parameters
+                If p.Value Is Nothing Then
+                    Throw New SqlException("The parameterized query expects the parameter '" & p.ParameterName & "', which was not supplied.")
+                End If
+                cmd.Parameters.Add(New SqliteParameter(p.ParameterName, SqlTranslator.ToSqliteValue(p.Value)))
+            Next
+            Return cmd
+        End Function
+
+        Public Function ExecuteNonQuery() As Integer
+            Dim Special As Integer
+            If SqlTranslator.RunSpecial(Me, Special) Then Return Special
+            Using cmd As SqliteCommand = Build()
+                Return cmd.ExecuteNonQuery()
+            End Using
+        End Function
+
+        Public Function ExecuteScalar() As Object
+            Using cmd As SqliteCommand = Build()
+                Dim Value As Object = cmd.ExecuteScalar()
+                If Value Is Nothing Then Return Nothing
+                Return Value
+            End Using
+        End Function
+
+        Public Function ExecuteReader() As SqlDataReader
+            Return New SqlDataReader(Build())
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
+    End Class
+
+    ''' <summary>A forward-only reader over the rows of one SQLite command.</summary>
+    Public Class SqlDataReader
+        Inherits DbDataReader
+
+        Private ReadOnly Command As SqliteCommand
+        Private ReadOnly Inner As SqliteDataReader
+
+        Friend Sub New(ByVal cmd As SqliteCommand)
+            Command = cmd
+            Inner = cmd.ExecuteReader()
+        End Sub
+
+        Public Overrides Function Read() As Boolean
+            Return Inner.Read()
+        End Function
+
+        Public Overrides Sub Close()
+            If Not Inner.IsClosed Then Inner.Close()
+            Command.Dispose()
+        End Sub
+
+        Default Public Overrides ReadOnly Property Item(ByVal ordinal As Integer) As Object
+            Get
+                Return GetValue(ordinal)
+            End Get
+        End Property
+
+        Default Public Overrides ReadOnly Property Item(ByVal name As String) As Object
+            Get
+                Return GetValue(Inner.GetOrdinal(name))
+            End Get
+        End Property
+
+        Public Overrides Function GetValue(ByVal ordinal As Integer) As Object
+            Return Inner.GetValue(ordinal)
+        End Function
+
+        Public Overrides Function GetBoolean(ByVal ordinal As Integer) As Boolean
+            Return Convert.ToBoolean(Inner.GetValue(ordinal))
+        End Function
+
+        Public Overrides ReadOnly Property HasRows As Boolean
+            Get
+                Return Inner.HasRows
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property IsClosed As Boolean
+            Get
+                Return Inner.IsClosed
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property FieldCount As Integer
+            Get
+                Return Inner.FieldCount
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property Depth As Integer
+            Get
+                Return 0
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property RecordsAffected As Integer
+            Get
+                Return Inner.RecordsAffected
+            End Get
+        End Property
+
+        Public Overrides Function NextResult() As Boolean
+            Return Inner.NextResult()
+        End Function
+
+        Public Overrides Function GetName(ByVal ordinal As Integer) As String
+            Return Inner.GetName(ordinal)
+        End Function
+
+        Public Overrides Function GetOrdinal(ByVal name As String) As Integer
+            Return Inner.GetOrdinal(name)
+        End Function
+
+        Public Overrides Function GetFieldType(ByVal ordinal As Integer) As Type
+            Return Inner.GetFieldType(ordinal)
+        End Function
+
+        Public Overrides Function GetDataTypeName(ByVal ordinal As Integer) As String
+            Return Inner.GetDataTypeName(ordinal)
+        End Function
+
+        Public Overrides Function IsDBNull(ByVal ordinal As Integer) As Boolean
+            Return Inner.IsDBNull(ordinal)
+        End Function
+
+        Public Overrides Function GetValues(ByVal values() As Object) As Integer
+            Return Inner.GetValues(values)
+        End Function
+
+        Public Overrides Function GetByte(ByVal ordinal As Integer) As Byte
+            Return Convert.ToByte(GetValue(ordinal))
+        End Function
+
+        Public Overrides Function GetBytes(ByVal ordinal As Integer, ByVal dataOffset As Long, ByVal buffer() As Byte, ByVal bufferOffset As Integer, ByVal length As Integer) As Long
+            Return Inner.GetBytes(ordinal, dataOffset, buffer, bufferOffset, length)
+        End Function
+
+        Public Overrides Function GetChar(ByVal ordinal As Integer) As Char
+            Return Convert.ToChar(GetValue(ordinal))
+        End Function
+
+        Public Overrides Function GetChars(ByVal ordinal As Integer, ByVal dataOffset As Long, ByVal buffer() As Char, ByVal bufferOffset As Integer, ByVal length As Integer) As Long
+            Return Inner.GetChars(ordinal, dataOffset, buffer, bufferOffset, length)
+        End Function
+
+        Public Overrides Function GetDateTime(ByVal ordinal As Integer) As Date
+            Return Convert.ToDateTime(GetValue(ordinal))
+        End Function
+
+        Public Overrides Function GetDecimal(ByVal ordinal As Integer) As Decimal
+            Return Convert.ToDecimal(GetValue(ordinal))
+        End Function
+
+        Public Overrides Function GetDouble(ByVal ordinal As Integer) As Double
+            Return Convert.ToDouble(GetValue(ordinal))
+        End Function
+
+        Public Overrides Function GetFloat(ByVal ordinal As Integer) As Single
+            Return Convert.ToSingle(GetValue(ordinal))
+        End Function
+
+        Public Overrides Function GetGuid(ByVal ordinal As Integer) As Guid
+            Return Inner.GetGuid(ordinal)
+        End Function
+
+        Public Overrides Function GetInt16(ByVal ordinal As Integer) As Short
+            Return Convert.ToInt16(GetValue(ordinal))
+        End Function
+
+        Public Overrides Function GetInt32(ByVal ordinal As Integer) As Integer
+            Return Convert.ToInt32(GetValue(ordinal))
+        End Function
+
+        Public Overrides Function GetInt64(ByVal ordinal As Integer) As Long
+            Return Convert.ToInt64(GetValue(ordinal))
+        End Function
+
+        Public Overrides Function GetString(ByVal ordinal As Integer) As String
+            Return Convert.ToString(GetValue(ordinal))
+        End Function
+
+        Public Overrides Function GetEnumerator() As IEnumerator
+            Return New DbEnumerator(Me)
+        End Function
+
+        Public Overrides Function GetSchemaTable() As DataTable
+            Return Inner.GetSchemaTable()
+        End Function
+    End Class
+
+    Public Class SqlDataAdapter
+        Public Property SelectCommand As SqlCommand
+
+        Public Sub New()
+        End Sub
+
+        Public Sub New(ByVal selectCommand As SqlCommand)
+            Me.SelectCommand = selectCommand
+        End Sub
+
+        Public Sub New(ByVal selectCommandText As String, ByVal selectConnection As SqlConnection)
+            SelectCommand = New SqlCommand(selectCommandText, selectConnection)
+        End Sub
+
+        Public Function Fill(ByVal dataSet As DataSet, ByVal srcTable As String) As Integer
+            Using cmd As SqliteCommand = SelectCommand.Build()
+                Return New SqliteDataAdapter(cmd).Fill(dataSet, srcTable)
+            End Using
+        End Function
+
+        Public Function Fill(ByVal dataSet As DataSet) As Integer
+            Return Fill(dataSet, "Table")
+        End Function
+
+        Public Function Fill(ByVal dataTable As DataTable) As Integer
+            Using cmd As SqliteCommand = SelectCommand.Build()
+                Return New SqliteDataAdapter(cmd).Fill(dataTable)
+            End Using
+        End Function
+    End Class
+
+    Public Class SqlException
+        Inherits DbException
+
+        Public Sub New(ByVal message As String)
+            MyBase.New(message)
+        End Sub
+    End Class
+
+End Namespace
