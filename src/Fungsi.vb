@@ -1,9 +1,3 @@
-Imports System.Data.SqlClient
-Imports System.Globalization
-Imports System.IO
-Imports System.Security.Cryptography
-Imports System.Text
-
 ''' <summary>
 ''' Shared globals and helpers of the program: the one database connection, the shared reader,
 ''' the report variables, the session and company values and the small helpers every form calls.
@@ -217,7 +211,7 @@ Public Module Fungsi
     End Sub
 
     ''' <summary>Hex MD5 of the text: the PPOB signature and the stored password hash.</summary>
-    Public Function GetMd5Hash(ByVal md5Hash As MD5, ByVal input As String) As String
+    Public Function GetMd5Hash(ByVal md5Hash As System.Security.Cryptography.MD5, ByVal input As String) As String
         Dim data As Byte() = md5Hash.ComputeHash(Encoding.UTF8.GetBytes(input))
         Dim sBuilder As New StringBuilder
         For Each b As Byte In data

@@ -2,7 +2,6 @@
 ' A ReportDocument records the report file it was given (no .rpt is read), each parameter's values
 ' and the record selection formula. CrystalReportViewer shows that as text; PrintToPrinter writes the
 ' same text to standard output after a line "printed: <report file>".
-Imports System.Text
 
 Namespace Global.CrystalDecisions.Shared
     Public Enum ConnectionInfoType
@@ -124,7 +123,7 @@ Namespace Global.CrystalDecisions.CrystalReports.Engine
 
         ''' <summary>The report as text: its file, each parameter with its values, the selection formula.</summary>
         Public Function Describe() As String
-            Dim sb As New StringBuilder
+            Dim sb As New System.Text.StringBuilder
             sb.AppendLine("Report: " & FileName)
             For Each Field As ParameterFieldDefinition In DataDefinition.ParameterFields
                 Dim Values As New List(Of String)

@@ -4,9 +4,6 @@
 ' "Initial Catalog" is kept as a file (a relative name lies beside SP.exe); a missing file is created
 ' by running db/SP.sql. The T-SQL that SQLite lacks is translated by SqlTranslator, only as far as the
 ' program uses it.
-Imports System.Data.Common
-Imports System.IO
-Imports Mono.Data.Sqlite
 
 Namespace Global.System.Data.SqlClient
 
@@ -14,7 +11,7 @@ Namespace Global.System.Data.SqlClient
         Implements IDisposable
 
         Private _ConnectionString As String
-        Friend Inner As SqliteConnection
+        Friend Inner As Mono.Data.Sqlite.SqliteConnection
 
         Public Sub New()
         End Sub
@@ -56,7 +53,7 @@ Namespace Global.System.Data.SqlClient
             If State = ConnectionState.Open Then Return
             Dim DbFile As String = DatabaseFile
             Dim IsNew As Boolean = Not File.Exists(DbFile)
-            Inner = New SqliteConnection("Data Source=" & DbFile & ";Version=3;")
+            Inner = New Mono.Data.Sqlite.SqliteConnection("Data Source=" & DbFile & ";Version=3;")
             Inner.Open()
             If IsNew Then CreateDatabase()
         End Sub
@@ -64,7 +61,7 @@ Namespace Global.System.Data.SqlClient
         ''' <summary>Runs db/SP.sql, found beside SP.exe, on a database file that did not exist.</summary>
         Private Sub CreateDatabase()
             Dim Script As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "db", "SP.sql")
-            Using cmd As SqliteCommand = Inner.CreateCommand()
+            Using cmd As Mono.Data.Sqlite.SqliteCommand = Inner.CreateCommand()
                 cmd.CommandText = File.ReadAllText(Script)
                 cmd.ExecuteNonQuery()
             End Using
@@ -142,17 +139,17 @@ Namespace Global.System.Data.SqlClient
         End Sub
 
         ''' <summary>The SQLite command that runs this one, with the text translated and the values bound.</summary>
-        Friend Function Build() As SqliteCommand
+        Friend Function Build() As Mono.Data.Sqlite.SqliteCommand
             If Connection Is Nothing OrElse Connection.Inner Is Nothing Then
                 Throw New InvalidOperationException("ExecuteReader: Connection property has not been initialized or is closed.")
             End If
-            Dim cmd As SqliteCommand = Connection.Inner.CreateCommand()
+            Dim cmd As Mono.Data.Sqlite.SqliteCommand = Connection.Inner.CreateCommand()
             cmd.CommandText = SqlTranslator.Translate(CommandText, Connection)
             For Each p As SqlParameter In Parameters
                 If p.Value Is Nothing Then
                     Throw New SqlException("The parameterized query expects the parameter '" & p.ParameterName & "', which was not supplied.")
                 End If
-                cmd.Parameters.Add(New SqliteParameter(p.ParameterName, SqlTranslator.ToSqliteValue(p.Value)))
+                cmd.Parameters.Add(New Mono.Data.Sqlite.SqliteParameter(p.ParameterName, SqlTranslator.ToSqliteValue(p.Value)))
             Next
             Return cmd
         End Function
@@ -160,13 +157,13 @@ Namespace Global.System.Data.SqlClient
         Public Function ExecuteNonQuery() As Integer
             Dim Special As Integer
             If SqlTranslator.RunSpecial(Me, Special) Then Return Special
-            Using cmd As SqliteCommand = Build()
+            Using cmd As Mono.Data.Sqlite.SqliteCommand = Build()
                 Return cmd.ExecuteNonQuery()
             End Using
         End Function
 
         Public Function ExecuteScalar() As Object
-            Using cmd As SqliteCommand = Build()
+            Using cmd As Mono.Data.Sqlite.SqliteCommand = Build()
                 Dim Value As Object = cmd.ExecuteScalar()
                 If Value Is Nothing Then Return Nothing
                 Return Value
@@ -183,12 +180,12 @@ Namespace Global.System.Data.SqlClient
 
     ''' <summary>A forward-only reader over the rows of one SQLite command.</summary>
     Public Class SqlDataReader
-        Inherits DbDataReader
+        Inherits System.Data.Common.DbDataReader
 
-        Private ReadOnly Command As SqliteCommand
-        Private ReadOnly Inner As SqliteDataReader
+        Private ReadOnly Command As Mono.Data.Sqlite.SqliteCommand
+        Private ReadOnly Inner As Mono.Data.Sqlite.SqliteDataReader
 
-        Friend Sub New(ByVal cmd As SqliteCommand)
+        Friend Sub New(ByVal cmd As Mono.Data.Sqlite.SqliteCommand)
             Command = cmd
             Inner = cmd.ExecuteReader()
         End Sub
@@ -333,7 +330,7 @@ Namespace Global.System.Data.SqlClient
         End Function
 
         Public Overrides Function GetEnumerator() As IEnumerator
-            Return New DbEnumerator(Me)
+            Return New System.Data.Common.DbEnumerator(Me)
         End Function
 
         Public Overrides Function GetSchemaTable() As DataTable
@@ -356,8 +353,8 @@ Namespace Global.System.Data.SqlClient
         End Sub
 
         Public Function Fill(ByVal dataSet As DataSet, ByVal srcTable As String) As Integer
-            Using cmd As SqliteCommand = SelectCommand.Build()
-                Return New SqliteDataAdapter(cmd).Fill(dataSet, srcTable)
+            Using cmd As Mono.Data.Sqlite.SqliteCommand = SelectCommand.Build()
+                Return New Mono.Data.Sqlite.SqliteDataAdapter(cmd).Fill(dataSet, srcTable)
             End Using
         End Function
 
@@ -366,14 +363,14 @@ Namespace Global.System.Data.SqlClient
         End Function
 
         Public Function Fill(ByVal dataTable As DataTable) As Integer
-            Using cmd As SqliteCommand = SelectCommand.Build()
-                Return New SqliteDataAdapter(cmd).Fill(dataTable)
+            Using cmd As Mono.Data.Sqlite.SqliteCommand = SelectCommand.Build()
+                Return New Mono.Data.Sqlite.SqliteDataAdapter(cmd).Fill(dataTable)
             End Using
         End Function
     End Class
 
     Public Class SqlException
-        Inherits DbException
+        Inherits System.Data.Common.DbException
 
         Public Sub New(ByVal message As String)
             MyBase.New(message)
