@@ -22,16 +22,120 @@ Partial Class Anggota_List
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.cboCari = New System.Windows.Forms.ComboBox()
+        Me.txtCari = New System.Windows.Forms.TextBox()
+        Me.btnRefresh = New System.Windows.Forms.Button()
+        Me.btnSimpan = New System.Windows.Forms.Button()
+        Me.btnTutup = New System.Windows.Forms.Button()
+        Me.DG = New System.Windows.Forms.DataGridView()
+        CType(Me.DG, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.BackColor = System.Drawing.Color.Transparent
+        Me.Label1.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.Location = New System.Drawing.Point(8, 15)
+        Me.Label1.Name = "Label1"
+        Me.Label1.TabIndex = 0
+        Me.Label1.Text = "Cari"
+        '
+        'cboCari
+        '
+        Me.cboCari.Items.AddRange(New Object() {"NoAnggota", "Nama", "Alamat"})
+        Me.cboCari.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboCari.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cboCari.Location = New System.Drawing.Point(50, 12)
+        Me.cboCari.Name = "cboCari"
+        Me.cboCari.Size = New System.Drawing.Size(130, 25)
+        Me.cboCari.TabIndex = 1
+        '
+        'txtCari
+        '
+        Me.txtCari.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtCari.Location = New System.Drawing.Point(186, 12)
+        Me.txtCari.Name = "txtCari"
+        Me.txtCari.Size = New System.Drawing.Size(220, 25)
+        Me.txtCari.TabIndex = 2
+        '
+        'btnRefresh
+        '
+        Me.btnRefresh.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnRefresh.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnRefresh.Location = New System.Drawing.Point(412, 10)
+        Me.btnRefresh.Name = "btnRefresh"
+        Me.btnRefresh.Size = New System.Drawing.Size(75, 29)
+        Me.btnRefresh.TabIndex = 3
+        Me.btnRefresh.Text = "&Refresh"
+        Me.btnRefresh.UseVisualStyleBackColor = True
+        '
+        'btnSimpan
+        '
+        Me.btnSimpan.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnSimpan.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnSimpan.Location = New System.Drawing.Point(493, 10)
+        Me.btnSimpan.Name = "btnSimpan"
+        Me.btnSimpan.Size = New System.Drawing.Size(75, 29)
+        Me.btnSimpan.TabIndex = 4
+        Me.btnSimpan.Text = "&Simpan"
+        Me.btnSimpan.UseVisualStyleBackColor = True
+        '
+        'btnTutup
+        '
+        Me.btnTutup.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnTutup.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnTutup.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnTutup.Location = New System.Drawing.Point(677, 10)
+        Me.btnTutup.Name = "btnTutup"
+        Me.btnTutup.Size = New System.Drawing.Size(75, 29)
+        Me.btnTutup.TabIndex = 5
+        Me.btnTutup.Text = "&Tutup"
+        Me.btnTutup.UseVisualStyleBackColor = True
+        '
+        'DG
+        '
+        Me.DG.AllowUserToAddRows = False
+        Me.DG.AllowUserToDeleteRows = False
+        Me.DG.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
+        Me.DG.BackgroundColor = System.Drawing.SystemColors.Window
+        Me.DG.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.DG.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.DG.Location = New System.Drawing.Point(0, 48)
+        Me.DG.MultiSelect = False
+        Me.DG.Name = "DG"
+        Me.DG.ReadOnly = True
+        Me.DG.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.RowHeaderSelect
+        Me.DG.Size = New System.Drawing.Size(760, 392)
+        Me.DG.TabIndex = 6
         '
         'Anggota_List
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(640, 400)
+        Me.ClientSize = New System.Drawing.Size(760, 440)
+        Me.Controls.Add(Me.DG)
+        Me.Controls.Add(Me.btnTutup)
+        Me.Controls.Add(Me.btnSimpan)
+        Me.Controls.Add(Me.btnRefresh)
+        Me.Controls.Add(Me.txtCari)
+        Me.Controls.Add(Me.cboCari)
+        Me.Controls.Add(Me.Label1)
+        Me.CancelButton = Me.btnTutup
         Me.Name = "Anggota_List"
-        Me.Text = "Anggota_List"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Daftar Anggota"
+        CType(Me.DG, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
+        Me.PerformLayout()
 
     End Sub
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents cboCari As System.Windows.Forms.ComboBox
+    Friend WithEvents txtCari As System.Windows.Forms.TextBox
+    Friend WithEvents btnRefresh As System.Windows.Forms.Button
+    Friend WithEvents btnSimpan As System.Windows.Forms.Button
+    Friend WithEvents btnTutup As System.Windows.Forms.Button
+    Friend WithEvents DG As System.Windows.Forms.DataGridView
 End Class

@@ -22,16 +22,147 @@ Partial Class Anggota_Simpanan_List
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.dtDari = New System.Windows.Forms.DateTimePicker
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.dtSampai = New System.Windows.Forms.DateTimePicker
+        Me.btnRefresh = New System.Windows.Forms.Button
+        Me.DG = New System.Windows.Forms.DataGridView
+        Me.btnSimpanan = New System.Windows.Forms.Button
+        Me.btnPenarikan = New System.Windows.Forms.Button
+        Me.btnTutup = New System.Windows.Forms.Button
+        CType(Me.DG, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Font = New System.Drawing.Font("Segoe UI", 9.75!)
+        Me.Label1.Location = New System.Drawing.Point(12, 15)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(38, 17)
+        Me.Label1.TabIndex = 0
+        Me.Label1.Text = "Dari"
+        '
+        'dtDari
+        '
+        Me.dtDari.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.dtDari.Font = New System.Drawing.Font("Segoe UI", 9.75!)
+        Me.dtDari.Location = New System.Drawing.Point(110, 12)
+        Me.dtDari.Name = "dtDari"
+        Me.dtDari.Size = New System.Drawing.Size(120, 25)
+        Me.dtDari.TabIndex = 1
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Font = New System.Drawing.Font("Segoe UI", 9.75!)
+        Me.Label2.Location = New System.Drawing.Point(12, 45)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(54, 17)
+        Me.Label2.TabIndex = 2
+        Me.Label2.Text = "Sampai"
+        '
+        'dtSampai
+        '
+        Me.dtSampai.Format = System.Windows.Forms.DateTimePickerFormat.[Short]
+        Me.dtSampai.Font = New System.Drawing.Font("Segoe UI", 9.75!)
+        Me.dtSampai.Location = New System.Drawing.Point(110, 42)
+        Me.dtSampai.Name = "dtSampai"
+        Me.dtSampai.Size = New System.Drawing.Size(120, 25)
+        Me.dtSampai.TabIndex = 3
+        '
+        'btnRefresh
+        '
+        Me.btnRefresh.BackColor = System.Drawing.SystemColors.ButtonFace
+        Me.btnRefresh.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnRefresh.Font = New System.Drawing.Font("Segoe UI", 9.75!)
+        Me.btnRefresh.Location = New System.Drawing.Point(250, 40)
+        Me.btnRefresh.Name = "btnRefresh"
+        Me.btnRefresh.Size = New System.Drawing.Size(80, 30)
+        Me.btnRefresh.TabIndex = 4
+        Me.btnRefresh.Text = "Refresh"
+        Me.btnRefresh.UseVisualStyleBackColor = True
+        '
+        'DG
+        '
+        Me.DG.AllowUserToAddRows = False
+        Me.DG.AllowUserToDeleteRows = False
+        Me.DG.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.DG.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.DG.ReadOnly = True
+        Me.DG.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.DG.Location = New System.Drawing.Point(12, 80)
+        Me.DG.Name = "DG"
+        Me.DG.Size = New System.Drawing.Size(736, 330)
+        Me.DG.TabIndex = 5
+        '
+        'btnSimpanan
+        '
+        Me.btnSimpanan.BackColor = System.Drawing.SystemColors.ButtonFace
+        Me.btnSimpanan.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnSimpanan.Font = New System.Drawing.Font("Segoe UI", 9.75!)
+        Me.btnSimpanan.Location = New System.Drawing.Point(12, 420)
+        Me.btnSimpanan.Name = "btnSimpanan"
+        Me.btnSimpanan.Size = New System.Drawing.Size(80, 30)
+        Me.btnSimpanan.TabIndex = 6
+        Me.btnSimpanan.Text = "Setoran"
+        Me.btnSimpanan.UseVisualStyleBackColor = True
+        '
+        'btnPenarikan
+        '
+        Me.btnPenarikan.BackColor = System.Drawing.SystemColors.ButtonFace
+        Me.btnPenarikan.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnPenarikan.Font = New System.Drawing.Font("Segoe UI", 9.75!)
+        Me.btnPenarikan.Location = New System.Drawing.Point(102, 420)
+        Me.btnPenarikan.Name = "btnPenarikan"
+        Me.btnPenarikan.Size = New System.Drawing.Size(80, 30)
+        Me.btnPenarikan.TabIndex = 7
+        Me.btnPenarikan.Text = "Penarikan"
+        Me.btnPenarikan.UseVisualStyleBackColor = True
+        '
+        'btnTutup
+        '
+        Me.btnTutup.BackColor = System.Drawing.SystemColors.ButtonFace
+        Me.btnTutup.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnTutup.Font = New System.Drawing.Font("Segoe UI", 9.75!)
+        Me.btnTutup.Location = New System.Drawing.Point(668, 420)
+        Me.btnTutup.Name = "btnTutup"
+        Me.btnTutup.Size = New System.Drawing.Size(80, 30)
+        Me.btnTutup.TabIndex = 8
+        Me.btnTutup.Text = "Tutup"
+        Me.btnTutup.UseVisualStyleBackColor = True
         '
         'Anggota_Simpanan_List
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(640, 400)
+        Me.ClientSize = New System.Drawing.Size(760, 460)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.dtDari)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.dtSampai)
+        Me.Controls.Add(Me.btnRefresh)
+        Me.Controls.Add(Me.DG)
+        Me.Controls.Add(Me.btnSimpanan)
+        Me.Controls.Add(Me.btnPenarikan)
+        Me.Controls.Add(Me.btnTutup)
         Me.Name = "Anggota_Simpanan_List"
-        Me.Text = "Anggota_Simpanan_List"
+        Me.Text = "Daftar Simpanan Anggota"
+        CType(Me.DG, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
+        Me.PerformLayout()
 
     End Sub
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents dtDari As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents dtSampai As System.Windows.Forms.DateTimePicker
+    Friend WithEvents btnRefresh As System.Windows.Forms.Button
+    Friend WithEvents DG As System.Windows.Forms.DataGridView
+    Friend WithEvents btnSimpanan As System.Windows.Forms.Button
+    Friend WithEvents btnPenarikan As System.Windows.Forms.Button
+    Friend WithEvents btnTutup As System.Windows.Forms.Button
 End Class

@@ -36,6 +36,7 @@ Partial Class Anggota_Simpanan_Per_Anggota
         Me.DG = New System.Windows.Forms.DataGridView()
         Me.CR = New CrystalDecisions.Windows.Forms.CrystalReportViewer()
         Me.btnRefresh = New System.Windows.Forms.Button()
+        Me.btnLayout = New System.Windows.Forms.Button()
         Me.GroupBox1.SuspendLayout()
         CType(Me.DG, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -193,6 +194,15 @@ Partial Class Anggota_Simpanan_Per_Anggota
         Me.btnRefresh.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
         Me.btnRefresh.UseVisualStyleBackColor = True
         '
+        'btnLayout
+        '
+        Me.btnLayout.Location = New System.Drawing.Point(12, 337)
+        Me.btnLayout.Name = "btnLayout"
+        Me.btnLayout.Size = New System.Drawing.Size(69, 57)
+        Me.btnLayout.TabIndex = 240
+        Me.btnLayout.Text = "Layout"
+        Me.btnLayout.UseVisualStyleBackColor = True
+        '
         'Anggota_Simpanan_Per_Anggota
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -200,6 +210,7 @@ Partial Class Anggota_Simpanan_Per_Anggota
         Me.CancelButton = Me.btnTutup
         Me.ClientSize = New System.Drawing.Size(857, 422)
         Me.Controls.Add(Me.btnRefresh)
+        Me.Controls.Add(Me.btnLayout)
         Me.Controls.Add(Me.CR)
         Me.Controls.Add(Me.DG)
         Me.Controls.Add(Me.btnTutup)
@@ -233,4 +244,5 @@ Partial Class Anggota_Simpanan_Per_Anggota
     Friend WithEvents DG As System.Windows.Forms.DataGridView
     Friend WithEvents CR As CrystalDecisions.Windows.Forms.CrystalReportViewer
     Friend WithEvents btnRefresh As System.Windows.Forms.Button
+    Friend WithEvents btnLayout As System.Windows.Forms.Button
 End Class

@@ -157,7 +157,7 @@ Public Class Anggota_Simpanan_Per_Anggota
         End If
     End Sub
 
-    Private Sub btnLayout_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnLayout_Click(sender As System.Object, e As System.EventArgs) Handles btnLayout.Click
         Dim Proc As New Process
         Dim ProcInfo As New ProcessStartInfo(Application.StartupPath & "\Report\rptAnggota_Simpanan_Individual.rpt")
         ProcInfo.UseShellExecute = True

@@ -22,16 +22,80 @@ Partial Class Find_Kolektor
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.txtCari = New System.Windows.Forms.TextBox()
+        Me.btnTutup = New System.Windows.Forms.Button()
+        Me.DG = New System.Windows.Forms.DataGridView()
+        CType(Me.DG, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.BackColor = System.Drawing.Color.Transparent
+        Me.Label1.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.Location = New System.Drawing.Point(8, 15)
+        Me.Label1.Name = "Label1"
+        Me.Label1.TabIndex = 0
+        Me.Label1.Text = "Cari Kolektor"
+        '
+        'txtCari
+        '
+        Me.txtCari.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtCari.Location = New System.Drawing.Point(100, 12)
+        Me.txtCari.Name = "txtCari"
+        Me.txtCari.Size = New System.Drawing.Size(330, 25)
+        Me.txtCari.TabIndex = 1
+        '
+        'btnTutup
+        '
+        Me.btnTutup.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnTutup.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnTutup.Font = New System.Drawing.Font("Segoe UI", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnTutup.Location = New System.Drawing.Point(440, 8)
+        Me.btnTutup.Name = "btnTutup"
+        Me.btnTutup.Size = New System.Drawing.Size(70, 32)
+        Me.btnTutup.TabIndex = 2
+        Me.btnTutup.Text = "&Tutup"
+        Me.btnTutup.UseVisualStyleBackColor = True
+        '
+        'DG
+        '
+        Me.DG.AllowUserToAddRows = False
+        Me.DG.AllowUserToDeleteRows = False
+        Me.DG.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
+        Me.DG.BackgroundColor = System.Drawing.SystemColors.Window
+        Me.DG.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.DG.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.DG.Location = New System.Drawing.Point(0, 48)
+        Me.DG.MultiSelect = False
+        Me.DG.Name = "DG"
+        Me.DG.ReadOnly = True
+        Me.DG.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
+        Me.DG.Size = New System.Drawing.Size(520, 352)
+        Me.DG.TabIndex = 3
         '
         'Find_Kolektor
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(640, 400)
+        Me.ClientSize = New System.Drawing.Size(520, 400)
+        Me.Controls.Add(Me.DG)
+        Me.Controls.Add(Me.btnTutup)
+        Me.Controls.Add(Me.txtCari)
+        Me.Controls.Add(Me.Label1)
+        Me.CancelButton = Me.btnTutup
+        Me.MaximizeBox = False
         Me.Name = "Find_Kolektor"
-        Me.Text = "Find_Kolektor"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Cari Kolektor"
+        CType(Me.DG, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
+        Me.PerformLayout()
 
     End Sub
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txtCari As System.Windows.Forms.TextBox
+    Friend WithEvents btnTutup As System.Windows.Forms.Button
+    Friend WithEvents DG As System.Windows.Forms.DataGridView
 End Class

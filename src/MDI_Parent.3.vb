@@ -261,7 +261,7 @@ Partial Public Class MDI_Parent
         End If
     End Sub
 
-    Private Sub MDI_Parent_Activated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MDI_Parent_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         ' Activated fires every time the window regains focus, so the DSN is created again on each
         ' activation while the setting is on.
         If My.Settings.DSN = True Then
@@ -269,7 +269,7 @@ Partial Public Class MDI_Parent
         End If
     End Sub
 
-    Private Sub MDI_Parent_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub MDI_Parent_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' A logout sets this flag to keep the window open once; it is reset here so the next close
         ' goes to the backup prompt.
         If Logout = True Then
@@ -319,7 +319,7 @@ Partial Public Class MDI_Parent
         End If
     End Sub
 
-    Private Sub MDI_Parent_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MDI_Parent_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim chld As Control
 
         For Each chld In Me.Controls
@@ -331,6 +331,8 @@ Partial Public Class MDI_Parent
                     System.Reflection.BindingFlags.NonPublic)
                 mi.Invoke(DirectCast(chld, MdiClient),
                           New Object() {ControlStyles.OptimizedDoubleBuffer, True})
+                AddHandler chld.Paint, AddressOf myMdiControlPaint
+                AddHandler chld.Resize, AddressOf myMdiControlResize
             End If
         Next
 
@@ -395,7 +397,7 @@ Partial Public Class MDI_Parent
         _Wait = 0
         TimerConnect.Start()
     End Sub
-    Private Sub TimerConnect_Tick(sender As Object, e As EventArgs)
+    Private Sub TimerConnect_Tick(sender As Object, e As EventArgs) Handles TimerConnect.Tick
         _Wait += 1
         If _Wait = 10 Then
             ' The state is read only once, on the tenth tick.

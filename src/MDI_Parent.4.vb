@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 Partial Public Class MDI_Parent
     Inherits System.Windows.Forms.Form
 
-    Private Sub TimerConnection_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TimerConnection_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TimerConnection.Tick
         Try
             ' Green only when the session has started and authentication is done. Every other
             ' state, including plain Connected, shows red and calls XMPP_Connect again, so each
@@ -32,7 +32,7 @@ Partial Public Class MDI_Parent
     ''' <summary>
     ''' Lets the user force a connect attempt without waiting for the next timer tick.
     ''' </summary>
-    Private Sub imgStatus_ButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub imgStatus_ButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles imgStatus.ButtonClick
         XMPP_Connect()
     End Sub
 

@@ -227,7 +227,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub ToolStripMenuItem34_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTBBPerpanjang.Click
+    Private Sub ToolStripMenuItem34_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ReportType = "PB Daftar Nasabah Alokasi"
 
         With Reports_General
@@ -347,7 +347,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub ToolStripMenuItem36_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem36_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem36.Click
         ReportType = "PB Daftar Nasabah Alokasi"
 
         With Reports_General
@@ -360,7 +360,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub ToolStripMenuItem35_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem35_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem35.Click
         ReportType = "PB Daftar Nasabah Alokasi Rekap"
 
         With Reports_General
@@ -373,7 +373,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub mnuTBS_Pindah_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuTBS_Pindah_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTBS_Pindah.Click
         With TBS_Pemindahan_Saldo
             .MdiParent = Me
             .Show()
@@ -381,7 +381,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub ProsesJurnalHarianToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ProsesJurnalHarianToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ProsesJurnalHarianToolStripMenuItem.Click
         With Proses_Jurnal
             .MdiParent = Me
             .Show()
@@ -389,7 +389,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub AktifitasAnggotaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AktifitasAnggotaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AktifitasAnggotaToolStripMenuItem.Click
         ReportType = "Aktifitas Anggota"
 
         With Reports_General
@@ -401,7 +401,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub TabelPerhitunganTabunganBerjangkaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TabelPerhitunganTabunganBerjangkaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabelPerhitunganTabunganBerjangkaToolStripMenuItem.Click
         With TBB_Tabel
             .MdiParent = Me
             .Show()
@@ -409,7 +409,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub KreditLunasToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub KreditLunasToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KreditLunasToolStripMenuItem.Click
         With PB_Lunas
             .MdiParent = Me
             .Show()
@@ -417,7 +417,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub ProsesLaporanKomparatifToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ProsesLaporanKomparatifToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ProsesLaporanKomparatifToolStripMenuItem.Click
         With Proses_Komparatif
             .MdiParent = Me
             .Show()
@@ -425,7 +425,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub SMSBlastToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SMSBlastToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SMSBlastToolStripMenuItem.Click
         With SMS_Blast
             .MdiParent = Me
             .Show()
@@ -433,7 +433,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub KolektifPerKolektorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub KolektifPerKolektorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles KolektifPerKolektorToolStripMenuItem.Click
         With TBS_Transaksi_Per_Kolektor
             If Mode <> "Basic" Then
                 .MdiParent = Me
@@ -446,7 +446,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub SetupArusKasToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SetupArusKasToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetupArusKasToolStripMenuItem.Click
         With Arus_Kas
             .MdiParent = Me
             .Show()
@@ -454,7 +454,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub SetupSandiKesehatanToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SetupSandiKesehatanToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SetupSandiKesehatanToolStripMenuItem.Click
         With Sandi_Kesehatan
             .MdiParent = Me
             .Show()
@@ -462,7 +462,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub mnuTBJPerubahan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuTBJPerubahan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTBJPerubahan.Click
         With TBJ_Perubahan_Bunga
             .MdiParent = Me
             .Show()
@@ -470,7 +470,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub mnuSetupKlasifikasi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuSetupKlasifikasi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSetupKlasifikasi.Click
         With Klasifikasi
             .MdiParent = Me
             .Show()
@@ -487,7 +487,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub SemuaAnggotaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SemuaAnggotaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SemuaAnggotaToolStripMenuItem.Click
         ReportType = "Simpanan Anggota"
 
         With Reports_WithDate
@@ -505,7 +505,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub PerAnggotaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PerAnggotaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PerAnggotaToolStripMenuItem.Click
         With Anggota_Simpanan_Per_Anggota
             .MdiParent = Me
             .Show()
@@ -513,7 +513,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub DaftarInternetBankingToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DaftarInternetBankingToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DaftarInternetBankingToolStripMenuItem.Click
         With Internet_Banking
             .MdiParent = Me
             .Show()
@@ -521,7 +521,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub mnuJenisTBS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuJenisTBS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuJenisTBS.Click
         With TBS_Jenis
             .MdiParent = Me
             .Show()
@@ -529,7 +529,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub PerWilayahToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PerWilayahToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PerWilayahToolStripMenuItem.Click
         With PB_Angsuran_List
             If Mode <> "Basic" Then
                 .MdiParent = Me
@@ -542,7 +542,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub mnuKelompok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuKelompok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuKelompok.Click
         With PB_Kelompok
             .MdiParent = Me
             .Show()
@@ -550,7 +550,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub ToolStripMenuItem41_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem41_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem41.Click
         ReportType = "PB Daftar Nasabah Kelompok Rekap"
 
         With Reports_General
@@ -563,7 +563,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub ToolStripMenuItem42_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ToolStripMenuItem42_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem42.Click
         ReportType = "PB Daftar Nasabah Kelompok"
 
         With Reports_General
@@ -576,7 +576,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub TabunganBaruToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TabunganBaruToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabunganBaruToolStripMenuItem.Click
         With TBS_Baru
             .MdiParent = Me
             .Show()
@@ -584,7 +584,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub PPOBToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PPOBToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PPOBToolStripMenuItem.Click
         With MoPul
             .MdiParent = Me
             .Show()
@@ -592,7 +592,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub AutoDebetToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AutoDebetToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AutoDebetToolStripMenuItem.Click
         With TBB_AutoDebet
             .MdiParent = Me
             .Show()
@@ -600,7 +600,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub mnuKolektor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mnuKolektor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuKolektor.Click
         With Kolektors
             If Mode <> "Basic" Then
                 .MdiParent = Me
@@ -626,7 +626,7 @@ Exits:
         End If
     End Sub
 
-    Private Sub DaftarSaldoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DaftarSaldoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DaftarSaldoToolStripMenuItem.Click
         ReportType = "PB Tabungan Wajib"
 
         With Reports_General
@@ -639,7 +639,7 @@ Exits:
     End Sub
 
 
-    Private Sub SortBySaldoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SortBySaldoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SortBySaldoToolStripMenuItem.Click
         ReportType = "PB Daftar Nasabah By Saldo"
 
         With Reports_General
@@ -651,7 +651,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub SortByNoRekeningToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SortByNoRekeningToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SortByNoRekeningToolStripMenuItem.Click
         ReportType = "PB Daftar Nasabah"
 
         With Reports_General
@@ -663,7 +663,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub SortByNoRekeningToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SortByNoRekeningToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SortByNoRekeningToolStripMenuItem1.Click
         ReportType = "TBS Daftar Nasabah"
 
         With Reports_General
@@ -675,7 +675,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub SortBySaldoToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SortBySaldoToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SortBySaldoToolStripMenuItem1.Click
         ReportType = "TBS Daftar Nasabah By Saldo"
 
         With Reports_General

@@ -315,7 +315,7 @@ Partial Public Class PB_Angsuran
 
     Sub UPDATE_Piutang_B_Head()
         Dim Cmd As New SqlClient.SqlCommand
-        With cmdPiutang_B_Head
+        With Cmd
             .Connection = CONN.Open
             .Parameters.AddWithValue("@No_Trx", txtNo_Trx.Text)
             .Parameters.AddWithValue("@No_Rek", txtNo_Rek.Text)
@@ -341,7 +341,7 @@ Partial Public Class PB_Angsuran
         End With
 
         Try
-            cmdPiutang_B_Head.ExecuteNonQuery()
+            Cmd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox("ERROR Update PB_Head " & ex.Message, MsgBoxStyle.Critical)
         End Try

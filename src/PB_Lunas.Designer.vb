@@ -22,16 +22,88 @@ Partial Class PB_Lunas
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.dtDari = New System.Windows.Forms.DateTimePicker()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.dtSampai = New System.Windows.Forms.DateTimePicker()
+        Me.btnPrint = New System.Windows.Forms.Button()
+        Me.btnTutup = New System.Windows.Forms.Button()
         Me.SuspendLayout()
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(12, 16)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(76, 13)
+        Me.Label1.TabIndex = 0
+        Me.Label1.Text = "Dari Tanggal"
+        '
+        'dtDari
+        '
+        Me.dtDari.Format = System.Windows.Forms.DateTimePickerFormat.Short
+        Me.dtDari.Location = New System.Drawing.Point(110, 12)
+        Me.dtDari.Name = "dtDari"
+        Me.dtDari.Size = New System.Drawing.Size(200, 20)
+        Me.dtDari.TabIndex = 1
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(12, 44)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(88, 13)
+        Me.Label2.TabIndex = 2
+        Me.Label2.Text = "Sampai Tanggal"
+        '
+        'dtSampai
+        '
+        Me.dtSampai.Format = System.Windows.Forms.DateTimePickerFormat.Short
+        Me.dtSampai.Location = New System.Drawing.Point(110, 40)
+        Me.dtSampai.Name = "dtSampai"
+        Me.dtSampai.Size = New System.Drawing.Size(200, 20)
+        Me.dtSampai.TabIndex = 3
+        '
+        'btnPrint
+        '
+        Me.btnPrint.Location = New System.Drawing.Point(110, 74)
+        Me.btnPrint.Name = "btnPrint"
+        Me.btnPrint.Size = New System.Drawing.Size(85, 28)
+        Me.btnPrint.TabIndex = 4
+        Me.btnPrint.Text = "Print"
+        Me.btnPrint.UseVisualStyleBackColor = True
+        '
+        'btnTutup
+        '
+        Me.btnTutup.Location = New System.Drawing.Point(225, 74)
+        Me.btnTutup.Name = "btnTutup"
+        Me.btnTutup.Size = New System.Drawing.Size(85, 28)
+        Me.btnTutup.TabIndex = 5
+        Me.btnTutup.Text = "Tutup"
+        Me.btnTutup.UseVisualStyleBackColor = True
         '
         'PB_Lunas
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(640, 400)
+        Me.ClientSize = New System.Drawing.Size(330, 114)
+        Me.Controls.Add(Me.btnTutup)
+        Me.Controls.Add(Me.btnPrint)
+        Me.Controls.Add(Me.dtSampai)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.dtDari)
+        Me.Controls.Add(Me.Label1)
         Me.Name = "PB_Lunas"
-        Me.Text = "PB_Lunas"
+        Me.Text = "Laporan Kredit Lunas"
         Me.ResumeLayout(False)
+        Me.PerformLayout()
 
     End Sub
+
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents dtDari As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents dtSampai As System.Windows.Forms.DateTimePicker
+    Friend WithEvents btnPrint As System.Windows.Forms.Button
+    Friend WithEvents btnTutup As System.Windows.Forms.Button
 End Class

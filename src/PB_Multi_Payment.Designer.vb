@@ -55,6 +55,8 @@ Partial Class PB_Multi_Payment
         Me.btnCount = New System.Windows.Forms.Button
         Me.btnProses = New System.Windows.Forms.Button
         Me.btnRefresh = New System.Windows.Forms.Button
+        Me.btnNew = New System.Windows.Forms.Button
+        Me.btnClose = New System.Windows.Forms.Button
         Me.Label3 = New System.Windows.Forms.Label
         Me.Label4 = New System.Windows.Forms.Label
         CType(Me.DG, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -406,11 +408,31 @@ Partial Class PB_Multi_Payment
         Me.Label4.Text = "* Untuk Nasabah yang tidak membayar, Tekan Tombol ""Delete"" pada keyboard pada nas" & _
             "abah bersangkutan"
         '
+        'btnNew
+        '
+        Me.btnNew.Location = New System.Drawing.Point(820, 3)
+        Me.btnNew.Name = "btnNew"
+        Me.btnNew.Size = New System.Drawing.Size(80, 27)
+        Me.btnNew.TabIndex = 290
+        Me.btnNew.Text = "Baru"
+        Me.btnNew.UseVisualStyleBackColor = True
+        '
+        'btnClose
+        '
+        Me.btnClose.Location = New System.Drawing.Point(906, 3)
+        Me.btnClose.Name = "btnClose"
+        Me.btnClose.Size = New System.Drawing.Size(80, 27)
+        Me.btnClose.TabIndex = 291
+        Me.btnClose.Text = "Tutup"
+        Me.btnClose.UseVisualStyleBackColor = True
+        '
         'PB_Multi_Payment
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(998, 579)
+        Me.Controls.Add(Me.btnNew)
+        Me.Controls.Add(Me.btnClose)
         Me.Controls.Add(Me.Label4)
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.txtCountNasabah)
@@ -464,6 +486,8 @@ Partial Class PB_Multi_Payment
     Friend WithEvents cboBulan As System.Windows.Forms.ComboBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents btnRefresh As System.Windows.Forms.Button
+    Friend WithEvents btnNew As System.Windows.Forms.Button
+    Friend WithEvents btnClose As System.Windows.Forms.Button
     Friend WithEvents PB As System.Windows.Forms.ProgressBar
     Friend WithEvents btnProses As System.Windows.Forms.Button
     Friend WithEvents Label5 As System.Windows.Forms.Label

@@ -192,7 +192,7 @@ Public Class PB_Multi_Payment
         End With
     End Sub
 
-    Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnNew_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNew.Click
         With PB_Angsuran
             .Status = "New"
             If Mode <> "Basic" Then .MdiParent = MDI_Parent
@@ -215,7 +215,7 @@ Public Class PB_Multi_Payment
         SUM_DG()
     End Sub
 
-    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Me.Close()
     End Sub
 

@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 Partial Public Class Reports_General
     Inherits System.Windows.Forms.Form
 
-    Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         cryRpt.PrintToPrinter(1, False, 1, 0)
     End Sub
 

@@ -39,6 +39,7 @@ Partial Public Class Reports_General
         Me.CR = New CrystalDecisions.Windows.Forms.CrystalReportViewer
         Me.btnTutup = New System.Windows.Forms.Button
         Me.btnLayout = New System.Windows.Forms.Button
+        Me.btnPrint = New System.Windows.Forms.Button
         Me.SuspendLayout()
         '
         'CR
@@ -84,6 +85,15 @@ Partial Public Class Reports_General
         Me.btnLayout.Text = "Layout"
         Me.btnLayout.UseVisualStyleBackColor = True
         '
+        'btnPrint
+        '
+        Me.btnPrint.Location = New System.Drawing.Point(81, 2)
+        Me.btnPrint.Name = "btnPrint"
+        Me.btnPrint.Size = New System.Drawing.Size(75, 23)
+        Me.btnPrint.TabIndex = 239
+        Me.btnPrint.Text = "Print"
+        Me.btnPrint.UseVisualStyleBackColor = True
+        '
         'Reports_General
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
@@ -91,6 +101,7 @@ Partial Public Class Reports_General
         Me.CancelButton = Me.btnTutup
         Me.ClientSize = New System.Drawing.Size(934, 521)
         Me.Controls.Add(Me.btnLayout)
+        Me.Controls.Add(Me.btnPrint)
         Me.Controls.Add(Me.CR)
         Me.Controls.Add(Me.btnTutup)
         Me.Name = "Reports_General"
@@ -102,6 +113,7 @@ Partial Public Class Reports_General
     Friend WithEvents CR As CrystalDecisions.Windows.Forms.CrystalReportViewer
     Friend WithEvents btnTutup As System.Windows.Forms.Button
     Friend WithEvents btnLayout As System.Windows.Forms.Button
+    Friend WithEvents btnPrint As System.Windows.Forms.Button
 
     ''' <summary>
     ''' Fills the parameters of cryRpt, so a report must already be loaded into it. The settings and
@@ -208,14 +220,14 @@ Partial Public Class Reports_General
                 crParameterFieldLocation = crParameterFieldDefinitions.Item("UserID")
                 crParameterValues = crParameterFieldLocation.CurrentValues
                 crParameterDiscreteValue = New ParameterDiscreteValue
-                crParameterDiscreteValue.Value = (TBB_Transaksi_Per_User.txtUserID.Text)
+                crParameterDiscreteValue.Value = (KRK_Transaksi_Per_User.txtUserID.Text)
                 crParameterValues.Add(crParameterDiscreteValue)
                 crParameterFieldLocation.ApplyCurrentValues(crParameterValues)
 
                 crParameterFieldLocation = crParameterFieldDefinitions.Item("UserName")
                 crParameterValues = crParameterFieldLocation.CurrentValues
                 crParameterDiscreteValue = New ParameterDiscreteValue
-                crParameterDiscreteValue.Value = (TBB_Transaksi_Per_User.txtUsername.Text)
+                crParameterDiscreteValue.Value = (KRK_Transaksi_Per_User.txtUsername.Text)
                 crParameterValues.Add(crParameterDiscreteValue)
                 crParameterFieldLocation.ApplyCurrentValues(crParameterValues)
 

@@ -22,16 +22,71 @@ Partial Class Saham_Tahunan
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.txtTahun = New System.Windows.Forms.TextBox
+        Me.btnPrint = New System.Windows.Forms.Button
+        Me.btnTutup = New System.Windows.Forms.Button
         Me.SuspendLayout()
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Font = New System.Drawing.Font("Segoe UI", 9.75!)
+        Me.Label1.Location = New System.Drawing.Point(12, 15)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(46, 17)
+        Me.Label1.TabIndex = 0
+        Me.Label1.Text = "Tahun"
+        '
+        'txtTahun
+        '
+        Me.txtTahun.Font = New System.Drawing.Font("Segoe UI", 9.75!)
+        Me.txtTahun.Location = New System.Drawing.Point(110, 12)
+        Me.txtTahun.Name = "txtTahun"
+        Me.txtTahun.Size = New System.Drawing.Size(70, 25)
+        Me.txtTahun.TabIndex = 1
+        '
+        'btnPrint
+        '
+        Me.btnPrint.BackColor = System.Drawing.SystemColors.ButtonFace
+        Me.btnPrint.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnPrint.Font = New System.Drawing.Font("Segoe UI", 9.75!)
+        Me.btnPrint.Location = New System.Drawing.Point(60, 50)
+        Me.btnPrint.Name = "btnPrint"
+        Me.btnPrint.Size = New System.Drawing.Size(80, 30)
+        Me.btnPrint.TabIndex = 2
+        Me.btnPrint.Text = "Cetak"
+        Me.btnPrint.UseVisualStyleBackColor = True
+        '
+        'btnTutup
+        '
+        Me.btnTutup.BackColor = System.Drawing.SystemColors.ButtonFace
+        Me.btnTutup.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnTutup.Font = New System.Drawing.Font("Segoe UI", 9.75!)
+        Me.btnTutup.Location = New System.Drawing.Point(150, 50)
+        Me.btnTutup.Name = "btnTutup"
+        Me.btnTutup.Size = New System.Drawing.Size(80, 30)
+        Me.btnTutup.TabIndex = 3
+        Me.btnTutup.Text = "Tutup"
+        Me.btnTutup.UseVisualStyleBackColor = True
         '
         'Saham_Tahunan
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(640, 400)
+        Me.ClientSize = New System.Drawing.Size(260, 90)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.txtTahun)
+        Me.Controls.Add(Me.btnPrint)
+        Me.Controls.Add(Me.btnTutup)
         Me.Name = "Saham_Tahunan"
-        Me.Text = "Saham_Tahunan"
+        Me.Text = "Tahun Saham"
         Me.ResumeLayout(False)
+        Me.PerformLayout()
 
     End Sub
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txtTahun As System.Windows.Forms.TextBox
+    Friend WithEvents btnPrint As System.Windows.Forms.Button
+    Friend WithEvents btnTutup As System.Windows.Forms.Button
 End Class

@@ -103,7 +103,7 @@ Partial Public Class Settings
         My.Settings.TBBPembulatan = chkTBBPembulatan.CheckState
         My.Settings.Printer_Passbook = cboPrinterPassbook.Text
         My.Settings.ESC_Command = cboESC_Command.Text
-        My.Settings.TBS_Baris = txtTBBBaris.Text
+        My.Settings.TBS_Baris = txtTBSBaris.Text
         My.Settings.TBB_Baris = txtTBBBaris.Text
         My.Settings.PB_Baris = txtPBBaris.Text
         My.Settings.DSN = chkDSN.CheckState

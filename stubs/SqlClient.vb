@@ -12,6 +12,8 @@ Namespace Global.System.Data.SqlClient
 
         Private _ConnectionString As String
         Friend Inner As Mono.Data.Sqlite.SqliteConnection
+        ''' <summary>Readers the program left open on this connection (it often does).</summary>
+        Friend ReadOnly OpenReaders As New List(Of SqlDataReader)
 
         Public Sub New()
         End Sub
@@ -49,13 +51,32 @@ Namespace Global.System.Data.SqlClient
             End Get
         End Property
 
+        Public ReadOnly Property Database As String
+            Get
+                Return Path.GetFileNameWithoutExtension(DatabaseFile)
+            End Get
+        End Property
+
         Public Sub Open()
             If State = ConnectionState.Open Then Return
             Dim DbFile As String = DatabaseFile
-            Dim IsNew As Boolean = Not File.Exists(DbFile)
+            Dim IsNew As Boolean = Not File.Exists(DbFile) OrElse New FileInfo(DbFile).Length = 0
             Inner = New Mono.Data.Sqlite.SqliteConnection("Data Source=" & DbFile & ";Version=3;")
-            Inner.Open()
-            If IsNew Then CreateDatabase()
+            Try
+                Inner.Open()
+                If IsNew Then CreateDatabase()
+            Catch ex As Mono.Data.Sqlite.SqliteException
+                Close()
+                If IsNew Then Try : File.Delete(DbFile) : Catch : End Try
+                Throw New SqlException(ex.Message)
+            End Try
+        End Sub
+
+        ''' <summary>Closes the readers left open, so that a statement that changes the schema can run.</summary>
+        Friend Sub CloseReaders()
+            For Each r As SqlDataReader In OpenReaders.ToArray
+                r.Close()
+            Next
         End Sub
 
         ''' <summary>Runs db/SP.sql, found beside SP.exe, on a database file that did not exist.</summary>
@@ -68,6 +89,7 @@ Namespace Global.System.Data.SqlClient
         End Sub
 
         Public Sub Close()
+            CloseReaders()
             If Inner IsNot Nothing Then
                 Inner.Close()
                 Inner.Dispose()
@@ -145,33 +167,52 @@ Namespace Global.System.Data.SqlClient
             End If
             Dim cmd As Mono.Data.Sqlite.SqliteCommand = Connection.Inner.CreateCommand()
             cmd.CommandText = SqlTranslator.Translate(CommandText, Connection)
+            ' SQLite refuses to change a table's schema while a reader on it is pending.
+            If Text.RegularExpressions.Regex.IsMatch(cmd.CommandText, "^\s*(DROP|ALTER|CREATE)\s", Text.RegularExpressions.RegexOptions.IgnoreCase) Then Connection.CloseReaders()
+            Dim Seen As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
             For Each p As SqlParameter In Parameters
                 If p.Value Is Nothing Then
                     Throw New SqlException("The parameterized query expects the parameter '" & p.ParameterName & "', which was not supplied.")
                 End If
-                cmd.Parameters.Add(New Mono.Data.Sqlite.SqliteParameter(p.ParameterName, SqlTranslator.ToSqliteValue(p.Value)))
+                Dim Name As String = p.ParameterName
+                If Not (Name.StartsWith("@") OrElse Name.StartsWith(":") OrElse Name.StartsWith("$")) Then Name = "@" & Name
+                If Seen.Add(Name) Then cmd.Parameters.Add(New Mono.Data.Sqlite.SqliteParameter(Name, SqlTranslator.ToSqliteValue(p.Value)))
             Next
             Return cmd
         End Function
 
         Public Function ExecuteNonQuery() As Integer
-            Dim Special As Integer
-            If SqlTranslator.RunSpecial(Me, Special) Then Return Special
-            Using cmd As Mono.Data.Sqlite.SqliteCommand = Build()
-                Return cmd.ExecuteNonQuery()
-            End Using
+            Try
+                Dim Special As Integer
+                If SqlTranslator.RunSpecial(Me, Special) Then Return Special
+                Using cmd As Mono.Data.Sqlite.SqliteCommand = Build()
+                    Return cmd.ExecuteNonQuery()
+                End Using
+            Catch ex As Mono.Data.Sqlite.SqliteException
+                Throw New SqlException(ex.Message)
+            End Try
         End Function
 
+        ''' <summary>The first column of the first row: Nothing when there is no row, DBNull.Value for NULL.</summary>
         Public Function ExecuteScalar() As Object
-            Using cmd As Mono.Data.Sqlite.SqliteCommand = Build()
-                Dim Value As Object = cmd.ExecuteScalar()
-                If Value Is Nothing Then Return Nothing
-                Return Value
-            End Using
+            Try
+                Using cmd As Mono.Data.Sqlite.SqliteCommand = Build()
+                    Using r As Mono.Data.Sqlite.SqliteDataReader = cmd.ExecuteReader()
+                        If Not r.Read() Then Return Nothing
+                        Return r.GetValue(0)
+                    End Using
+                End Using
+            Catch ex As Mono.Data.Sqlite.SqliteException
+                Throw New SqlException(ex.Message)
+            End Try
         End Function
 
         Public Function ExecuteReader() As SqlDataReader
-            Return New SqlDataReader(Build())
+            Try
+                Return New SqlDataReader(Build(), Connection)
+            Catch ex As Mono.Data.Sqlite.SqliteException
+                Throw New SqlException(ex.Message)
+            End Try
         End Function
 
         Public Sub Dispose() Implements IDisposable.Dispose
@@ -184,19 +225,43 @@ Namespace Global.System.Data.SqlClient
 
         Private ReadOnly Command As Mono.Data.Sqlite.SqliteCommand
         Private ReadOnly Inner As Mono.Data.Sqlite.SqliteDataReader
+        Private ReadOnly Connection As SqlConnection
+        Private ReadOnly _HasRows As Boolean
+        Private _Closed As Boolean
 
-        Friend Sub New(ByVal cmd As Mono.Data.Sqlite.SqliteCommand)
+        Friend Sub New(ByVal cmd As Mono.Data.Sqlite.SqliteCommand, ByVal connection As SqlConnection)
             Command = cmd
             Inner = cmd.ExecuteReader()
+            _HasRows = Inner.HasRows
+            Me.Connection = connection
+            connection.OpenReaders.Add(Me)
         End Sub
 
+        ''' <summary>Next row; past the last row the SQLite statement is finished at once, so it holds no lock.</summary>
         Public Overrides Function Read() As Boolean
-            Return Inner.Read()
+            If Inner.IsClosed Then
+                If _Closed Then Throw New InvalidOperationException("Invalid attempt to call Read when reader is closed.")
+                Return False
+            End If
+            Dim Found As Boolean
+            Try
+                Found = Inner.Read()
+            Catch ex As Mono.Data.Sqlite.SqliteException
+                Throw New SqlException(ex.Message)
+            End Try
+            If Not Found Then Finish()
+            Return Found
         End Function
 
-        Public Overrides Sub Close()
+        Private Sub Finish()
             If Not Inner.IsClosed Then Inner.Close()
             Command.Dispose()
+            Connection.OpenReaders.Remove(Me)
+        End Sub
+
+        Public Overrides Sub Close()
+            _Closed = True
+            Finish()
         End Sub
 
         Default Public Overrides ReadOnly Property Item(ByVal ordinal As Integer) As Object
@@ -212,7 +277,18 @@ Namespace Global.System.Data.SqlClient
         End Property
 
         Public Overrides Function GetValue(ByVal ordinal As Integer) As Object
-            Return Inner.GetValue(ordinal)
+            Return SafeValue(Inner, ordinal)
+        End Function
+
+        ''' <summary>The value of a column; DBNull when stored text does not convert to the declared type.</summary>
+        Friend Shared Function SafeValue(ByVal r As Mono.Data.Sqlite.SqliteDataReader, ByVal ordinal As Integer) As Object
+            Try
+                Return r.GetValue(ordinal)
+            Catch ex As FormatException
+                Return DBNull.Value
+            Catch ex As InvalidCastException
+                Return DBNull.Value
+            End Try
         End Function
 
         Public Overrides Function GetBoolean(ByVal ordinal As Integer) As Boolean
@@ -221,13 +297,13 @@ Namespace Global.System.Data.SqlClient
 
         Public Overrides ReadOnly Property HasRows As Boolean
             Get
-                Return Inner.HasRows
+                Return _HasRows
             End Get
         End Property
 
         Public Overrides ReadOnly Property IsClosed As Boolean
             Get
-                Return Inner.IsClosed
+                Return _Closed
             End Get
         End Property
 
@@ -352,20 +428,85 @@ Namespace Global.System.Data.SqlClient
             SelectCommand = New SqlCommand(selectCommandText, selectConnection)
         End Sub
 
+        ''' <summary>Appends the rows to the named table of the set (made when missing), as SqlDataAdapter.Fill does.</summary>
         Public Function Fill(ByVal dataSet As DataSet, ByVal srcTable As String) As Integer
-            Using cmd As Mono.Data.Sqlite.SqliteCommand = SelectCommand.Build()
-                Return New Mono.Data.Sqlite.SqliteDataAdapter(cmd).Fill(dataSet, srcTable)
-            End Using
+            Dim Table As DataTable = dataSet.Tables(srcTable)
+            If Table Is Nothing Then Table = dataSet.Tables.Add(srcTable)
+            Return Fill(Table)
         End Function
 
         Public Function Fill(ByVal dataSet As DataSet) As Integer
             Return Fill(dataSet, "Table")
         End Function
 
+        ''' <summary>
+        ''' Appends the rows to the table. A new column takes the declared type of its source; a computed
+        ''' column (SQLite gives it no declared type) takes the type of its values over all rows, Decimal
+        ''' when whole and fractional numbers mix, so that no value is cut to the first row's type.
+        ''' </summary>
         Public Function Fill(ByVal dataTable As DataTable) As Integer
-            Using cmd As Mono.Data.Sqlite.SqliteCommand = SelectCommand.Build()
-                Return New Mono.Data.Sqlite.SqliteDataAdapter(cmd).Fill(dataTable)
-            End Using
+            Try
+                Using cmd As Mono.Data.Sqlite.SqliteCommand = SelectCommand.Build()
+                    Using r As Mono.Data.Sqlite.SqliteDataReader = cmd.ExecuteReader()
+                        Dim n As Integer = r.FieldCount
+                        Dim Rows As New List(Of Object())
+                        While r.Read()
+                            Dim Values(n - 1) As Object
+                            For i As Integer = 0 To n - 1
+                                Values(i) = SqlDataReader.SafeValue(r, i)
+                            Next
+                            Rows.Add(Values)
+                        End While
+                        Dim Columns(n - 1) As DataColumn
+                        For i As Integer = 0 To n - 1
+                            Dim Name As String = r.GetName(i)
+                            If Name = "" Then Name = "Column" & (i + 1)
+                            Dim Col As DataColumn = If(dataTable.Columns.Contains(Name), dataTable.Columns(Name), Nothing)
+                            If Col Is Nothing OrElse Array.IndexOf(Columns, Col) >= 0 Then
+                                Dim Unique As String = Name
+                                Dim k As Integer = 0
+                                While dataTable.Columns.Contains(Unique) AndAlso (Col Is Nothing OrElse Array.IndexOf(Columns, dataTable.Columns(Unique)) >= 0)
+                                    k += 1 : Unique = Name & k
+                                End While
+                                Col = If(dataTable.Columns.Contains(Unique), dataTable.Columns(Unique), dataTable.Columns.Add(Unique, ColumnType(r, i, Rows)))
+                            End If
+                            Columns(i) = Col
+                        Next
+                        dataTable.BeginLoadData()
+                        For Each Values As Object() In Rows
+                            Dim Row As DataRow = dataTable.NewRow()
+                            For i As Integer = 0 To n - 1
+                                Row(Columns(i)) = Values(i)
+                            Next
+                            dataTable.Rows.Add(Row)
+                        Next
+                        dataTable.EndLoadData()
+                        Return Rows.Count
+                    End Using
+                End Using
+            Catch ex As Mono.Data.Sqlite.SqliteException
+                Throw New SqlException(ex.Message)
+            End Try
+        End Function
+
+        Private Shared Function ColumnType(ByVal r As Mono.Data.Sqlite.SqliteDataReader, ByVal i As Integer, ByVal Rows As List(Of Object())) As Type
+            Dim Found As Type = Nothing
+            For Each Values As Object() In Rows
+                Dim v As Object = Values(i)
+                If v Is DBNull.Value Then Continue For
+                Dim t As Type = v.GetType
+                If Found Is Nothing OrElse Found Is t Then
+                    Found = t
+                ElseIf (Found Is GetType(Long) OrElse Found Is GetType(Double) OrElse Found Is GetType(Decimal)) AndAlso
+                       (t Is GetType(Long) OrElse t Is GetType(Double) OrElse t Is GetType(Decimal)) Then
+                    Found = GetType(Decimal)
+                Else
+                    Return GetType(Object)
+                End If
+            Next
+            If Found IsNot Nothing Then Return Found
+            Dim Declared As Type = r.GetFieldType(i)
+            Return If(Declared Is Nothing, GetType(String), Declared)
         End Function
     End Class
 

@@ -19,6 +19,17 @@ Namespace My
             End Get
         End Property
 
+        ''' <summary>
+        ''' Mono's settings provider writes a setting that was never read as empty, so every value
+        ''' is read once before it is saved.
+        ''' </summary>
+        Public Overrides Sub Save()
+            For Each p As Global.System.Configuration.SettingsProperty In Properties
+                Dim Value As Object = Me(p.Name)
+            Next
+            MyBase.Save()
+        End Sub
+
         <Global.System.Configuration.UserScopedSettingAttribute(),
          Global.System.Configuration.DefaultSettingValueAttribute("")>
         Public Property Agama() As String

@@ -33,6 +33,7 @@ Public Module UI
     End Sub
 
     Private Sub Pump()
+        Application.SetUnhandledExceptionMode(UnhandledExceptionMode.ThrowException, True)
         Dim Answerer As New Timer With {.Interval = 100}
         AddHandler Answerer.Tick, AddressOf AnswerMessageBoxes
         Answerer.Start()
@@ -65,13 +66,13 @@ Public MustInherit Class TestBase
     Private Shared Template As String
     Protected ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "SP.Tests", Guid.NewGuid.ToString("N"))
 
-    Protected Shared ReadOnly Property Forms As Global.SP.My.MyProject.MyForms
+    Friend Shared ReadOnly Property Forms As Global.SP.My.MyProject.MyForms
         Get
             Return Global.SP.My.MyProject.Forms
         End Get
     End Property
 
-    Protected Shared ReadOnly Property Settings As Global.SP.My.MySettings
+    Friend Shared ReadOnly Property Settings As Global.SP.My.MySettings
         Get
             Return Global.SP.My.MySettings.Default
         End Get
@@ -83,8 +84,8 @@ Public MustInherit Class TestBase
         If Template Is Nothing Then
             Template = Path.Combine(Path.GetTempPath(), "SP.Tests", "Template-" & Guid.NewGuid.ToString("N") & ".db")
             Settings.DBName = Template
-            UI.Run(Sub()
-                       Dim Upgrade As Object = Forms.DB_Upgrade
+            Global.SP.Tests.UI.Run(Sub()
+                       Dim Upgrade = Forms.DB_Upgrade
                        Upgrade.Show()
                        Upgrade.StartButton.PerformClick()
                        Upgrade.Close()
@@ -93,14 +94,15 @@ Public MustInherit Class TestBase
         End If
         Settings.DBName = Path.Combine(Folder, "SP.db")
         File.Copy(Template, Settings.DBName)
-        UI.Answer = MsgBoxResult.Yes
-        UI.Messages.Clear()
+        Answer(MsgBoxResult.Yes)
+        Messages.Clear()
         User_ID = "admin"
         Username = "Administrator"
         Level = "Administrator"
         UserLevel = Level
-        Mode = Settings.Mode
-        UI.Run(Sub()
+        ' Forms open as top-level windows, as in Basic mode, so that showing one runs its Load.
+        Mode = "Basic"
+        UI(Sub()
                    With Forms.MDI_Parent
                        .Read_Setting()
                        .Read_My_Setting()

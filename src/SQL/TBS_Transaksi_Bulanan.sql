@@ -1,0 +1,5 @@
+CREATE VIEW TBS_Transaksi_Bulanan AS
+SELECT No_Rek, CAST(strftime('%Y', Tgl_Trx) AS INTEGER) AS Tahun, CAST(strftime('%m', Tgl_Trx) AS INTEGER) AS Bulan,
+       SUM(Debet) AS Debet, SUM(Kredit) AS Kredit
+FROM TBS_Transaksi
+GROUP BY No_Rek, CAST(strftime('%Y', Tgl_Trx) AS INTEGER), CAST(strftime('%m', Tgl_Trx) AS INTEGER)
