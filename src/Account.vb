@@ -6,8 +6,12 @@ Public Class Account
     Dim DT As New DataTable
     Dim CID As Object
 
-    ''' <summary>Rebuilds the tree. Account_Category calls it after a save or a delete.</summary>
+    ''' <summary>
+    ''' Rebuilds the tree and selects the category shown before (the first one at the start).
+    ''' Account_Category calls it after a save or a delete.
+    ''' </summary>
     Public Sub TREE_Category()
+        Dim Pilih As Object = CID
         Dim Cat As New DataTable
         Dim Akun As New DataTable
         DTCreate("SELECT ID,CategoryName FROM Akun_Category ORDER BY ID", Cat)
@@ -19,6 +23,10 @@ Public Class Account
             For Each A As DataRow In Akun.Select("CID='" & C("ID") & "'")
                 Node.Nodes.Add(A("KodeAkun") & " " & A("NamaAkun")).Tag = C("ID")
             Next
+            If Pilih Is Nothing OrElse Pilih & "" = C("ID") & "" Then
+                TV.SelectedNode = Node
+                Pilih = C("ID")
+            End If
         Next
     End Sub
 
@@ -76,13 +84,11 @@ Public Class Account
         End Try
         CONN.Close()
         TREE_Category()
-        SELECT_Akun()
     End Sub
 
     Private Sub Account_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.BackColor = My.Settings.FormColour
         TREE_Category()
-        If TV.Nodes.Count > 0 Then TV.SelectedNode = TV.Nodes(0)
     End Sub
 
     Private Sub TV_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TV.AfterSelect

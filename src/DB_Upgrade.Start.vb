@@ -53,7 +53,7 @@ Partial Public Class DB_Upgrade
         If txtLog.Text.Trim = "" Then
             lblStatus.Text = "Upgrade database selesai"
         Else
-            lblStatus.Text = "Upgrade database selesai dengan error (" & ErrorCount & "), lihat " & FileName
+            lblStatus.Text = "Upgrade database selesai dengan error, lihat " & FileName
         End If
         Me.Cursor = Cursors.Default
         StartButton.Enabled = True

@@ -1,3 +1,15 @@
+''' <summary>
+''' "New version available" prompt. MDI_Parent fills lblVersi and RTB (the release note), shows it
+''' modal and reads DialogResult: OK starts Update_Downloader.
+''' </summary>
 Public Class Dialog_Updater
+    Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.Close()
+    End Sub
 
+    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Close()
+    End Sub
 End Class

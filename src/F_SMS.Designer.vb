@@ -22,16 +22,73 @@ Partial Class F_SMS
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
+        Me.DG = New System.Windows.Forms.DataGridView
+        Me.lblInfo = New System.Windows.Forms.Label
+        Me.btnSimpan = New System.Windows.Forms.Button
+        Me.btnTutup = New System.Windows.Forms.Button
+        CType(Me.DG, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
+        '
+        'DG
+        '
+        Me.DG.AllowUserToAddRows = False
+        Me.DG.AllowUserToDeleteRows = False
+        Me.DG.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.DG.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.DG.Location = New System.Drawing.Point(12, 12)
+        Me.DG.Name = "DG"
+        Me.DG.Size = New System.Drawing.Size(660, 230)
+        Me.DG.TabIndex = 0
+        '
+        'lblInfo
+        '
+        Me.lblInfo.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.lblInfo.AutoSize = True
+        Me.lblInfo.Location = New System.Drawing.Point(12, 250)
+        Me.lblInfo.Name = "lblInfo"
+        Me.lblInfo.TabIndex = 1
+        Me.lblInfo.Text = "# = baris baru.  Kode: (Now) (NoRek) (Nama) (Jenis_Trx) (Nominal) (Saldo) (No_Trx) (User_ID) (SisaLimit)"
+        '
+        'btnSimpan
+        '
+        Me.btnSimpan.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.btnSimpan.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnSimpan.Location = New System.Drawing.Point(12, 275)
+        Me.btnSimpan.Name = "btnSimpan"
+        Me.btnSimpan.Size = New System.Drawing.Size(90, 30)
+        Me.btnSimpan.TabIndex = 2
+        Me.btnSimpan.Text = "Simpan"
+        Me.btnSimpan.UseVisualStyleBackColor = True
+        '
+        'btnTutup
+        '
+        Me.btnTutup.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnTutup.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnTutup.Location = New System.Drawing.Point(582, 275)
+        Me.btnTutup.Name = "btnTutup"
+        Me.btnTutup.Size = New System.Drawing.Size(90, 30)
+        Me.btnTutup.TabIndex = 3
+        Me.btnTutup.Text = "Tutup"
+        Me.btnTutup.UseVisualStyleBackColor = True
         '
         'F_SMS
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(640, 400)
+        Me.ClientSize = New System.Drawing.Size(684, 317)
+        Me.Controls.Add(Me.DG)
+        Me.Controls.Add(Me.lblInfo)
+        Me.Controls.Add(Me.btnSimpan)
+        Me.Controls.Add(Me.btnTutup)
         Me.Name = "F_SMS"
-        Me.Text = "F_SMS"
+        Me.Text = "Format SMS"
+        CType(Me.DG, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
+        Me.PerformLayout()
 
     End Sub
+    Friend WithEvents DG As System.Windows.Forms.DataGridView
+    Friend WithEvents lblInfo As System.Windows.Forms.Label
+    Friend WithEvents btnSimpan As System.Windows.Forms.Button
+    Friend WithEvents btnTutup As System.Windows.Forms.Button
 End Class

@@ -326,7 +326,7 @@ Public Class Find_Account
             With Transaksi_Kas_Masuk
                 strSQLAkun = "Select * From Akun_Daftar_Q Order By KodeAkun"
             End With
-        ElseIf StatusAkun = "Conected Account" Or StatusAkun = "Users_Web" Then
+        ElseIf StatusAkun = "Conected Account" Or StatusAkun = "Users_Web" Or StatusAkun = "Aktiva Jenis" Then
             strSQLAkun = "Select * From Akun_Daftar_Q Order By KodeAkun"
         End If
 

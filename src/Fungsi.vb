@@ -148,7 +148,7 @@ Public Module Fungsi
             For c As Integer = 0 To dt.Columns.Count - 1
                 Dim Value As Object = dt.Rows(r)(c)
                 If TypeOf Value Is DBNull Then Continue For
-                If IsNumeric(Value) AndAlso Not TypeOf Value Is String Then
+                If IsNumeric(Value) AndAlso Not TypeOf Value Is String AndAlso Not TypeOf Value Is Boolean Then
                     Row.CreateCell(c).SetCellValue(CDbl(Value))
                 Else
                     Row.CreateCell(c).SetCellValue(Value.ToString)

@@ -169,7 +169,7 @@ Partial Public Class MDI_Parent
         Try
             Dim wc As New Net.WebClient
             wc.Headers.Add("User-Agent", "SP-KSP")
-            Dim resp As String = wc.DownloadString("https://updates.example/api/updater/SPKSP")
+            Dim resp As String = wc.DownloadString(My.Settings.Update_URL)
             Dim str_tmp As String
 
             'Lattest
@@ -234,7 +234,7 @@ Partial Public Class MDI_Parent
         Try
             Dim wc As New Net.WebClient
             wc.Headers.Add("User-Agent", "SP-KSP")
-            Dim resp As String = wc.DownloadString("https://updates.example/api/updater/SPKSP")
+            Dim resp As String = wc.DownloadString(My.Settings.Update_URL)
             Dim Link As String = ""
             Dim Lattest As String = ""
             Dim Note As String = ""

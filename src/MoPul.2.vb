@@ -82,18 +82,18 @@ Partial Public Class MoPul
         txtNumber.Select()
     End Sub
 
-    Private Sub btnCheckBalance_Click(sender As Object, e As EventArgs)
+    Private Sub btnCheckBalance_Click(sender As Object, e As EventArgs) Handles btnCheckBalance.Click
 
         RTBResponse.Text = ""
         Me.Cursor = Cursors.WaitCursor
 
         Tipe = cboTipe.Text
-        RTBResponse.Text = "SADLO" & vbNewLine & CheckBalance()
+        RTBResponse.Text = "SALDO" & vbNewLine & CheckBalance()
         RTBResponse.BringToFront()
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub btnPriceList_Click(sender As Object, e As EventArgs)
+    Private Sub btnPriceList_Click(sender As Object, e As EventArgs) Handles btnPriceList.Click
         Try
             With PriceList
                 .MdiParent = MDI_Parent
@@ -104,7 +104,7 @@ Partial Public Class MoPul
         End Try
     End Sub
 
-    Private Sub btnTopup_Click(sender As Object, e As EventArgs)
+    Private Sub btnTopup_Click(sender As Object, e As EventArgs) Handles btnTopup.Click
         ' At least 4 characters are needed because the Pulsa/Data branch takes Substring(0, 4).
         ' This check runs for every type.
         If Len(txtNumber.Text) < 4 Then
@@ -256,7 +256,7 @@ Partial Public Class MoPul
         End If
     End Sub
 
-    Private Sub btnCek_Click(sender As Object, e As EventArgs)
+    Private Sub btnCek_Click(sender As Object, e As EventArgs) Handles btnCek.Click
         With Prepaid_List
             .MdiParent = MDI_Parent
             .Show()
@@ -280,13 +280,13 @@ Partial Public Class MoPul
         Me.Cursor = Cursors.Default
     End Sub
 
-    Private Sub TimerCekStatus_Tick(sender As Object, e As EventArgs)
+    Private Sub TimerCekStatus_Tick(sender As Object, e As EventArgs) Handles TimerCekStatus.Tick
         RTBResponse.Text = CekStatusPrepaid("Auto")
         ' CekCount counts automatic status checks, one per tick.
         CekCount += 1
     End Sub
 
-    Private Sub cboTipe_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub cboTipe_KeyDown(sender As Object, e As KeyEventArgs) Handles cboTipe.KeyDown
         If e.KeyCode = Keys.Enter Then
             txtNumber.Select()
         End If
@@ -296,7 +296,7 @@ Partial Public Class MoPul
     ''' Each change first restores the defaults that the postpaid branch alters. PLN Pasca Bayar
     ''' gets its own label here, but btnTopup_Click sends it to the postpaid inquiry.
     ''' </summary>
-    Private Sub cboTipe_TextChanged(sender As Object, e As EventArgs)
+    Private Sub cboTipe_TextChanged(sender As Object, e As EventArgs) Handles cboTipe.TextChanged
         txtNumber.Enabled = True
         btnTopup.Text = "Beli"
         txtKodePulsa.Enabled = True
@@ -323,13 +323,13 @@ Partial Public Class MoPul
         End If
     End Sub
 
-    Private Sub txtPhoneNumber_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txtPhoneNumber_KeyDown(sender As Object, e As KeyEventArgs) Handles txtNumber.KeyDown
         If e.KeyCode = Keys.Enter And Not txtNumber.Text = "" Then
             txtKodePulsa.Select()
         End If
     End Sub
 
-    Private Sub txtKodePulsa_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txtKodePulsa_KeyDown(sender As Object, e As KeyEventArgs) Handles txtKodePulsa.KeyDown
         If e.KeyCode = Keys.Enter And Not txtKodePulsa.Text = "" Then
             btnTopup.PerformClick()
         End If
@@ -339,7 +339,7 @@ Partial Public Class MoPul
     ''' More than one character is needed for Substring(0, 2). A number starting with 08, 62 or +6
     ''' switches the type to the first entry.
     ''' </summary>
-    Private Sub txtPhoneNumber_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtPhoneNumber_TextChanged(sender As Object, e As EventArgs) Handles txtNumber.TextChanged
         If Len(txtNumber.Text) > 1 Then
             Dim kode As String = txtNumber.Text
             kode = kode.Substring(0, 2)
@@ -349,19 +349,19 @@ Partial Public Class MoPul
         End If
     End Sub
 
-    Private Sub btnOpenWeb_Click(sender As Object, e As EventArgs)
+    Private Sub btnOpenWeb_Click(sender As Object, e As EventArgs) Handles btnOpenWeb.Click
         System.Diagnostics.Process.Start("https://mobilepulsa.com/webapp/pulsa")
     End Sub
 
-    Private Sub btnWebAPI_Click(sender As Object, e As EventArgs)
+    Private Sub btnWebAPI_Click(sender As Object, e As EventArgs) Handles btnWebAPI.Click
         System.Diagnostics.Process.Start("https://developer.mobilepulsa.net/home")
     End Sub
 
-    Private Sub cboTipe_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cboTipe_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboTipe.SelectedIndexChanged
         txtNumber.Select()
     End Sub
 
-    Private Sub btnPay_Click(sender As Object, e As EventArgs)
+    Private Sub btnPay_Click(sender As Object, e As EventArgs) Handles btnPay.Click
         With Postpaid_List
             .MdiParent = MDI_Parent
             .Show()
@@ -370,7 +370,7 @@ Partial Public Class MoPul
         End With
     End Sub
 
-    Private Sub btnNew_Click(sender As Object, e As EventArgs)
+    Private Sub btnNew_Click(sender As Object, e As EventArgs) Handles btnNew.Click
         ' The timer stops before the fields are cleared, so no automatic status check writes into
         ' the reset form.
         TimerCekStatus.Stop()
@@ -379,7 +379,7 @@ Partial Public Class MoPul
         GET_Reff()
     End Sub
 
-    Private Sub btnReload_Click(sender As Object, e As EventArgs)
+    Private Sub btnReload_Click(sender As Object, e As EventArgs) Handles btnReload.Click
         Me.Cursor = Cursors.WaitCursor
         GetPriceList()
         Me.Cursor = Cursors.Default
@@ -387,7 +387,7 @@ Partial Public Class MoPul
 
     End Sub
 
-    Private Sub cboCaraBayar_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cboCaraBayar_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboCaraBayar.SelectedIndexChanged
         ' Changing the payment method clears the loaded member, so an earlier member's balance is
         ' not carried over.
         CLEAR_Text()
@@ -485,7 +485,7 @@ Partial Public Class MoPul
         End With
     End Sub
 
-    Private Sub txtNo_Rek_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub txtNo_Rek_KeyDown(sender As Object, e As KeyEventArgs) Handles txtNo_Rek.KeyDown
         If e.KeyCode = Keys.Enter Then
             If txtNo_Rek.Text = "" Then
                 btnCari.PerformClick()
@@ -504,7 +504,7 @@ Partial Public Class MoPul
         End If
     End Sub
 
-    Private Sub btnCari_Click(sender As Object, e As EventArgs)
+    Private Sub btnCari_Click(sender As Object, e As EventArgs) Handles btnCari.Click
         With TBS_Nasabah_List
             .Status_Form = "From MoPul"
             If Mode = "Basic" Then

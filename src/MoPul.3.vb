@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Partial Public Class MoPul
     Inherits System.Windows.Forms.Form
 
-    Private cboTypeSource As Dictionary(Of String, String)
+    Private cboTypeSource As New Dictionary(Of String, String)
     ''' <summary>
     ''' Overwrites an existing transaction row as a debit of the price, with credit 0 and the saldo
     ''' shown on the form.
@@ -35,7 +35,7 @@ Partial Public Class MoPul
             MsgBox("ERROR Update Transaksi " & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
-    Private Sub btnListTransaksi_Click(sender As Object, e As EventArgs)
+    Private Sub btnListTransaksi_Click(sender As Object, e As EventArgs) Handles btnListTransaksi.Click
         With MoPul_ListTransaksi
             .MdiParent = MDI_Parent
             .Show()
@@ -47,7 +47,7 @@ Partial Public Class MoPul
     ''' <summary>
     ''' These three prepaid categories are fixed here rather than read from the price table.
     ''' </summary>
-    Private Sub btnPulsaData_Click(sender As Object, e As EventArgs)
+    Private Sub btnPulsaData_Click(sender As Object, e As EventArgs) Handles btnPulsaData.Click, btnPrabayar.Click
         cboTypeSource.Clear()
         cboTypeSource.Add("PulsaData", "Pulsa/Data")
         cboTypeSource.Add("PLN", "PLN Prepaid")
@@ -67,7 +67,7 @@ Partial Public Class MoPul
         End With
     End Sub
 
-    Private Sub btnPascaBayar_Click(sender As Object, e As EventArgs)
+    Private Sub btnPascaBayar_Click(sender As Object, e As EventArgs) Handles btnPascaBayar.Click
         cboTypeSource.Clear()
         Dim dt As New DataTable
         DTCreate("SELECT Code,Nama FROM MopulPricelistPostpaid WHERE Type='pascabayar' Order By Nama ASC", dt)
@@ -85,7 +85,7 @@ Partial Public Class MoPul
         End With
     End Sub
 
-    Private Sub btnInternetTV_Click(sender As Object, e As EventArgs)
+    Private Sub btnInternetTV_Click(sender As Object, e As EventArgs) Handles btnInternetTV.Click
         cboTypeSource.Clear()
         Dim dt As New DataTable
         ' Internet and TV products share one list, sorted by name.
@@ -102,7 +102,7 @@ Partial Public Class MoPul
         End With
     End Sub
 
-    Private Sub btnFinance_Click(sender As Object, e As EventArgs)
+    Private Sub btnFinance_Click(sender As Object, e As EventArgs) Handles btnFinance.Click
         cboTypeSource.Clear()
         Dim dt As New DataTable
         DTCreate("SELECT Code,Nama FROM MopulPricelistPostpaid WHERE Type='finance' Order By Nama ASC", dt)
@@ -118,7 +118,7 @@ Partial Public Class MoPul
         End With
     End Sub
 
-    Private Sub btnPDAM_Click(sender As Object, e As EventArgs)
+    Private Sub btnPDAM_Click(sender As Object, e As EventArgs) Handles btnPDAM.Click
         cboTypeSource.Clear()
         Dim dt As New DataTable
         DTCreate("SELECT Code,Nama FROM MopulPricelistPostpaid WHERE Type='pdam' Order By Nama ASC", dt)
@@ -134,7 +134,7 @@ Partial Public Class MoPul
         End With
     End Sub
 
-    Private Sub btnPBB_Click(sender As Object, e As EventArgs)
+    Private Sub btnPBB_Click(sender As Object, e As EventArgs) Handles btnPBB.Click
         cboTypeSource.Clear()
         Dim dt As New DataTable
         DTCreate("SELECT Code,Nama FROM MopulPricelistPostpaid WHERE Type='pbb' Order By Nama ASC", dt)

@@ -522,12 +522,12 @@ Partial Public Class MoPul
         End If
     End Sub
 
-    Private Sub btnNewReff_ID_Postpaid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnNewReff_ID_Postpaid_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNewReff_ID_Postpaid.Click
         Save_Empty_Postpaid()
         GET_Reff_Inquiry()
     End Sub
 
-    Private Sub Mopul_Load()
+    Private Sub Mopul_Load() Handles MyBase.Load
         Me.Cursor = Cursors.Default
         GET_Reff()
         GET_Reff_Inquiry()
@@ -536,8 +536,8 @@ Partial Public Class MoPul
         If My.Settings.PPOB_DevMode = False Then
             username = My.Settings.MoPulUser
             pass = My.Settings.MoPulKey
-            URL = "http://13.251.152.220:8003/v1/legacy/index"
-            URL_Bill = "http://13.251.152.220:8999/api/v1/bill/check"
+            URL = My.Settings.PPOB_URL
+            URL_Bill = My.Settings.PPOB_URL_Bill
         Else
             username = "<MOBILEPULSA_TEST_USERNAME>"
             pass = "<MOBILEPULSA_TEST_KEY>"

@@ -55,6 +55,9 @@ Public Class PB_Nasabah_List
                 PB_Topup.txtNo_Rek.Text = No_Rek
                 PB_Topup.CEK_Rekening()
                 PB_Topup.CEK_Nasabah()
+            Case "From Angsuran"
+                PB_Angsuran.txtNo_Rek.Text = No_Rek
+                PB_Angsuran.CEK_Rekening()
             Case "From Transaksi TB"
                 TB_Transaksi_Penarikan.txtNo_Rek.Text = No_Rek
                 TB_Transaksi_Penarikan.CEK_Rekening()

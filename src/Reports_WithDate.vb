@@ -117,7 +117,7 @@ Partial Public Class Reports_WithDate
         ' dtDari starts on day one of the current month; dtSampai keeps its default, today.
         Bulan = Format(DateTime.Today, "MM")
         Tahun = Format(DateTime.Today, "yyyy")
-        dtDari.Text = " " & Tahun & "-" & Bulan & "-" & "01"
+        dtDari.Value = GetFirstDayOfMonth(Date.Today)
 
         GET_System()
     End Sub

@@ -68,7 +68,7 @@ Namespace Global.System.Data.SqlClient
             Catch ex As Mono.Data.Sqlite.SqliteException
                 Close()
                 If IsNew Then Try : File.Delete(DbFile) : Catch : End Try
-                Throw New SqlException(ex.Message)
+                Throw New SqlException(SqlException.MessageOf(ex))
             End Try
         End Sub
 
@@ -189,7 +189,7 @@ Namespace Global.System.Data.SqlClient
                     Return cmd.ExecuteNonQuery()
                 End Using
             Catch ex As Mono.Data.Sqlite.SqliteException
-                Throw New SqlException(ex.Message)
+                Throw New SqlException(SqlException.MessageOf(ex))
             End Try
         End Function
 
@@ -199,11 +199,11 @@ Namespace Global.System.Data.SqlClient
                 Using cmd As Mono.Data.Sqlite.SqliteCommand = Build()
                     Using r As Mono.Data.Sqlite.SqliteDataReader = cmd.ExecuteReader()
                         If Not r.Read() Then Return Nothing
-                        Return r.GetValue(0)
+                        Return SqlDataReader.SafeValue(r, 0)
                     End Using
                 End Using
             Catch ex As Mono.Data.Sqlite.SqliteException
-                Throw New SqlException(ex.Message)
+                Throw New SqlException(SqlException.MessageOf(ex))
             End Try
         End Function
 
@@ -211,7 +211,7 @@ Namespace Global.System.Data.SqlClient
             Try
                 Return New SqlDataReader(Build(), Connection)
             Catch ex As Mono.Data.Sqlite.SqliteException
-                Throw New SqlException(ex.Message)
+                Throw New SqlException(SqlException.MessageOf(ex))
             End Try
         End Function
 
@@ -247,7 +247,7 @@ Namespace Global.System.Data.SqlClient
             Try
                 Found = Inner.Read()
             Catch ex As Mono.Data.Sqlite.SqliteException
-                Throw New SqlException(ex.Message)
+                Throw New SqlException(SqlException.MessageOf(ex))
             End Try
             If Not Found Then Finish()
             Return Found
@@ -283,7 +283,17 @@ Namespace Global.System.Data.SqlClient
         ''' <summary>The value of a column; DBNull when stored text does not convert to the declared type.</summary>
         Friend Shared Function SafeValue(ByVal r As Mono.Data.Sqlite.SqliteDataReader, ByVal ordinal As Integer) As Object
             Try
-                Return r.GetValue(ordinal)
+                Dim Value As Object = r.GetValue(ordinal)
+                Dim d As Date
+                If TypeOf Value Is String Then
+                    ' A computed column (MAX(Tgl_Trx), a view's COALESCE...) has no declared type: its
+                    ' stored date text comes back as the Date SQL Server would give.
+                    Dim Declared As String = r.GetDataTypeName(ordinal)
+                    If (String.IsNullOrEmpty(Declared) AndAlso IsoText.IsMatch(CStr(Value))) OrElse IsSmallDateTime(r, ordinal) Then
+                        If Date.TryParse(CStr(Value), CultureInfo.InvariantCulture, DateTimeStyles.None, d) Then Return d
+                    End If
+                End If
+                Return Value
             Catch ex As FormatException
                 Return DBNull.Value
             Catch ex As InvalidCastException
@@ -338,7 +348,16 @@ Namespace Global.System.Data.SqlClient
         End Function
 
         Public Overrides Function GetFieldType(ByVal ordinal As Integer) As Type
+            If IsSmallDateTime(Inner, ordinal) Then Return GetType(Date)
             Return Inner.GetFieldType(ordinal)
+        End Function
+
+        Private Shared ReadOnly IsoText As New Text.RegularExpressions.Regex("^\d{4}-\d{2}-\d{2}( \d{2}:\d{2}:\d{2})?$")
+
+        ''' <summary>Mono.Data.Sqlite maps no type to smalldatetime (it reads it as text): the stand-in reads it as a Date.</summary>
+        Friend Shared Function IsSmallDateTime(ByVal r As Mono.Data.Sqlite.SqliteDataReader, ByVal ordinal As Integer) As Boolean
+            Dim Name As String = r.GetDataTypeName(ordinal)
+            Return Name IsNot Nothing AndAlso Name.StartsWith("smalldatetime", StringComparison.OrdinalIgnoreCase)
         End Function
 
         Public Overrides Function GetDataTypeName(ByVal ordinal As Integer) As String
@@ -479,13 +498,14 @@ Namespace Global.System.Data.SqlClient
                                 Row(Columns(i)) = Values(i)
                             Next
                             dataTable.Rows.Add(Row)
+                            Row.AcceptChanges()
                         Next
                         dataTable.EndLoadData()
                         Return Rows.Count
                     End Using
                 End Using
             Catch ex As Mono.Data.Sqlite.SqliteException
-                Throw New SqlException(ex.Message)
+                Throw New SqlException(SqlException.MessageOf(ex))
             End Try
         End Function
 
@@ -505,6 +525,7 @@ Namespace Global.System.Data.SqlClient
                 End If
             Next
             If Found IsNot Nothing Then Return Found
+            If SqlDataReader.IsSmallDateTime(r, i) Then Return GetType(Date)
             Dim Declared As Type = r.GetFieldType(i)
             Return If(Declared Is Nothing, GetType(String), Declared)
         End Function
@@ -516,6 +537,13 @@ Namespace Global.System.Data.SqlClient
         Public Sub New(ByVal message As String)
             MyBase.New(message)
         End Sub
+
+        ''' <summary>SQLite's message without its "SQLite error" first line.</summary>
+        Friend Shared Function MessageOf(ByVal ex As Exception) As String
+            Dim Lines() As String = ex.Message.Split(New Char() {ControlChars.Cr, ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
+            If Lines.Length > 1 AndAlso Lines(0).Trim = "SQLite error" Then Return String.Join(" ", Lines, 1, Lines.Length - 1)
+            Return ex.Message
+        End Function
     End Class
 
 End Namespace

@@ -25,7 +25,7 @@ Namespace Global.System.Data.SqlClient
             "(SELECT m.name AS TABLE_NAME, p.name AS COLUMN_NAME, " &
             "lower(trim(CASE WHEN instr(p.type,'(')>0 THEN substr(p.type,1,instr(p.type,'(')-1) ELSE p.type END)) AS DATA_TYPE, " &
             "p.cid+1 AS ORDINAL_POSITION, CASE WHEN p.""notnull"" THEN 'NO' ELSE 'YES' END AS IS_NULLABLE, p.dflt_value AS COLUMN_DEFAULT " &
-            "FROM sqlite_master m JOIN pragma_table_info(m.name) p WHERE m.type IN ('table','view'))"
+            "FROM sqlite_master m JOIN pragma_table_info(m.name) p WHERE m.type = 'table')"
 
         ''' <summary>The ISO text a date is stored and compared as.</summary>
         Public Function IsoDate(ByVal d As Date) As String
@@ -168,7 +168,7 @@ Namespace Global.System.Data.SqlClient
         End Function
 
         Private Function ColumnExists(ByVal connection As SqlConnection, ByVal table As String, ByVal column As String) As Boolean
-            Return Convert.ToInt64(Scalar(connection, "SELECT COUNT(*) FROM sqlite_master m JOIN pragma_table_info(m.name) p WHERE m.name=@p0 COLLATE NOCASE AND p.name=@p1 COLLATE NOCASE", table, column)) > 0
+            Return Convert.ToInt64(Scalar(connection, "SELECT COUNT(*) FROM pragma_table_info(@p0) WHERE name=@p1 COLLATE NOCASE", table, column)) > 0
         End Function
 
         ''' <summary>Runs part of a command as a command of its own, with the same connection and parameters.</summary>
@@ -270,7 +270,7 @@ Namespace Global.System.Data.SqlClient
                 Dim table As String = Unquote(m.Groups(1).Value)
                 Dim name As String = Unquote(m.Groups(2).Value)
                 If Not TableExists(conn, table) Then Throw New SqlException("Cannot find the object """ & table & """ because it does not exist or you do not have permissions.")
-                Dim hasKey As Boolean = Convert.ToInt64(Scalar(conn, "SELECT COUNT(*) FROM sqlite_master m JOIN pragma_table_info(m.name) p WHERE m.name=@p0 COLLATE NOCASE AND p.pk>0", table)) > 0 OrElse
+                Dim hasKey As Boolean = Convert.ToInt64(Scalar(conn, "SELECT COUNT(*) FROM pragma_table_info(@p0) WHERE pk>0", table)) > 0 OrElse
                     Convert.ToInt64(Scalar(conn, "SELECT COUNT(*) FROM sqlite_master WHERE type='index' AND name=@p0 COLLATE NOCASE", name)) > 0
                 If hasKey Then Throw New SqlException("Table '" & table & "' already has a primary key defined on it." & Environment.NewLine & "Could not create constraint or index. See previous errors.")
                 ' SQLite can't add a key to a table: a unique index of the constraint's name stands for it.
@@ -279,7 +279,7 @@ Namespace Global.System.Data.SqlClient
                     Try
                         c.ExecuteNonQuery()
                     Catch ex As Exception
-                        Throw New SqlException(ex.Message)
+                        Throw New SqlException(SqlException.MessageOf(ex))
                     End Try
                 End Using
                 result = -1

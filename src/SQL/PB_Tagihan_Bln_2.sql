@@ -7,4 +7,5 @@ FROM (SELECT T.No_Rek, C.Nama_Nasabah, T.Pinjaman, T.Bunga, T.Sisa, T.Angsuran_B
              CASE WHEN T.Bulan > 1 THEN ROUND(S.PB_Denda / 100 * (T.Bulan - 1) * (T.Pokok_Angs + T.Bunga_Angs), 0) ELSE 0 END AS Denda,
              T.Bulan, date(T.Realisasi, '+' || (T.Angsuran_Bayar + 1) || ' months') AS Tgl_Angs
       FROM PB_Tagihan_Bln_1 T
-      LEFT JOIN TBLNasabah C ON C.No_ID = T.No_ID, My_Setting S) X
+      LEFT JOIN TBLNasabah C ON C.No_ID = T.No_ID
+      CROSS JOIN My_Setting S) X

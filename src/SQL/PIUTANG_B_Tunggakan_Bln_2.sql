@@ -5,5 +5,6 @@ FROM (SELECT T.No_Rek, C.Nama_Nasabah, T.Jenis, T.Pinjaman, T.Bunga, T.Sisa, T.B
              T.Bulan * T.Bunga_Angs AS Bunga_Rp,
              ROUND(S.PB_Denda / 100 * T.Bulan * (T.Pokok_Angs + T.Bunga_Angs), 0) AS Denda
       FROM PIUTANG_B_Tunggakan_Bln_1 T
-      LEFT JOIN TBLNasabah C ON C.No_ID = T.No_ID, My_Setting S
+      LEFT JOIN TBLNasabah C ON C.No_ID = T.No_ID
+      CROSS JOIN My_Setting S
       WHERE T.Bulan > 0) X

@@ -2,6 +2,7 @@
 -- Run once by the SQL Server stand-in (stubs/SqlClient.vb) on a new SQLite file, as one script.
 -- Declared types give the .NET types: datetime/date -> Date, numeric/decimal/money -> Decimal,
 -- bit -> Boolean, int -> Integer, bigint -> Long, float -> Double, nvarchar -> String, image -> Byte().
+-- smalldatetime is read as a Date by the stand-in; only RAT.Tanggal has it (Report_Accounting tests DATA_TYPE='smalldatetime').
 -- Dates are stored as ISO text: 'yyyy-MM-dd' for a date at midnight, 'yyyy-MM-dd HH:mm:ss' otherwise
 -- (the stand-in converts Date values and date text to this form, so stored and compared values agree).
 -- Column order is physical order: positional INSERTs and GetValue(n) reads rely on it.
@@ -31,8 +32,9 @@ CREATE TABLE TBS_BungaBertingkat (Jenis nvarchar(50) NOT NULL, Saldo_Min numeric
 CREATE TABLE TBS_Kolektor (ID_Kolektor nvarchar(50) NOT NULL PRIMARY KEY, Nama nvarchar(100), Alamat nvarchar(255));
 CREATE TABLE TBS_Jaminan (No_Rek_Tab nvarchar(255), No_Rek_Kredit nvarchar(50), Saldo_Kredit numeric(18,2));
 CREATE TABLE TBS_Max_Temp (No_Rek nvarchar(255), Nama nvarchar(100), Saldo numeric(18,2), Last_Trx datetime, Aktif bit);
--- Made again at run time by SELECT * INTO from the view TBS_Nasabah_Q; here so the upgrade finds it.
-CREATE TABLE TBS_Nasabah_Q_T (No_Rek nvarchar(255), Adm bit NOT NULL DEFAULT(1));
+-- Snapshot of the view TBS_Nasabah_Q (same columns), made again at run time by SELECT * INTO; here
+-- so the upgrade and the views that read it find it before the first interest run.
+CREATE TABLE TBS_Nasabah_Q_T (No_Rek nvarchar(255), No_ID nvarchar(12), Nama_Nasabah nvarchar(100), Alamat nvarchar(255), Telephone nvarchar(50), Jenis nvarchar(50), Suku_Bunga numeric(18,2), Saldo numeric(18,2), Aktif bit, Kolektor nvarchar(50), Pengendapan numeric(18,0), Saldo_Min_Bunga numeric(18,2), Pajak_Bunga numeric(18,2), Potongan_Bulanan numeric(18,2), Adm bit NOT NULL DEFAULT(1), Jurnal_ID nvarchar(50), TelegramID nvarchar(50));
 
 -- ===== Time deposits (TBJ) =====
 CREATE TABLE TBJ_Nasabah (No_Rek nvarchar(255) NOT NULL PRIMARY KEY, No_ID nvarchar(12), Suku_Bunga numeric(18,2), Pajak_Bunga numeric(18,2), Tgl_Simpan datetime, JW int, Simpanan numeric(18,2), Jurnal_ID nvarchar(50), TBS_Rek nvarchar(255), Data_Lama bit, Auto_Perpanjang int, Kas_ID nvarchar(50) NULL, Tahunan int NOT NULL DEFAULT(0));
@@ -116,7 +118,7 @@ CREATE TABLE R_AKB2 (KodeAkun nvarchar(10), Saldo numeric(18,2), A_Kas int, Bula
 CREATE TABLE R_AKT (KodeAkun nvarchar(10), Saldo numeric(18,2), A_Kas int, Tahun nvarchar(4), Naik numeric(18,0));
 CREATE TABLE R_AKT1 (KodeAkun nvarchar(10), Saldo numeric(18,2), A_Kas int, Tahun nvarchar(4), Naik numeric(18,0));
 CREATE TABLE R_AKT2 (KodeAkun nvarchar(10), Saldo numeric(18,2), A_Kas int, Tahun nvarchar(4), Naik numeric(18,0));
-CREATE TABLE RAT (TahunBuku nvarchar(4) NOT NULL PRIMARY KEY, Tanggal datetime, Jam nvarchar(20), Tempat nvarchar(255), Pimpinan_Rapat nvarchar(100), Jumlah_Anggota int, Anggota_Hadir int, SHU decimal(18,2));
+CREATE TABLE RAT (TahunBuku nvarchar(4) NOT NULL PRIMARY KEY, Tanggal smalldatetime, Jam nvarchar(20), Tempat nvarchar(255), Pimpinan_Rapat nvarchar(100), Jumlah_Anggota int, Anggota_Hadir int, SHU decimal(18,2));
 CREATE TABLE PE (Tahun int NOT NULL, Uraian nvarchar(255), Nominal decimal(18,2));
 
 -- ===== Fixed assets =====
@@ -209,7 +211,7 @@ CREATE VIEW rpt_Neraca_LR AS SELECT 1 AS Versi_1_0;
 CREATE VIEW rpt_LR_Sandi AS SELECT 1 AS Versi_1_0;
 
 -- ===================== Seed rows =====================
-INSERT INTO Ver VALUES('1.0');
+INSERT INTO Ver VALUES('1');
 INSERT INTO System (NamaPerusahaan, Unit, Deskripsi, Alamat, Tlp, Promo, Port_SMS, Web_ID, WA) VALUES('KSP Contoh', 'Kantor Pusat', 'Koperasi Simpan Pinjam', 'Jl. Contoh No. 1', '0361-000000', 'Ayo menabung', 'COM1', '', 0);
 INSERT INTO TBL_Pengurus VALUES('Denpasar', 'Ketua Contoh', 'Sekretaris Contoh', 'Bendahara Contoh', 'Kabag Kredit Contoh', 'Kabag Simpanan Contoh');
 INSERT INTO My_Setting (PB_Denda, TBS_Saldo_Minimum, PB_Perhitungan_Denda, Toleransi, TBS_Saldo_Minimum_Bunga, TBJ_Pajak_Min, TBS_SMS_Min) VALUES(0, 10000, 'Angsuran', 0, 0, 0, 0);

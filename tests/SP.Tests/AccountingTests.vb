@@ -112,9 +112,10 @@ Public Class AccountingTests
         Exec("INSERT INTO Jurnal_Detail VALUES(1," & Tgl & ",2,'4111011003','Pendapatan Administrasi',0,100000,'Setoran',0)")
     End Sub
 
-    ''' <summary>Runs Tutup_Buku or Tutup_Buku_Batal over last month with its Proses button.</summary>
-    Private Sub Proses(ByVal Form As Form)
+    ''' <summary>Runs Tutup_Buku, or Tutup_Buku_Batal, over last month with its Proses button.</summary>
+    Private Sub Proses(ByVal Batal As Boolean)
         UI(Sub()
+               Dim Form As Form = If(Batal, CType(Forms.Tutup_Buku_Batal, Form), Forms.Tutup_Buku)
                Form.Show()
                CType(Form.Controls("dtDari"), DateTimePicker).Value = Bulan_Lalu
                CType(Form.Controls("dtSampai"), DateTimePicker).Value = GetLastDayOfMonth(Bulan_Lalu)
@@ -125,7 +126,7 @@ Public Class AccountingTests
     <Fact>
     Public Sub Closing_A_Month_Marks_Its_Journals_And_Batal_Undoes_It()
         Jurnal_Bulan_Lalu()
-        Proses(Forms.Tutup_Buku)
+        Proses(False)
         Assert.Equal(True, Table("SELECT Posted FROM Jurnal_Head WHERE No_Trx=1").Rows(0)(0))
         Assert.Equal(2, Table("SELECT * FROM Jurnal_Detail WHERE Posted=1").Rows.Count)
         Assert.Equal(2, Table("SELECT * FROM Jurnal_Closed").Rows.Count)
@@ -133,7 +134,7 @@ Public Class AccountingTests
         ' The month's income is carried into retained earnings; the income account starts at zero.
         Assert.Equal(100000D, Table("SELECT Saldo_Awal FROM Akun_Awal_Closed WHERE KodeAkun='2231014000'").Rows(0)(0))
         Assert.Equal(0D, Table("SELECT Saldo_Awal FROM Akun_Awal_Closed WHERE KodeAkun='4111011003'").Rows(0)(0))
-        Proses(Forms.Tutup_Buku_Batal)
+        Proses(True)
         Assert.Equal(False, Table("SELECT Posted FROM Jurnal_Head WHERE No_Trx=1").Rows(0)(0))
         Assert.Equal(0, Table("SELECT * FROM Jurnal_Detail WHERE Posted=1").Rows.Count)
         Assert.Equal(0, Table("SELECT * FROM Jurnal_Closed").Rows.Count)
@@ -143,8 +144,8 @@ Public Class AccountingTests
     <Fact>
     Public Sub Closing_Twice_Copies_The_Lines_Once()
         Jurnal_Bulan_Lalu()
-        Proses(Forms.Tutup_Buku)
-        Proses(Forms.Tutup_Buku)
+        Proses(False)
+        Proses(False)
         Assert.Equal(2, Table("SELECT * FROM Jurnal_Closed").Rows.Count)
         Assert.Equal(100000D, Table("SELECT Saldo_Awal FROM Akun_Awal_Closed WHERE KodeAkun='1101'").Rows(0)(0))
     End Sub

@@ -65,6 +65,7 @@ Public Class FormsTests
     <Fact>
     Public Sub Settings_Saves_And_Reloads_Values()
         Dim Kota As String = Settings.Kota
+        Settings.Layout = "Center"
         UI(Sub()
                With Forms.Settings
                    .Show()
@@ -83,7 +84,7 @@ Public Class FormsTests
                Layout = Forms.Settings.cboLayout.Text
            End Sub)
         Assert.Equal("Tabanan", Kota2)
-        Assert.Equal(Settings.Layout, Layout)
+        Assert.Equal("Center", Layout)
         Settings.Kota = Kota
         Settings.Save()
     End Sub
@@ -96,6 +97,7 @@ Public Class FormsTests
                f.Status = "New"
                f.Show()
                Enter(f, "txtNo_Rek")
+               f.Chk_Lama.Checked = False
                f.txtNo_ID.Text = "N002"
                Enter(f, "txtNo_ID")
                f.cboJenis.SelectedValue = "1"

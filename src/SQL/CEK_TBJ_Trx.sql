@@ -1,0 +1,4 @@
+CREATE VIEW CEK_TBJ_Trx AS
+SELECT T.No_Trx, T.No_Rek, T.Tgl_Trx, T.Jumlah
+FROM TBJ_Transaksi T
+WHERE NOT EXISTS (SELECT * FROM TBJ_Nasabah N WHERE N.No_Rek = T.No_Rek)

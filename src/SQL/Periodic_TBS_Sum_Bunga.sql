@@ -1,0 +1,5 @@
+CREATE VIEW Periodic_TBS_Sum_Bunga AS
+SELECT No_Rek, SUM(Debet) AS Debet, SUM(Kredit) AS Kredit
+FROM TBS_Transaksi_Periodic2
+WHERE Kode_Trx = '4001'
+GROUP BY No_Rek
