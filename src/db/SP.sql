@@ -120,6 +120,7 @@ CREATE TABLE R_AKT1 (KodeAkun nvarchar(10), Saldo numeric(18,2), A_Kas int, Tahu
 CREATE TABLE R_AKT2 (KodeAkun nvarchar(10), Saldo numeric(18,2), A_Kas int, Tahun nvarchar(4), Naik numeric(18,0));
 CREATE TABLE RAT (TahunBuku nvarchar(4) NOT NULL PRIMARY KEY, Tanggal smalldatetime, Jam nvarchar(20), Tempat nvarchar(255), Pimpinan_Rapat nvarchar(100), Jumlah_Anggota int, Anggota_Hadir int, SHU decimal(18,2));
 CREATE TABLE PE (Tahun int NOT NULL, Uraian nvarchar(255), Nominal decimal(18,2));
+CREATE TABLE Kesehatan (Tahun int NOT NULL, Uraian nvarchar(255), Nominal decimal(18,2));
 
 -- ===== Fixed assets =====
 CREATE TABLE Aktiva_Jenis (Jenis nvarchar(50) NOT NULL PRIMARY KEY, Umur int, AkunHargaPerolehan nvarchar(10), AkunPenyusutan nvarchar(10), AkunBiaya nvarchar(10));
@@ -245,8 +246,8 @@ INSERT INTO Akun_Header VALUES('441102', '44', 'PENDAPATAN LAIN-LAIN');
 INSERT INTO Akun_Header VALUES('511101', '51', 'BIAYA OPERASIONAL');
 INSERT INTO Akun_Header VALUES('551101', '55', 'BIAYA BUNGA');
 -- CID, GID, HID, KodeAkun, NamaAkun, Normal_Post, Saldo_Awal, CF, MT, NR, LR, PM, A_Kas, Sandi
-INSERT INTO Akun_Daftar VALUES(1, '11', '111101', '1101', 'Kas', 'Debet', 0, 1, 0, 1, 0, 0, NULL, NULL);
-INSERT INTO Akun_Daftar VALUES(1, '11', '111101', '1111011001', 'Bank BPD', 'Debet', 0, 1, 0, 1, 0, 0, NULL, NULL);
+INSERT INTO Akun_Daftar VALUES(1, '11', '111101', '1101', 'Kas', 'Debet', 0, 1, 1, 1, 0, 0, NULL, NULL);
+INSERT INTO Akun_Daftar VALUES(1, '11', '111101', '1111011001', 'Bank BPD', 'Debet', 0, 1, 1, 1, 0, 0, NULL, NULL);
 INSERT INTO Akun_Daftar VALUES(1, '11', '111103', '1111031001', 'Piutang Rekening Koran', 'Debet', 0, 0, 0, 1, 0, 0, NULL, NULL);
 INSERT INTO Akun_Daftar VALUES(1, '11', '112101', '1121011001', 'Piutang Bulanan', 'Debet', 0, 0, 0, 1, 0, 0, NULL, NULL);
 INSERT INTO Akun_Daftar VALUES(1, '11', '112101', '1121011002', 'Piutang Musiman', 'Debet', 0, 0, 0, 1, 0, 0, NULL, NULL);

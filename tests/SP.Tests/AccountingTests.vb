@@ -40,7 +40,7 @@ Public Class AccountingTests
         Dim Head As DataRow = Table("SELECT * FROM Jurnal_Head WHERE No_Trx=" & No_Trx).Rows(0)
         Assert.Equal("BKM", Head("Jenis_Trx"))
         Assert.Equal(150000D, Head("Nominal"))
-        Dim Lines As DataTable = Table("SELECT KodeAkun,Debet,Kredit,Posted FROM Jurnal_Detail WHERE No_Trx=" & No_Trx & " ORDER BY Idx")
+        Dim Lines As DataTable = Table("SELECT KodeAkun,Debet,Kredit FROM Jurnal_Detail WHERE No_Trx=" & No_Trx & " ORDER BY Idx")
         Assert.Equal(2, Lines.Rows.Count)
         Assert.Equal(150000D, Lines.Rows(0)("Debet"))
         Assert.Equal("4111011003", Lines.Rows(1)("KodeAkun"))

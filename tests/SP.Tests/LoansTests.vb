@@ -14,7 +14,7 @@ Public Class LoansTests
     Private Sub Rekening(ByVal No_Rek As String, ByVal Saldo As Decimal)
         Dim Tgl As String = Akhir.ToString("yyyy-MM-dd")
         Exec("INSERT INTO KRK_Nasabah (No_Rek,No_ID,Nama,Suku_Bunga,Bunga_Giro,Tgl_Buka,JW,JT,[Limit],Adm,Materai,Saldo_Awal,Jaminan,No_PK,Data_Lama,Aktif,Jurnal_ID,Kas_ID,Sektor) " &
-             "VALUES('" & No_Rek & "','1','Budi',1.5,0.5,'" & Tgl & "',12,'2099-01-01',20000000,0,0,0,'-','-',0,1,'00','1101','JASA')")
+             "VALUES('" & No_Rek & "','1','Budi',1.5,0.5,'" & Tgl & "',12,'2099-01-01',20000000,0,0," & Saldo & ",'-','-',0,1,'00','1101','JASA')")
         Exec("INSERT INTO KRK_Transaksi (No_Trx,No_Rek,Tgl_Trx,Kode_Trx,Debet,Kredit,Saldo,Keterangan,Jurnal_ID,User_ID,Jam) " &
              "VALUES('" & No_Rek & "','" & No_Rek & "','" & Tgl & "','1000',0,0," & Saldo & ",'Pembukaan Rekening','00','admin','000000000')")
     End Sub
