@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 ''' <summary>
 ''' The access rights of each user level: one row of Hak_Akses per Level, one tick per right that
 ''' MDI_Parent.Hak_Akses applies to the menus at login. Rows are edited, added or deleted in the

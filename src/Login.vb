@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 ''' <summary>
 ''' The main form of the application. A user whose User ID and password match a row of Users is
 ''' taken to MDI_Parent (to Menu_Utama in "Basic" mode). Login then only hides, because the program

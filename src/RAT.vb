@@ -1,76 +1,14 @@
 ''' <summary>
-''' Data of the annual members' meeting for one book year (table RAT by TahunBuku), edited in the
-''' grid; every column fills the #Column# placeholder of the same name in Report_Accounting's RAT
-''' document. Simpan replaces the year's rows with the rows of the grid.
+''' Data of the annual members' meeting for one book year (table RAT by TahunBuku), edited on
+''' Data_Tahunan; every column fills the #Column# placeholder of the same name in
+''' Report_Accounting's RAT document.
 ''' </summary>
 Public Class RAT
-    Const Tabel As String = "RAT"
-    Const Kolom_Tahun As String = "TahunBuku"
-    Dim DT As New DataTable
+    Inherits Data_Tahunan
 
-    Sub SELECT_Data()
-        Dim cmd As New SqlCommand("SELECT * FROM " & Tabel & " WHERE " & Kolom_Tahun & "=@Tahun", CONN.Open)
-        cmd.Parameters.AddWithValue("@Tahun", cboTahun.Text)
-        DT = New DataTable
-        Try
-            Dim da As New SqlDataAdapter(cmd)
-            da.Fill(DT)
-            DG.DataSource = DT
-            DG.Columns(Kolom_Tahun).Visible = False
-        Catch ex As Exception
-            MsgBox(System.Reflection.MethodBase.GetCurrentMethod().Name & " " & ex.Message, MsgBoxStyle.Critical)
-        End Try
-        CONN.Close()
-    End Sub
-
-    Sub Simpan()
-        DG.EndEdit()
-        Me.BindingContext(DT).EndCurrentEdit()
-        Dim Cols As New List(Of String)
-        Dim Pars As New List(Of String)
-        For Each C As DataColumn In DT.Columns
-            Cols.Add("[" & C.ColumnName & "]")
-            Pars.Add("@P" & C.Ordinal)
-        Next
-        Dim cmd As New SqlCommand("DELETE FROM " & Tabel & " WHERE " & Kolom_Tahun & "=@Tahun", CONN.Open)
-        cmd.Parameters.AddWithValue("@Tahun", cboTahun.Text)
-        Try
-            cmd.ExecuteNonQuery()
-            cmd.CommandText = "INSERT INTO " & Tabel & " (" & String.Join(",", Cols) & ") VALUES(" & String.Join(",", Pars) & ")"
-            For Each R As DataRow In DT.Rows
-                If R.RowState = DataRowState.Deleted Then Continue For
-                cmd.Parameters.Clear()
-                For Each C As DataColumn In DT.Columns
-                    cmd.Parameters.AddWithValue("@P" & C.Ordinal, IIf(C.ColumnName = Kolom_Tahun, cboTahun.Text, R(C)))
-                Next
-                cmd.ExecuteNonQuery()
-            Next
-            LOG("Edit", Tabel, cboTahun.Text, 0, "")
-            MsgBox("Data Tersimpan.", MsgBoxStyle.Information)
-        Catch ex As Exception
-            MsgBox(System.Reflection.MethodBase.GetCurrentMethod().Name & " " & ex.Message, MsgBoxStyle.Critical)
-        End Try
-        CONN.Close()
-        SELECT_Data()
-    End Sub
-
-    Private Sub Form_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.BackColor = My.Settings.FormColour
-        For I = Date.Today.Year - 10 To Date.Today.Year + 1
-            cboTahun.Items.Add(I.ToString)
-        Next
-        cboTahun.Text = Date.Today.Year.ToString
-    End Sub
-
-    Private Sub cboTahun_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboTahun.SelectedIndexChanged
-        SELECT_Data()
-    End Sub
-
-    Private Sub btnSimpan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSimpan.Click
-        Simpan()
-    End Sub
-
-    Private Sub btnTutup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTutup.Click
-        Me.Close()
+    Public Sub New()
+        MyBase.New("RAT", "TahunBuku")
+        Me.Name = "RAT"
+        Me.Text = "Data Rapat Anggota Tahunan"
     End Sub
 End Class

@@ -1,44 +1,13 @@
 ''' <summary>
-''' Soundness-assessment code of each account (Akun_Daftar.Sandi), which the Sandi views group
-''' by. Only the Sandi column can be edited; Simpan writes the changed rows.
+''' Soundness-assessment code of each account (Akun_Daftar.Sandi), which the Sandi views group by,
+''' edited on Akun_Kolom.
 ''' </summary>
 Public Class Sandi_Kesehatan
-    Dim DT As New DataTable
+    Inherits Akun_Kolom
 
-    Sub SELECT_Akun()
-        DT = New DataTable
-        DTCreate("SELECT KodeAkun,NamaAkun,Sandi FROM Akun_Daftar ORDER BY KodeAkun", DT)
-        DG.DataSource = DT
-        DG.Columns(0).ReadOnly = True
-        DG.Columns(1).ReadOnly = True
-        DG.Columns(1).Width = 300
-    End Sub
-
-    Private Sub btnSimpan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSimpan.Click
-        ' The row being edited in the grid is committed to the table first.
-        DG.EndEdit()
-        Me.BindingContext(DT).EndCurrentEdit()
-        Dim cmd As New SqlCommand("UPDATE Akun_Daftar SET Sandi=@Sandi WHERE KodeAkun=@KodeAkun", CONN.Open)
-        For Each R As DataRow In DT.Rows
-            If R.RowState = DataRowState.Modified Then
-                cmd.Parameters.Clear()
-                cmd.Parameters.AddWithValue("@Sandi", R("Sandi"))
-                cmd.Parameters.AddWithValue("@KodeAkun", R("KodeAkun"))
-                cmd.ExecuteNonQuery()
-            End If
-        Next
-        CONN.Close()
-        LOG("Edit", "Sandi Kesehatan", "", 0, "")
-        MsgBox("Data Tersimpan.", MsgBoxStyle.Information)
-        SELECT_Akun()
-    End Sub
-
-    Private Sub Sandi_Kesehatan_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.BackColor = My.Settings.FormColour
-        SELECT_Akun()
-    End Sub
-
-    Private Sub btnTutup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTutup.Click
-        Me.Close()
+    Public Sub New()
+        MyBase.New("Sandi", "Sandi Kesehatan")
+        Me.Name = "Sandi_Kesehatan"
+        Me.Text = "Setup Sandi Kesehatan"
     End Sub
 End Class

@@ -1,69 +1,13 @@
 ''' <summary>
 ''' Savings products (TBS_Jenis): rate, minimum balance, minimum balance for interest and monthly
-''' fee per product, edited in the grid and written by Simpan. TBS_Nasabah offers these products.
+''' fee per product, edited on Jenis_Produk. TBS_Nasabah offers these products.
 ''' </summary>
 Public Class TBS_Jenis
-    Private dtProduk As DataTable
+    Inherits Jenis_Produk
 
-    Private Sub SELECT_Produk()
-        dtProduk = New DataTable
-        Try
-            DTCreate("SELECT * FROM TBS_Jenis ORDER BY Jenis", dtProduk)
-            dtProduk.AcceptChanges()
-        Catch ex As Exception
-            MsgBox("Error Getting TBS_Jenis " & ex.Message, MsgBoxStyle.Critical)
-            CONN.Close()
-        End Try
-        DG.DataSource = dtProduk
-    End Sub
-
-    ''' <summary>
-    ''' Writes the grid's changes: a removed row is deleted, a changed row is deleted by its old
-    ''' name and inserted again, a new row is inserted.
-    ''' </summary>
-    Private Sub SIMPAN()
-        DG.EndEdit()
-        Me.BindingContext(dtProduk).EndCurrentEdit()
-        For Each Row As DataRow In dtProduk.Rows
-            If Row.RowState = DataRowState.Deleted Or Row.RowState = DataRowState.Modified Then
-                Dim cmdDelete As New SqlCommand("DELETE FROM TBS_Jenis WHERE Jenis=@Jenis", CONN.Open)
-                cmdDelete.Parameters.AddWithValue("@Jenis", Row("Jenis", DataRowVersion.Original))
-                cmdDelete.ExecuteNonQuery()
-            End If
-            If Row.RowState = DataRowState.Added Or Row.RowState = DataRowState.Modified Then
-                Dim Kolom As New List(Of String)
-                Dim cmdInsert As New SqlCommand
-                cmdInsert.Connection = CONN.Open
-                For Each c As DataColumn In dtProduk.Columns
-                    Kolom.Add(c.ColumnName)
-                    cmdInsert.Parameters.AddWithValue("@" & c.ColumnName, Row(c))
-                Next
-                cmdInsert.CommandText = "INSERT INTO TBS_Jenis (" & String.Join(",", Kolom) & ") VALUES(@" & String.Join(",@", Kolom) & ")"
-                cmdInsert.ExecuteNonQuery()
-            End If
-        Next
-        CONN.Close()
-    End Sub
-
-    Private Sub TBS_Jenis_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.SetStyle(ControlStyles.SupportsTransparentBackColor, True)
-        Me.BackColor = My.Settings.FormColour
-        SELECT_Produk()
-    End Sub
-
-    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
-        Try
-            SIMPAN()
-            LOG("Edit", "Jenis Tabungan", "", 0, "")
-            MsgBox("Jenis Tabungan Tersimpan.", MsgBoxStyle.Information)
-        Catch ex As Exception
-            MsgBox(System.Reflection.MethodBase.GetCurrentMethod().Name & " " & ex.Message, MsgBoxStyle.Critical)
-            CONN.Close()
-        End Try
-        SELECT_Produk()
-    End Sub
-
-    Private Sub btnTutup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTutup.Click
-        Me.Close()
+    Public Sub New()
+        MyBase.New("TBS_Jenis", "Jenis Tabungan")
+        Me.Name = "TBS_Jenis"
+        Me.Text = "Jenis Tabungan"
     End Sub
 End Class

@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 ''' <summary>Changes the password of the user who is logged in (User_ID).</summary>
 Public Class UbahPassword
 

@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 ''' <summary>
 ''' The users who may log in, edited in the grid: add, change or delete rows, then Save. The
 ''' Password column starts empty; a password typed there is stored as its MD5 hash, and an empty

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class Transaksi_Kas_Masuk
+Partial Class Jurnal_Entry
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -230,7 +230,7 @@ Partial Class Transaksi_Kas_Masuk
         Me.btnTutup.Text = "T&utup"
         Me.btnTutup.UseVisualStyleBackColor = True
         '
-        'Transaksi_Kas_Masuk
+        'Jurnal_Entry
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -256,8 +256,8 @@ Partial Class Transaksi_Kas_Masuk
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.txtNo)
         Me.Controls.Add(Me.Label1)
-        Me.Name = "Transaksi_Kas_Masuk"
-        Me.Text = "Kas/Bank Masuk (BKM)"
+        Me.Name = "Jurnal_Entry"
+        Me.Text = "Jurnal"
         CType(Me.DG, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class TBS_Jenis
+Partial Class Jenis_Produk
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -65,7 +65,7 @@ Partial Class TBS_Jenis
         Me.btnTutup.Text = "Tutup"
         Me.btnTutup.UseVisualStyleBackColor = True
         '
-        'TBS_Jenis
+        'Jenis_Produk
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -73,8 +73,8 @@ Partial Class TBS_Jenis
         Me.Controls.Add(Me.DG)
         Me.Controls.Add(Me.btnSave)
         Me.Controls.Add(Me.btnTutup)
-        Me.Name = "TBS_Jenis"
-        Me.Text = "Jenis Tabungan"
+        Me.Name = "Jenis_Produk"
+        Me.Text = "Jenis Produk"
         CType(Me.DG, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class Arus_Kas
+Partial Class PB_Daftar
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -30,51 +30,51 @@ Partial Class Arus_Kas
         '
         'DG
         '
-        Me.DG.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
-                    Or System.Windows.Forms.AnchorStyles.Left) _
-                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.DG.AllowUserToAddRows = False
-        Me.DG.AllowUserToDeleteRows = False
+        Me.DG.AllowUserToAddRows = True
+        Me.DG.AllowUserToDeleteRows = True
+        Me.DG.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.DG.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.DG.Location = New System.Drawing.Point(12, 12)
         Me.DG.Name = "DG"
-        Me.DG.Size = New System.Drawing.Size(560, 400)
+        Me.DG.Size = New System.Drawing.Size(336, 300)
         Me.DG.TabIndex = 0
         '
         'btnSimpan
         '
-        Me.btnSimpan.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnSimpan.Location = New System.Drawing.Point(416, 420)
+        Me.btnSimpan.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.btnSimpan.Location = New System.Drawing.Point(12, 322)
         Me.btnSimpan.Name = "btnSimpan"
-        Me.btnSimpan.Size = New System.Drawing.Size(75, 23)
+        Me.btnSimpan.Size = New System.Drawing.Size(85, 28)
         Me.btnSimpan.TabIndex = 1
-        Me.btnSimpan.Text = "&Simpan"
+        Me.btnSimpan.Text = "Simpan"
         Me.btnSimpan.UseVisualStyleBackColor = True
         '
         'btnTutup
         '
         Me.btnTutup.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnTutup.Location = New System.Drawing.Point(497, 420)
+        Me.btnTutup.Location = New System.Drawing.Point(263, 322)
         Me.btnTutup.Name = "btnTutup"
-        Me.btnTutup.Size = New System.Drawing.Size(75, 23)
+        Me.btnTutup.Size = New System.Drawing.Size(85, 28)
         Me.btnTutup.TabIndex = 2
-        Me.btnTutup.Text = "T&utup"
+        Me.btnTutup.Text = "Tutup"
         Me.btnTutup.UseVisualStyleBackColor = True
         '
-        'Arus_Kas
+        'PB_Daftar
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(584, 455)
+        Me.ClientSize = New System.Drawing.Size(360, 362)
         Me.Controls.Add(Me.btnTutup)
         Me.Controls.Add(Me.btnSimpan)
         Me.Controls.Add(Me.DG)
-        Me.Name = "Arus_Kas"
-        Me.Text = "Setup Arus Kas"
+        Me.Name = "PB_Daftar"
+        Me.Text = "Daftar Kredit"
         CType(Me.DG, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
     End Sub
+
     Friend WithEvents DG As System.Windows.Forms.DataGridView
     Friend WithEvents btnSimpan As System.Windows.Forms.Button
     Friend WithEvents btnTutup As System.Windows.Forms.Button
