@@ -180,8 +180,9 @@ Public Module Fungsi
     Public JID_Password As String = My.Settings.JID_Password
     Public _Wait As Integer
 
-    ''' <summary>Puts a message for a customer into the SMS outbox.</summary>
+    ''' <summary>Puts a message for a customer into the SMS outbox while sending SMS is on.</summary>
     Public Sub SMS(ByVal Nomor As String, ByVal Pesan As String, ByVal TelegramID As String)
+        If Not My.Settings.Send_SMS Then Exit Sub
         Dim cmd As New SqlCommand("INSERT INTO SMS (Tanggal,Nomor,Content,TelegramID,Status) VALUES(@Tanggal,@Nomor,@Content,@TelegramID,0)", CONN.Open)
         cmd.Parameters.AddWithValue("@Tanggal", Now)
         cmd.Parameters.AddWithValue("@Nomor", Nomor & "")

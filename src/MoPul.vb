@@ -321,6 +321,7 @@ Partial Public Class MoPul
                 reader = New XmlTextReader(response.GetResponseStream())
                 reader.XmlResolver = Nothing
                 doc.Load(reader)
+                response.Close()
 
                 GET_Inquiry_Result(CODE)
 
@@ -417,6 +418,7 @@ Partial Public Class MoPul
         reader = New XmlTextReader(response.GetResponseStream())
         reader.XmlResolver = Nothing
         doc.Load(reader)
+        response.Close()
 
         GET_Payment_Result(ref_id_pending)
 
@@ -487,6 +489,7 @@ Partial Public Class MoPul
             reader = New XmlTextReader(response.GetResponseStream())
             reader.XmlResolver = Nothing
             doc.Load(reader)
+            response.Close()
 
             GET_Status_Result(ref_id)
         Catch ex As Exception

@@ -1,5 +1,6 @@
-' Stand-in for agsXMPP (a chat server can't be had here): the members SP calls. The connection
-' never authenticates, so the program shows its real "not connected" status.
+' Stand-in for agsXMPP (a chat server can't be had here): the members SP calls. Open fails with a
+' message naming the server and the connection never authenticates, so the status line shows
+' that message and the program's real "not connected" state.
 Namespace Global.agsXMPP
     Public Enum XmppConnectionState
         Disconnected
@@ -36,6 +37,7 @@ Namespace Global.agsXMPP
         End Sub
 
         Public Sub Open(ByVal username As String, ByVal password As String)
+            Throw New InvalidOperationException("No chat server here (stand-in): cannot connect to '" & Server & "'")
         End Sub
 
         Public Sub Send(ByVal presence As protocol.client.Presence)

@@ -336,3 +336,14 @@ INSERT INTO SMS_Format VALUES('KRK_Trx', '(Now)#Rek Koran (NoRek) a.n (Nama)#(Je
 INSERT INTO SMS_Format VALUES('TBS_Blast', 'Yth (Nama), saldo tabungan (NoRek) Rp (Saldo)');
 INSERT INTO SMS_Format VALUES('PB_Blast', 'Yth (Nama), angsuran pinjaman (NoRek) jatuh tempo, mohon segera dibayar');
 INSERT INTO MoPulPostpaidResponse VALUES('00', 'Sukses', 'Sukses');
+INSERT INTO MoPulPostpaidResponse VALUES('05', 'Transaksi Pending', 'Pending');
+INSERT INTO MoPulPostpaidResponse VALUES('06', 'Transaksi Gagal', 'Gagal');
+INSERT INTO MoPulPostpaidResponse VALUES('11', 'Ref ID Sudah Dipakai', 'Gagal');
+INSERT INTO MopulPricelistPostpaid VALUES('PLNPOSTPAID', 'PLN Pascabayar', 'pascabayar');
+INSERT INTO MopulPricelistPostpaid VALUES('TELEPON', 'Telepon Rumah', 'internet');
+INSERT INTO MopulPricelistPostpaid VALUES('TVKABEL', 'TV Kabel', 'tv');
+INSERT INTO MopulPricelistPostpaid VALUES('ANGSURAN', 'Angsuran Pembiayaan', 'finance');
+INSERT INTO MopulPricelistPostpaid VALUES('PDAM', 'PDAM', 'pdam');
+INSERT INTO MopulPricelistPostpaid VALUES('PBB', 'PBB', 'pbb');
+INSERT INTO MoPulPriceList VALUES('htelkomsel10000', 'Pulsa 10.000', 10500, 10500, 'pulsa');
+INSERT INTO MoPulPriceList VALUES('hpln20000', 'Token Listrik 20.000', 20300, 20300, 'pln');

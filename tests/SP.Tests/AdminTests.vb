@@ -4,6 +4,7 @@ Public Class AdminTests
 
     Public Sub New()
         Mode = "Basic"
+        Settings.Send_SMS = True
         Exec("INSERT INTO TBLNasabah VALUES('N1',0,'-','Budi Santoso','Jl. Mawar','Denpasar','Bali','Petani','0812','Denpasar','1990-01-01','Hindu','Pria','01','tg1',NULL,NULL,0,0)")
         Exec("INSERT INTO TBLNasabah VALUES('N2',0,'-','Made Sari','Jl. Melati','Denpasar','Bali','Guru','0813','Denpasar','1990-01-01','Hindu','Wanita','01',NULL,'x',NULL,0,0)")
         Exec("INSERT INTO TBLNasabah VALUES('N3',0,'-','Tanpa Telepon','Jl. Kenanga','Denpasar','Bali','Guru','','Denpasar','1990-01-01','Hindu','Pria','01',NULL,NULL,NULL,0,0)")

@@ -10,6 +10,7 @@ Public Class PpobStandIn
             Exe = Path.Combine(Folder, "stubs", "PPOB", "bin", "Release", "net48", "PPOB.exe")
             Folder = Path.GetDirectoryName(Folder.TrimEnd(Path.DirectorySeparatorChar))
         Loop
+        If Not File.Exists(Exe) Then Throw New FileNotFoundException("Build stubs/PPOB/PPOB.vbproj first.", "PPOB.exe")
         Provider = Process.Start(New ProcessStartInfo("mono", """" & Exe & """ lattest=99 link=http://127.0.0.1:8999/download/SP.zip note=Perbaikan") With {
                                  .UseShellExecute = False, .RedirectStandardOutput = True})
         Provider.StandardOutput.ReadLine()
@@ -26,9 +27,15 @@ Public Class PpobTests
     Inherits TestBase
     Implements IClassFixture(Of PpobStandIn)
 
-    ''' <summary>Opens MoPul and asks the stand-in for a bill of customer 5500123.</summary>
+    ''' <summary>The provider and update addresses at their defaults, which point at the stand-in.</summary>
+    Public Sub New()
+        For Each Name In {"PPOB_URL", "PPOB_URL_Bill", "Update_URL"}
+            Settings(Name) = Settings.Properties(Name).DefaultValue
+        Next
+    End Sub
+
+    ''' <summary>Opens MoPul and asks the stand-in for a bill of customer 5500123 (product ZZTEST).</summary>
     Private Sub Inquiry()
-        Exec("INSERT INTO MopulPricelistPostpaid VALUES('ZZTEST','Tagihan Uji','pascabayar')")
         With Forms.MoPul
             .Show()
             .btnPascaBayar.PerformClick()
@@ -40,6 +47,7 @@ Public Class PpobTests
 
     <Fact>
     Public Sub Inquiry_Stores_The_Bill()
+        Exec("INSERT INTO MopulPricelistPostpaid VALUES('ZZTEST','Tagihan Uji','pascabayar')")
         UI(Sub()
                Inquiry()
                Assert.Equal(Format(102500D, "###,##0"), Forms.Postpaid_Result.txtTotal.Text)
@@ -56,6 +64,12 @@ Public Class PpobTests
     Public Sub Unpaid_Payment_Leaves_Savings_Unchanged()
         Exec("INSERT INTO TBLNasabah VALUES('N1',0,'-','Budi Santoso','Jl. Mawar','Denpasar','Bali','Petani','0812','Denpasar','1990-01-01','Hindu','Pria','01',NULL,NULL,NULL,0,0)")
         Exec("INSERT INTO TBS_Nasabah (No_Rek,No_ID,Saldo_Awal,Aktif,Jurnal_ID,Pengendapan,Jenis) VALUES('00000001','N1',500000,1,'000',0,'Umum')")
+        Exec("INSERT INTO MopulPricelistPostpaid VALUES('ZZTEST','Tagihan Uji','pascabayar')")
+        ' The bill opens as a child of the main window, which must be shown for its button to work.
+        Answer(MsgBoxResult.No)
+        UI(Sub() Forms.MDI_Parent.Show())
+        Answer(MsgBoxResult.Yes)
+        Messages.Clear()
         UI(Sub()
                Forms.MoPul.Show()
                With Forms.MoPul

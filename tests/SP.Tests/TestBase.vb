@@ -80,6 +80,7 @@ Public MustInherit Class TestBase
 
     ''' <summary>A copy of the upgraded template database, and the administrator's session.</summary>
     Protected Sub New()
+        Settings.Reset()
         Directory.CreateDirectory(Folder)
         If Template Is Nothing Then
             Template = Path.Combine(Path.GetTempPath(), "SP.Tests", "Template-" & Guid.NewGuid.ToString("N") & ".db")
