@@ -8,7 +8,7 @@ Imports CrystalDecisions.CrystalReports.Engine
 ''' UPDATE_Piutang_B_Head or removed by DELETE_Piutang_B_Head. "Edit" means txtNo_Trx was loaded
 ''' from the grid.
 ''' </summary>
-Public Class PB_Penyesuaian
+Partial Public Class PB_Penyesuaian
     Public Status As String
     Public Count_Bunga As String
     Public Count_Denda As String
