@@ -84,22 +84,9 @@ Public Class TBB_Nasabah
         CONN.Close()
     End Sub
 
+    ''' <summary>The customer's name of txtNo_ID into txtNama, then on to cboJenis.</summary>
     Public Sub CEK_Nasabah()
-        Dim CMD As New SqlCommand("SELECT Nama_Nasabah FROM TBLNasabah WHERE No_ID=@No_ID", CONN.Open)
-        CMD.Parameters.AddWithValue("@No_ID", txtNo_ID.Text)
-        Try
-            Reader = CMD.ExecuteReader
-            If Reader.Read Then
-                txtNama.Text = Reader.GetValue(0) & ""
-                cboJenis.Select()
-            Else
-                MsgBox("Nasabah tidak ditemukan. Masukkan kembali ID Nasabah, atau tekan F5 untuk mencari.", MsgBoxStyle.Exclamation)
-            End If
-            Reader.Close()
-        Catch ex As Exception
-            MsgBox(System.Reflection.MethodBase.GetCurrentMethod.Name & " " & ex.Message, MsgBoxStyle.Critical)
-        End Try
-        CONN.Close()
+        If CEK_Nama_Nasabah(txtNo_ID.Text, txtNama) Then cboJenis.Select()
     End Sub
 
     Public Sub CEK_Kolektor()

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class TBB_Pemindahan_Saldo
+Partial Class Tabungan_Pemindahan_Saldo
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -61,7 +61,7 @@ Partial Class TBB_Pemindahan_Saldo
         Me.btnTutup.Text = "Tutup"
         Me.btnTutup.UseVisualStyleBackColor = True
         '
-        'TBB_Pemindahan_Saldo
+        'Tabungan_Pemindahan_Saldo
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -69,8 +69,8 @@ Partial Class TBB_Pemindahan_Saldo
         Me.Controls.Add(Me.lblInfo)
         Me.Controls.Add(Me.btnProses)
         Me.Controls.Add(Me.btnTutup)
-        Me.Name = "TBB_Pemindahan_Saldo"
-        Me.Text = "Pemindahan Saldo Tabungan Berjangka"
+        Me.Name = "Tabungan_Pemindahan_Saldo"
+        Me.Text = "Pemindahan Saldo Tabungan"
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
