@@ -1,46 +1,14 @@
 ''' <summary>
-''' Prints the instalments received by the user in txtUserID between dtDari and dtSampai; the report
-''' also names the user from txtUsername.
+''' Prints the instalments received by the user in txtUserID between dtDari and dtSampai as
+''' "PB Angsuran Per User"; the report also names the user from txtUsername. The screen is
+''' Kredit_Per_User's.
 ''' </summary>
 Public Class PB_Angsuran_Per_User
-    ''' <summary>Shows the name of the user whose ID is in txtUserID.</summary>
-    Sub CEK_User()
-        txtUsername.Text = ""
-        Dim CMD As New SqlCommand("SELECT Username FROM Users WHERE User_ID=@User_ID", CONN.Open)
-        CMD.Parameters.AddWithValue("@User_ID", txtUserID.Text)
-        Try
-            Reader = CMD.ExecuteReader
-            If Reader.Read Then txtUsername.Text = Reader("Username").ToString
-            Reader.Close()
-        Catch ex As Exception
-            MsgBox(System.Reflection.MethodBase.GetCurrentMethod().Name & " " & ex.Message, MsgBoxStyle.Critical)
-        End Try
-        CONN.Close()
-    End Sub
+    Inherits Kredit_Per_User
 
-    Private Sub txtUserID_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtUserID.KeyDown
-        If e.KeyCode = Keys.Enter Then CEK_User()
-    End Sub
-
-    Private Sub PB_Angsuran_Per_User_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.BackColor = My.Settings.FormColour
-        dtDari.Value = GetFirstDayOfMonth(Date.Today)
-        dtSampai.Value = Date.Today
-        txtUserID.Text = User_ID
-        txtUsername.Text = Username
-    End Sub
-
-    Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
-        CEK_User()
-        ReportType = "PB Angsuran Per User"
-        With Reports_General
-            If Mode <> "Basic" Then .MdiParent = MDI_Parent
-            .Show()
-            .Focus()
-        End With
-    End Sub
-
-    Private Sub btnTutup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTutup.Click
-        Me.Close()
+    Public Sub New()
+        MyBase.New("PB Angsuran Per User")
+        Me.Name = "PB_Angsuran_Per_User"
+        Me.Text = "Angsuran Per User"
     End Sub
 End Class

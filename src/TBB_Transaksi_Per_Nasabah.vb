@@ -1,56 +1,14 @@
 ''' <summary>
 ''' Report screen for the Tabungan Berjangka statement of one account. Reports_General reads txtNo_Rek, dtDari
-''' and dtSampai from this form for "TBB Transaksi Per Nasabah".
+''' and dtSampai from this form for "TBB Transaksi Per Nasabah". The screen is
+''' Tabungan_Transaksi_Per_Nasabah's.
 ''' </summary>
 Public Class TBB_Transaksi_Per_Nasabah
-    ''' <summary>Shows the customer name of the account in txtNo_Rek.</summary>
-    Public Sub CEK_Nasabah()
-        Dim cmd As New SqlCommand
-        With cmd
-            .Connection = CONN.Open
-            .CommandText = "SELECT N.Nama_Nasabah FROM TBB_Nasabah T INNER JOIN TBLNasabah N ON T.No_ID=N.No_ID WHERE T.No_Rek=@No_Rek"
-            .Parameters.AddWithValue("@No_Rek", txtNo_Rek.Text)
-        End With
-        Try
-            Reader = cmd.ExecuteReader
-            If Reader.Read Then
-                txtNama.Text = Reader("Nama_Nasabah") & ""
-            Else
-                txtNama.Text = ""
-                MsgBox("Nasabah tidak ditemukan.", MsgBoxStyle.Exclamation)
-            End If
-            Reader.Close()
-        Catch ex As Exception
-            MsgBox(System.Reflection.MethodBase.GetCurrentMethod().Name & " " & ex.Message, MsgBoxStyle.Critical)
-        End Try
-        CONN.Close()
-    End Sub
+    Inherits Tabungan_Transaksi_Per_Nasabah
 
-    Private Sub TBB_Transaksi_Per_Nasabah_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.SetStyle(ControlStyles.SupportsTransparentBackColor, True)
-        Me.BackColor = My.Settings.FormColour
-        dtDari.Value = GetFirstDayOfMonth(Date.Today)
-        dtSampai.Value = Date.Today
-    End Sub
-
-    Private Sub txtNo_Rek_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNo_Rek.KeyDown
-        If e.KeyCode = Keys.Enter Then
-            If My.Settings.AutoNum = True Then txtNo_Rek.Text = txtNo_Rek.Text.PadLeft(8, CChar("0"))
-            CEK_Nasabah()
-            dtDari.Select()
-        End If
-    End Sub
-
-    Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
-        ReportType = "TBB Transaksi Per Nasabah"
-        With Reports_General
-            If Mode <> "Basic" Then .MdiParent = MDI_Parent
-            .Show()
-            .Focus()
-        End With
-    End Sub
-
-    Private Sub btnTutup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTutup.Click
-        Me.Close()
+    Public Sub New()
+        MyBase.New("TBB_Nasabah", "TBB Transaksi Per Nasabah")
+        Me.Name = "TBB_Transaksi_Per_Nasabah"
+        Me.Text = "Transaksi Tabungan Berjangka Per Nasabah"
     End Sub
 End Class

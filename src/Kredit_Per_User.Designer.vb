@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class PB_Angsuran_Per_User
+Partial Class Kredit_Per_User
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -119,7 +119,7 @@ Partial Class PB_Angsuran_Per_User
         Me.btnTutup.Text = "Tutup"
         Me.btnTutup.UseVisualStyleBackColor = True
         '
-        'PB_Angsuran_Per_User
+        'Kredit_Per_User
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -134,8 +134,8 @@ Partial Class PB_Angsuran_Per_User
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.txtUserID)
         Me.Controls.Add(Me.Label1)
-        Me.Name = "PB_Angsuran_Per_User"
-        Me.Text = "Angsuran Per User"
+        Me.Name = "Kredit_Per_User"
+        Me.Text = "Per User"
         Me.ResumeLayout(False)
         Me.PerformLayout()
 

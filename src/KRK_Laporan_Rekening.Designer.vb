@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class KRK_Rekening_Koran
+Partial Class KRK_Laporan_Rekening
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -119,7 +119,7 @@ Partial Class KRK_Rekening_Koran
         Me.btnTutup.Text = "Tutup"
         Me.btnTutup.UseVisualStyleBackColor = True
         '
-        'KRK_Rekening_Koran
+        'KRK_Laporan_Rekening
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -134,8 +134,8 @@ Partial Class KRK_Rekening_Koran
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.txtNo_Rek)
         Me.Controls.Add(Me.Label1)
-        Me.Name = "KRK_Rekening_Koran"
-        Me.Text = "Cetak Rekening Koran"
+        Me.Name = "KRK_Laporan_Rekening"
+        Me.Text = "Rekening Koran"
         Me.ResumeLayout(False)
         Me.PerformLayout()
 

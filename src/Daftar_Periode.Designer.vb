@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class KRK_Perpanjang_List
+Partial Class Daftar_Periode
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -108,7 +108,7 @@ Partial Class KRK_Perpanjang_List
         Me.btnTutup.Text = "Tutup"
         Me.btnTutup.UseVisualStyleBackColor = True
         '
-        'KRK_Perpanjang_List
+        'Daftar_Periode
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -121,8 +121,8 @@ Partial Class KRK_Perpanjang_List
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.dtDari)
         Me.Controls.Add(Me.Label1)
-        Me.Name = "KRK_Perpanjang_List"
-        Me.Text = "Perpanjangan Rekening Koran"
+        Me.Name = "Daftar_Periode"
+        Me.Text = "Daftar"
         CType(Me.DG, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
         Me.PerformLayout()

@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class TBS_Transaksi_Per_Nasabah
+Partial Class Tabungan_Transaksi_Per_User
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -23,9 +23,9 @@ Partial Class TBS_Transaksi_Per_Nasabah
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.Label3 = New System.Windows.Forms.Label
-        Me.txtNo_Rek = New System.Windows.Forms.TextBox
+        Me.txtUserID = New System.Windows.Forms.TextBox
         Me.Label4 = New System.Windows.Forms.Label
-        Me.txtNama = New System.Windows.Forms.TextBox
+        Me.txtUsername = New System.Windows.Forms.TextBox
         Me.Label1 = New System.Windows.Forms.Label
         Me.dtDari = New System.Windows.Forms.DateTimePicker
         Me.Label2 = New System.Windows.Forms.Label
@@ -40,17 +40,17 @@ Partial Class TBS_Transaksi_Per_Nasabah
         Me.Label3.Font = New System.Drawing.Font("Segoe UI", 9.75!)
         Me.Label3.Location = New System.Drawing.Point(12, 15)
         Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(54, 17)
+        Me.Label3.Size = New System.Drawing.Size(62, 17)
         Me.Label3.TabIndex = 0
-        Me.Label3.Text = "No.Rek"
+        Me.Label3.Text = "User ID"
         '
-        'txtNo_Rek
+        'txtUserID
         '
-        Me.txtNo_Rek.Font = New System.Drawing.Font("Segoe UI", 9.75!)
-        Me.txtNo_Rek.Location = New System.Drawing.Point(110, 12)
-        Me.txtNo_Rek.Name = "txtNo_Rek"
-        Me.txtNo_Rek.Size = New System.Drawing.Size(100, 25)
-        Me.txtNo_Rek.TabIndex = 1
+        Me.txtUserID.Font = New System.Drawing.Font("Segoe UI", 9.75!)
+        Me.txtUserID.Location = New System.Drawing.Point(110, 12)
+        Me.txtUserID.Name = "txtUserID"
+        Me.txtUserID.Size = New System.Drawing.Size(100, 25)
+        Me.txtUserID.TabIndex = 1
         '
         'Label4
         '
@@ -62,14 +62,14 @@ Partial Class TBS_Transaksi_Per_Nasabah
         Me.Label4.TabIndex = 2
         Me.Label4.Text = "Nama"
         '
-        'txtNama
+        'txtUsername
         '
-        Me.txtNama.Font = New System.Drawing.Font("Segoe UI", 9.75!)
-        Me.txtNama.Enabled = False
-        Me.txtNama.Location = New System.Drawing.Point(110, 42)
-        Me.txtNama.Name = "txtNama"
-        Me.txtNama.Size = New System.Drawing.Size(250, 25)
-        Me.txtNama.TabIndex = 3
+        Me.txtUsername.Font = New System.Drawing.Font("Segoe UI", 9.75!)
+        Me.txtUsername.Enabled = False
+        Me.txtUsername.Location = New System.Drawing.Point(110, 42)
+        Me.txtUsername.Name = "txtUsername"
+        Me.txtUsername.Size = New System.Drawing.Size(250, 25)
+        Me.txtUsername.TabIndex = 3
         '
         'Label1
         '
@@ -133,31 +133,31 @@ Partial Class TBS_Transaksi_Per_Nasabah
         Me.btnTutup.Text = "Tutup"
         Me.btnTutup.UseVisualStyleBackColor = True
         '
-        'TBS_Transaksi_Per_Nasabah
+        'Tabungan_Transaksi_Per_User
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(380, 170)
         Me.Controls.Add(Me.Label3)
-        Me.Controls.Add(Me.txtNo_Rek)
+        Me.Controls.Add(Me.txtUserID)
         Me.Controls.Add(Me.Label4)
-        Me.Controls.Add(Me.txtNama)
+        Me.Controls.Add(Me.txtUsername)
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.dtDari)
         Me.Controls.Add(Me.Label2)
         Me.Controls.Add(Me.dtSampai)
         Me.Controls.Add(Me.btnPrint)
         Me.Controls.Add(Me.btnTutup)
-        Me.Name = "TBS_Transaksi_Per_Nasabah"
-        Me.Text = "Transaksi Tabungan Per Nasabah"
+        Me.Name = "Tabungan_Transaksi_Per_User"
+        Me.Text = "Transaksi Per User"
         Me.ResumeLayout(False)
         Me.PerformLayout()
 
     End Sub
     Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents txtNo_Rek As System.Windows.Forms.TextBox
+    Friend WithEvents txtUserID As System.Windows.Forms.TextBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents txtNama As System.Windows.Forms.TextBox
+    Friend WithEvents txtUsername As System.Windows.Forms.TextBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents dtDari As System.Windows.Forms.DateTimePicker
     Friend WithEvents Label2 As System.Windows.Forms.Label
