@@ -13,8 +13,8 @@ Partial Public Class PB_Angsuran
     ''' </summary>
     Public Sub CEK_Rekening()
         CEK_Nasabah()
-        ' CEK_Nasabah copies the account into txtNo_Rek2 only when it was found and taken.
-        If txtNo_Rek2.Text <> txtNo_Rek.Text Then Exit Sub
+        ' CEK_Nasabah fills txtNo_Rek2 only with an account found and taken (not found clears both).
+        If txtNo_Rek2.Text = "" Or txtNo_Rek2.Text <> txtNo_Rek.Text Then Exit Sub
         SELECT_Piutang_B_Head()
         DG_Piutang_B_Head()
         FORMAT_DG()
