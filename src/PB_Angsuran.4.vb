@@ -107,6 +107,7 @@ Partial Public Class PB_Angsuran
         txtBunga.Text = Format(CDec(DG.Item(6, DG.CurrentRow.Index).Value), "###,##0")
         txtDenda.Text = Format(CDec(DG.Item(7, DG.CurrentRow.Index).Value), "###,##0")
         txtJumlah.Text = Format(CDec(DG.Item(8, DG.CurrentRow.Index).Value), "###,##0")
+        txtKeterangan.Text = DG.Item("Keterangan", DG.CurrentRow.Index).Value & ""
     End Sub
 
     Public Sub Cek_Angsuran()
