@@ -610,7 +610,7 @@ Exits:
         End With
     End Sub
 
-    Private Sub PenarikanTabunganWajibToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PenarikanTabunganWajibToolStripMenuItem_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuLPB_TW.Click
         ' 4 + 32 asks Yes/No with a question icon. Only Yes opens the list, which is refreshed
         ' before printing so the print covers current data.
         Msg = MsgBox("Laporan Pembayaran Tabungan Wajib Dapat Dicetak Pada Daftar Transaksi Tabungan Wajib. Apakah Anda akan membukanya sekarang?", 4 + 32)
