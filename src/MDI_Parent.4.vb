@@ -486,7 +486,7 @@ Partial Public Class MDI_Parent
                 .Show()
                 ' Refresh, then print, so the receipt report reflects current data.
                 .btnRefresh.PerformClick()
-                .btnPrint.PerformClick()
+                .mnuPrintAll.PerformClick()
             End With
         End If
     End Sub
