@@ -1,0 +1,78 @@
+''' <summary>Loan instalments from their menus: unknown loan, receipt edit in the grid, billing and two report menus.</summary>
+Public Class InstalmentTests
+    Inherits TestBase
+
+    ''' <summary>A flat loan of 1,200,000 over 12 months at 2%, paid out Bulan months ago.</summary>
+    Private Sub Pinjaman(ByVal Bulan As Integer)
+        Exec("INSERT INTO TBLNasabah (No_ID,Nama_Nasabah,Alamat,Telephone,TelegramID) VALUES('N001','Budi','Jl. Mawar 1','0812','')")
+        Exec("INSERT INTO PIUTANG_B_Nasabah (No_Rek,No_ID,Jenis,Realisasi,JW,JT,Pinjaman,Bunga,Angsuran,Adm,Materai,Tab_Wajib,TBS_Rek,Data_Lama,Jurnal_ID,Kas_ID) VALUES('00000001','N001','1','" &
+             Date.Today.AddMonths(-Bulan).ToString("yyyy-MM-dd") & "',12,'" & Date.Today.AddMonths(12 - Bulan).ToString("yyyy-MM-dd") & "',1200000,2,100000,0,0,0,'',0,'Auto','1101')")
+    End Sub
+
+    ''' <summary>Opens Penerimaan Angsuran from its menu and list, and enters the loan number.</summary>
+    Private Function Angsuran(ByVal No_Rek As String) As PB_Angsuran
+        Dim f As PB_Angsuran = Nothing
+        UI(Sub()
+               Forms.MDI_Parent.mnuPB_Transaksi.PerformClick()
+               Forms.PB_Angsuran_List.btnNew.PerformClick()
+               f = Forms.PB_Angsuran
+               f.txtNo_Rek.Text = No_Rek
+               f.GetType.GetMethod("txtNo_Rek_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, New KeyEventArgs(Keys.Enter)})
+           End Sub)
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub Unknown_Loan_Shows_Only_The_Message()
+        Angsuran("99")
+        Assert.Equal(1, Messages.Count)
+        Assert.Contains("Nasabah Tidak Ditemukan", Messages(0))
+    End Sub
+
+    <Fact>
+    Public Sub Grid_Edit_Keeps_The_Receipts_Note()
+        Pinjaman(2)
+        Exec("INSERT INTO PIUTANG_B_Header (No_Trx,No_Rek,No_Angsuran,Tgl_Bayar,Tgl_Angsuran,Pokok,Bunga,Denda,Jumlah,Jurnal_ID,Keterangan,User_ID,TBS_ID,Kas_ID) VALUES('R1','00000001',2,'" &
+             Date.Today.ToString("yyyy-MM-dd") & "','" & Date.Today.ToString("yyyy-MM-dd") & "',200000,48000,0,248000,'Auto','2 X Angsuran','admin','','1101')")
+        Dim f As PB_Angsuran = Angsuran("00000001")
+        UI(Sub()
+               f.DG.CurrentCell = f.DG.Rows(0).Cells(7)
+               f.DG.BeginEdit(False)
+               f.DG.EditingControl.Text = "5000"
+               f.DG.EndEdit()
+               f.btnSimpan.PerformClick()
+           End Sub)
+        Dim Row As DataRow = Table("SELECT Denda,Keterangan FROM PIUTANG_B_Header WHERE No_Trx='R1'").Rows(0)
+        Assert.Equal(5000D, Row("Denda"))
+        Assert.Equal("2 X Angsuran", Row("Keterangan"))
+    End Sub
+
+    <Fact>
+    Public Sub Proses_Tagihan_Writes_The_Bills_With_Their_Periode()
+        Pinjaman(3)
+        UI(Sub() Forms.MDI_Parent.ProsesTagihanToolStripMenuItem.PerformClick())
+        Dim Rows As DataTable = Table("SELECT Periode FROM PB_Multi_Payment WHERE No_Rek='00000001'")
+        Assert.Equal(1, Rows.Rows.Count)
+        Assert.Equal(CInt(Format(Date.Today.AddMonths(1), "MMyyyy")), CInt(Rows.Rows(0)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub Penarikan_Tabungan_Wajib_Menu_Shows_Its_Report()
+        Dim Shown As String = ""
+        UI(Sub()
+               Forms.MDI_Parent.mnuLPB_TW.PerformClick()
+               Shown = Forms.Reports_General.CR.Text
+           End Sub)
+        Assert.Contains("rptPB_TB_Header.rpt", Shown)
+    End Sub
+
+    <Fact>
+    Public Sub Penerimaan_Angsuran_Semua_Nasabah_Menu_Shows_Its_Report()
+        Dim Shown As String = ""
+        UI(Sub()
+               Forms.MDI_Parent.SemuaNasabahToolStripMenuItem.PerformClick()
+               Shown = Forms.Reports_General.CR.Text
+           End Sub)
+        Assert.Contains("rptPB_Header.rpt", Shown)
+    End Sub
+End Class
