@@ -60,6 +60,7 @@ Public Class Anggota_List
     Private Sub btnSimpan_Click(sender As Object, e As EventArgs) Handles btnSimpan.Click
         DG.EndEdit()
         Dim dt As DataTable = DG.DataSource
+        Me.BindingContext(dt).EndCurrentEdit()
         Try
             For Each Row As DataRow In dt.Rows
                 If Row.RowState <> DataRowState.Added And Row.RowState <> DataRowState.Modified Then Continue For
