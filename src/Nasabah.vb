@@ -135,10 +135,10 @@ Public Class Nasabah
             If Reader.Read Then
                 ' Columns are read by position 1, 2 and 4, so the column order of Anggota_Daftar
                 ' must stay as it is.
-                txtNama_Anggota.Text = (Reader.GetValue(1))
-                txtNama.Text = (Reader.GetValue(1))
-                txtAlamat.Text = (Reader.GetValue(2))
-                txtPekerjaan.Text = (Reader.GetValue(4))
+                txtNama_Anggota.Text = Reader.GetValue(1) & ""
+                txtNama.Text = Reader.GetValue(1) & ""
+                txtAlamat.Text = Reader.GetValue(2) & ""
+                txtPekerjaan.Text = Reader.GetValue(4) & ""
             Else
                 txtNo_Anggota.Text = 0
                 txtNama_Anggota.Text = "Non Anggota"
