@@ -87,6 +87,24 @@ Partial Public Class DB_Upgrade
                     System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
                 End If
             End Try
+            Try
+                .Connection = CONN.Open
+                .CommandText = "DROP VIEW [dbo].[Saham_Tahunan_Q]"
+                .ExecuteNonQuery()
+            Catch ex As Exception
+
+            End Try
+            Try
+                .Connection = CONN.Open
+                .CommandText = System.IO.File.ReadAllText(SQLFile & "Saham_Tahunan_Q.sql")
+                .ExecuteNonQuery()
+            Catch ex As Exception
+                If ex.Message.ToString.Contains("already") Then
+
+                Else
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
+            End Try
 
             'VIEW UNTUK RPT CETAK BUKU PERIODIC
             Try
