@@ -3,8 +3,8 @@ Imports System.Data
 Imports System.Data.SqlClient
 
 ''' <summary>
-''' Lists the regions and lets staff add or delete them. Source decides whether picking a row opens
-''' a per-region report or loads the row into the edit boxes.
+''' Lists the regions and lets staff add, change or delete them. Source decides whether picking a
+''' row opens a per-region report or loads the row into the edit boxes.
 ''' </summary>
 Public Class Wilayah
 
@@ -197,10 +197,10 @@ Public Class Wilayah
         Dim cmdCekKetBerita As New SqlCommand
         With cmdCekKetBerita
             .Connection = CONN.Open
-            ' A row whose Sektor equals the typed region name blocks the insert. If this check
-            ' throws, the exception is ignored and the insert still runs.
-            .CommandText = "SELECT * FROM Wilayah WHERE Sektor=@Sektor"
-            .Parameters.AddWithValue("@Sektor", txtWilayah.Text)
+            ' A row whose Wilayah equals the typed region name blocks the save. If this check
+            ' throws, the exception is ignored and the save still runs.
+            .CommandText = "SELECT * FROM Wilayah WHERE Wilayah=@Wilayah"
+            .Parameters.AddWithValue("@Wilayah", txtWilayah.Text)
             Try
                 Reader = cmdCekKetBerita.ExecuteReader
                 If Reader.Read Then
@@ -214,13 +214,13 @@ Public Class Wilayah
         Dim cmd As New SqlCommand
         With cmd
             .Connection = CONN.Open
-            ' No column list is given, so the table must have exactly two columns in the order
-            ' code, name.
-            .CommandText = "INSERT INTO Wilayah VALUES(@Kode,@Wilayah)"
+            ' An existing code gets the new name; a new code is inserted. No column list is given,
+            ' so the table must have exactly two columns in the order code, name.
+            .CommandText = "IF EXISTS (SELECT * FROM Wilayah WHERE Kode=@Kode) BEGIN UPDATE Wilayah SET Wilayah=@Wilayah WHERE Kode=@Kode END ELSE INSERT INTO Wilayah VALUES(@Kode,@Wilayah)"
             .Parameters.AddWithValue("@Kode", txtKode.Text)
             .Parameters.AddWithValue("@Wilayah", txtWilayah.Text)
             .ExecuteNonQuery()
-            ' Reached only if the insert did not throw.
+            ' Reached only if the save did not throw.
             Call LOG("Edit/Insert", "Wilayah", txtKode.Text, 0, txtWilayah.Text)
         End With
         SELECT_Wilayah()
