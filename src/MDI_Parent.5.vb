@@ -210,7 +210,7 @@ Partial Public Class MDI_Parent
         If CDbl(Lattest) > AppVer Then
             With Dialog_Updater
                 .lblVersi.Text = "Versi " & Lattest & " Tersedia. Update Sekarang?"
-                .RTB.AppendText(Note)
+                .RTB.Text = Note
                 .ShowDialog()
             End With
             If Dialog_Updater.DialogResult = System.Windows.Forms.DialogResult.OK Then
@@ -273,7 +273,7 @@ Partial Public Class MDI_Parent
             If CDbl(Lattest) > AppVer Then
                 With Dialog_Updater
                     .lblVersi.Text = "Versi " & Lattest & " Tersedia. Update Sekarang?"
-                    .RTB.AppendText(Note)
+                    .RTB.Text = Note
                     .ShowDialog()
                 End With
                 If Dialog_Updater.DialogResult = System.Windows.Forms.DialogResult.OK Then
