@@ -87,7 +87,7 @@ Public Class TBB_Bunga
             .Connection = CONN.Open
             .CommandText = "Select SUM([Bunga])From TBB_Bunga_Bulanan" & _
                                 " WHERE Bunga>0" & _
-                                " AND JT>= @JT" & _
+                                " AND JT> @JT" & _
                                 " AND Tgl_Buka<@Tgl_Buka"
             .Parameters.AddWithValue("@JT", GetLastDayOfMonth(Date.Today.Date))
             .Parameters.AddWithValue("@Tgl_Buka", GetFirstDayOfMonth(Date.Today.Date))
