@@ -152,6 +152,23 @@ Public Class TBB_Nasabah
             .ExecuteNonQuery()
         End With
         CONN.Close()
+        If Status = "New" Then JADWAL_AutoDebet(txtNo_Rek.Text, dtTanggal.Value.Date, CInt(txtJW.Text))
+    End Sub
+
+    ''' <summary>
+    ''' Writes the account's premium schedule into TBB_AutoDebet, one row a month for Bulan months
+    ''' from Dari, when the account holds a savings account to debit (TBS_Rek).
+    ''' </summary>
+    Public Shared Sub JADWAL_AutoDebet(ByVal No_Rek As String, ByVal Dari As Date, ByVal Bulan As Integer)
+        Dim CMD As New SqlCommand("INSERT INTO TBB_AutoDebet (No_Rek,TBS_Rek,Nama,Jenis,Premi,Tgl_Premi) " & _
+            "SELECT No_Rek,TBS_Rek,Nama_Nasabah,Jenis,Premi,@Tgl_Premi FROM TBB_Nasabah_Q WHERE No_Rek=@No_Rek AND TBS_Rek<>''", CONN.Open)
+        CMD.Parameters.AddWithValue("@No_Rek", No_Rek)
+        CMD.Parameters.AddWithValue("@Tgl_Premi", Dari)
+        For i As Integer = 0 To Bulan - 1
+            CMD.Parameters("@Tgl_Premi").Value = DateAdd(DateInterval.Month, i, Dari)
+            CMD.ExecuteNonQuery()
+        Next
+        CONN.Close()
     End Sub
 
     Private Sub btnSimpan_Click(sender As Object, e As EventArgs) Handles btnSimpan.Click

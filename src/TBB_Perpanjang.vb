@@ -71,6 +71,7 @@ Public Class TBB_Perpanjang
         End With
         Try
             cmd.ExecuteNonQuery()
+            TBB_Nasabah.JADWAL_AutoDebet(txtNo_Rek.Text, dtJT.Value.Date, CInt(Val(txtTambah.Text)))
             LOG("Edit", "Perpanjangan Tabungan Berjangka", txtNo_Rek.Text, 0, txtTambah.Text & " Bulan")
             MsgBox("Perpanjangan Tabungan Berjangka Tersimpan.", MsgBoxStyle.Information)
             CLEAR_Text()
