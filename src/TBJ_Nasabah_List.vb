@@ -47,9 +47,9 @@ Public Class TBJ_Nasabah_List
     End Sub
 
     ''' <summary>
-    ''' One month's interest of the current deposit, after a confirmation, as a TBJ_Transaksi_Bunga
-    ''' row for the automatic journal. The rate is per year when Tahunan is 1, else per month; tax
-    ''' (TBJ_Pajak percent) is taken only from interest above TBJ_Pajak_Min.
+    ''' One month's interest of the current deposit, after a confirmation, as a TBJ_Bunga_Auto row
+    ''' with the deposit's savings account (TBS_Rek). The rate is per year when Tahunan is 1, else
+    ''' per month; tax (TBJ_Pajak percent) is taken only from interest above TBJ_Pajak_Min.
     ''' </summary>
     Public Sub TARIK_BUNGA()
         If DG.CurrentRow Is Nothing Then Exit Sub
@@ -64,7 +64,7 @@ Public Class TBJ_Nasabah_List
         If Msg <> MsgBoxResult.Yes Then Exit Sub
 
         Dim Prefix As String = My.Settings.KodeCabang & My.Settings.IDKomputer & Format(Date.Today, "yyMMdd")
-        Dim CMD As New SqlCommand("SELECT MAX([No_Trx]) AS MaxID FROM TBJ_Transaksi_Bunga WHERE No_Trx LIKE @Prefix", CONN.Open)
+        Dim CMD As New SqlCommand("SELECT MAX([No_Trx]) AS MaxID FROM TBJ_Bunga_Auto WHERE No_Trx LIKE @Prefix", CONN.Open)
         CMD.Parameters.AddWithValue("@Prefix", Prefix & "%")
         Dim MaxID As Object = CMD.ExecuteScalar
         Dim Urut As Integer = 1
@@ -72,14 +72,13 @@ Public Class TBJ_Nasabah_List
         Dim No_Trx As String = Prefix & Format(Urut, "0000")
         With New SqlCommand
             .Connection = CONN.Open
-            .CommandText = "INSERT INTO TBJ_Transaksi_Bunga (No_Trx,No_Rek,Tgl_Trx,Bunga,Pajak,Keterangan,Jurnal_ID,User_ID) " & _
-                "VALUES(@No_Trx,@No_Rek,@Tgl_Trx,@Bunga,@Pajak,@Keterangan,@Jurnal_ID,@User_ID)"
+            .CommandText = "INSERT INTO TBJ_Bunga_Auto (No_Trx,No_Rek,Tgl_Trx,Bunga,Pajak,TBS_Rek,Jurnal_ID,User_ID) " & _
+                "SELECT @No_Trx,No_Rek,@Tgl_Trx,@Bunga,@Pajak,TBS_Rek,@Jurnal_ID,@User_ID FROM TBJ_Nasabah WHERE No_Rek=@No_Rek"
             .Parameters.AddWithValue("@No_Trx", No_Trx)
             .Parameters.AddWithValue("@No_Rek", Row("No_Rek"))
             .Parameters.AddWithValue("@Tgl_Trx", Date.Today.Date)
             .Parameters.AddWithValue("@Bunga", Bunga)
             .Parameters.AddWithValue("@Pajak", Pajak)
-            .Parameters.AddWithValue("@Keterangan", "Bunga Deposito Bulan " & Format(Date.Today, "MMM yy"))
             .Parameters.AddWithValue("@Jurnal_ID", "Auto")
             .Parameters.AddWithValue("@User_ID", User_ID)
             Try

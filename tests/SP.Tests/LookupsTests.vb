@@ -233,7 +233,7 @@ Public Class LookupsTests
                Forms.MDI_Parent.mnuTBJ_Bunga.PerformClick()
                Forms.TBJ_Nasabah_List.DG_CLICK()
            End Sub)
-        Dim Row = Table("SELECT Bunga, Pajak FROM TBJ_Transaksi_Bunga WHERE No_Rek='00000005'").Rows(0)
+        Dim Row = Table("SELECT Bunga, Pajak FROM TBJ_Bunga_Auto WHERE No_Rek='00000005'").Rows(0)
         Assert.Equal(50000D, Row("Bunga"))
         Assert.Equal(10000D, Row("Pajak"))
     End Sub
