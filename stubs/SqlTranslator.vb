@@ -5,7 +5,8 @@
 '   ALTER TABLE ... ALTER COLUMN (types are advisory in SQLite: checked and accepted),
 '   ALTER TABLE ... ADD CONSTRAINT ... PRIMARY KEY (answers "already" like SQL Server when the table has one),
 '   ALTER TABLE T ADD [col] ... (SQLite's ADD COLUMN), INFORMATION_SCHEMA.COLUMNS,
-'   BACKUP DATABASE ... TO DISK='path' (copies the database to path).
+'   BACKUP DATABASE ... TO DISK='path' (copies the database to path),
+'   a column named Limit (quoted: SQLite reads a bare LIMIT as its keyword; T-SQL has no LIMIT clause).
 ' Dates: Date values and date text (in parameters and in quoted literals), which SQL Server converts to
 ' datetime, are stored and compared as ISO text: 'yyyy-MM-dd' for midnight, 'yyyy-MM-dd HH:mm:ss'
 ' otherwise (a date sorts before any time of that day, as in SQL Server).
@@ -120,6 +121,8 @@ Namespace Global.System.Data.SqlClient
                 code = Text.RegularExpressions.Regex.Replace(code, "(\[dbo\]|\bdbo)\s*\.\s*", "", Opt)
                 code = Text.RegularExpressions.Regex.Replace(code, "\bISNULL\s*\(", "IFNULL(", Opt)
                 code = Text.RegularExpressions.Regex.Replace(code, "\bINFORMATION_SCHEMA\s*\.\s*\[?COLUMNS\]?", InformationSchemaColumns, Opt)
+                ' Limit is a column: T-SQL has no LIMIT clause (TOP n becomes one below, after this).
+                code = Text.RegularExpressions.Regex.Replace(code, "(?<![\w@#$\[""])Limit(?![\w\]""])", "[Limit]", Opt)
                 ' N'...' is a Unicode literal: SQLite text is Unicode already.
                 If i + 1 < parts.Count Then code = Text.RegularExpressions.Regex.Replace(code, "(?<![\w@#$\]])N$", "")
                 ' + beside a string literal joins strings.
