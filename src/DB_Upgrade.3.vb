@@ -1609,6 +1609,24 @@ Partial Public Class DB_Upgrade
                     System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
                 End If
             End Try
+            Try
+                .Connection = CONN.Open
+                .CommandText = "DROP VIEW [dbo].[Piutang_B_Tunggakan]"
+                .ExecuteNonQuery()
+            Catch ex As Exception
+
+            End Try
+            Try
+                .Connection = CONN.Open
+                .CommandText = System.IO.File.ReadAllText(SQLFile & "Piutang_B_Tunggakan.sql")
+                .ExecuteNonQuery()
+            Catch ex As Exception
+                If ex.Message.ToString.Contains("already") Then
+
+                Else
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
+            End Try
             ' Periodic_Klasifikasi_Detail is rebuilt before Periodic_Klasifikasi_Sum and
             ' Periodic_Klasifikasi_NPL_Sum. Any of those that read it get the new form because of
             ' this order.
