@@ -13,10 +13,10 @@ Public Class Proses_Jurnal
     ''' routines of TBS_Bunga_Auto.
     ''' </summary>
     Sub Jurnal_Auto()
-        Auto("TBS_Transaksi", "No_Trx", "Tgl_Trx", "Keterangan, Kas_ID, Kredit, Debet, @Simpanan_Sukarela, Debet, Kredit", " AND Kode_Trx NOT IN ('1002','4001','4002','4003')")
-        Auto("TBB_Transaksi", "No_Trx", "Tgl_Trx", "Keterangan, CASE Kode_Trx WHEN '4001' THEN @Bunga_TBB ELSE Kas_ID END, Kredit, Debet, @TBB, Debet, Kredit", " AND Kode_Trx<>'1002'")
+        Auto("TBS_Transaksi", "No_Trx", "Tgl_Trx", "Keterangan, Kas_ID, Kredit, Debet, @Simpanan_Sukarela, Debet, Kredit", "Jurnal_ID='Auto' AND Kode_Trx NOT IN ('1002','4001','4002','4003')")
+        Auto("TBB_Transaksi", "No_Trx", "Tgl_Trx", "Keterangan, CASE Kode_Trx WHEN '4001' THEN @Bunga_TBB ELSE Kas_ID END, Kredit, Debet, @TBB, Debet, Kredit", "Jurnal_ID='Auto' AND Kode_Trx<>'1002'")
         Auto("KRK_Transaksi", "No_Trx", "Tgl_Trx", "Keterangan, @KRK, Debet, Kredit, " & _
-             "CASE Kode_Trx WHEN '4001' THEN @Bunga_KRK WHEN '4003' THEN @Pendapatan_Adm WHEN '5001' THEN @Bunga_Giro ELSE Kas_ID END, Kredit, Debet", " AND Kode_Trx<>'1002'")
+             "CASE Kode_Trx WHEN '4001' THEN @Bunga_KRK WHEN '4003' THEN @Pendapatan_Adm WHEN '5001' THEN @Bunga_Giro ELSE Kas_ID END, Kredit, Debet", "Jurnal_ID='Auto' AND Kode_Trx<>'1002'")
         Auto("KRK_Nasabah", "No_Rek", "Tgl_Buka", "'Pembukaan Rekening Koran ' + No_Rek, Kas_ID, Adm+Materai+Notaris+Asuransi, 0, " & _
              "@Pendapatan_Adm, 0, Adm, @Materai, 0, Materai, @Notaris, 0, Notaris, @Asuransi, 0, Asuransi")
         Auto("PIUTANG_B_Nasabah", "No_Rek", "Realisasi", "'Realisasi Kredit ' + No_Rek, @Piutang_Bulanan, Pinjaman, 0, Kas_ID, 0, Pinjaman-Adm-Materai-Notaris-Asuransi-Tab_Wajib, " & _
@@ -24,7 +24,10 @@ Public Class Proses_Jurnal
         Auto("PIUTANG_B_Header", "No_Trx", "Tgl_Bayar", "Keterangan + ' ' + No_Rek, Kas_ID, Pokok+Bunga+Denda, 0, @Piutang_Bulanan, 0, Pokok, @Pendapatan_Bunga, 0, Bunga, @Pendapatan_Denda, 0, Denda")
         Auto("TBJ_Nasabah", "No_Rek", "Tgl_Simpan", "'Deposito ' + No_Rek, Kas_ID, Simpanan, 0, @Deposito, 0, Simpanan")
         Auto("TBJ_Transaksi", "No_Trx", "Tgl_Trx", "Keterangan, @Deposito, Jumlah, 0, Kas_ID, 0, Jumlah-Penalti, @Pendapatan_Denda, 0, Penalti")
-        Auto("TBJ_Transaksi_Bunga", "No_Trx", "Tgl_Trx", "Keterangan, @By_Bunga_deposito, Bunga, 0, @Pajak_Bunga, 0, Pajak, @Kas, 0, Bunga-Pajak")
+        Auto("TBJ_Bunga_Auto", "No_Trx", "Tgl_Trx", "'Bunga Deposito ' + No_Rek, @By_Bunga_deposito, Bunga, 0, @Pajak_Bunga, 0, Pajak, @Kas, 0, Bunga-Pajak")
+        ' Member savings hold their cash account in Jurnal_ID until they are journaled.
+        Auto("Anggota_Simpanan", "NoTrx", "TglTrx", "'Simpanan Anggota ' + CAST(NoAnggota AS nvarchar(12)), Jurnal_ID, SP+SW+SS, 0, " & _
+             "@SimpananPokok, 0, SP, @SimpananWajib, 0, SW, @SimpananSukarela, 0, SS", "Jurnal_ID IN (SELECT KodeAkun FROM Akun_Daftar)")
         ' A loan extension or top-up moves its money through its PIUTANG_B_Header row.
         Dim cmd As New SqlCommand("UPDATE PIUTANG_B_Perpanjang SET Jurnal_ID=(SELECT Jurnal_ID FROM PIUTANG_B_Header WHERE No_Trx=PB_Head) WHERE Jurnal_ID='Auto' AND Tgl_Trx=@Tanggal", CONN.Open)
         cmd.Parameters.AddWithValue("@Tanggal", dtTanggal.Value.Date)
@@ -33,11 +36,12 @@ Public Class Proses_Jurnal
     End Sub
 
     ''' <summary>
-    ''' One journal per row of the day still marked "Auto": lines that net to nothing are left out,
-    ''' the others keep the side they net to, and the row takes the journal number as Jurnal_ID.
+    ''' One journal per row of the day that Syarat finds not yet journaled (by default Jurnal_ID
+    ''' "Auto"): lines that net to nothing are left out, the others keep the side they net to, and
+    ''' the row takes the journal number as Jurnal_ID.
     ''' </summary>
-    Sub Auto(ByVal Tabel As String, ByVal Kunci As String, ByVal Tanggal As String, ByVal Baris As String, Optional ByVal Syarat As String = "")
-        Dim cmd As New SqlCommand("SELECT " & Kunci & ", " & Baris & " FROM " & Tabel & " WHERE Jurnal_ID='Auto' AND " & Tanggal & "=@Tanggal" & Syarat, CONN.Open)
+    Sub Auto(ByVal Tabel As String, ByVal Kunci As String, ByVal Tanggal As String, ByVal Baris As String, Optional ByVal Syarat As String = "Jurnal_ID='Auto'")
+        Dim cmd As New SqlCommand("SELECT " & Kunci & ", " & Baris & " FROM " & Tabel & " WHERE " & Tanggal & "=@Tanggal AND " & Syarat, CONN.Open)
         With MDI_Parent
             cmd.Parameters.AddWithValue("@Tanggal", dtTanggal.Value.Date)
             cmd.Parameters.AddWithValue("@Kas", .Kas)
@@ -58,6 +62,9 @@ Public Class Proses_Jurnal
             cmd.Parameters.AddWithValue("@Deposito", .Deposito)
             cmd.Parameters.AddWithValue("@By_Bunga_deposito", .By_Bunga_deposito)
             cmd.Parameters.AddWithValue("@Pajak_Bunga", .Pajak_Bunga)
+            cmd.Parameters.AddWithValue("@SimpananPokok", .SimpananPokok)
+            cmd.Parameters.AddWithValue("@SimpananWajib", .SimpananWajib)
+            cmd.Parameters.AddWithValue("@SimpananSukarela", .SimpananSukarela)
         End With
         Dim DT As New DataTable
         Dim da As New SqlDataAdapter(cmd)

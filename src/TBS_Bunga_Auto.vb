@@ -167,6 +167,10 @@ Public Class TBS_Bunga_Auto
                     Me.Jumlah = Row.Item(6)
                     Call GET_NUM_TBS()
                     Call INSERT_TBS_Transaksi()
+                    Call GET_NUM_JURNAL()
+                    Call INSERT_HEAD_JURNAL()
+                    Call INS_JURNAL_DETAIL_Bunga_Tabungan_Debet()
+                    Call INS_JURNAL_DETAIL_TBS_Kredit()
                     PB.Value += 1
                     lblProcess.Text = strNoRek & " : " & strNama & " ----> " & Format(CDec(Jumlah), "###,##0") & ""
                     lblRemaining.Text = (Value - PB.Value) & " Record Remaining Of " & Format(CDec(Value), "###,##0") & " Record"
@@ -263,6 +267,10 @@ Public Class TBS_Bunga_Auto
                 Me.Jumlah = Row.Item("Potongan_Bulanan")
                 Call GET_NUM_TBS()
                 Call INSERT_TBS_Administrasi()
+                Call GET_NUM_JURNAL()
+                Call INSERT_HEAD_JURNAL_ADM()
+                Call INS_JURNAL_DETAIL_TBS_Debet()
+                Call INS_JURNAL_DETAIL_Administrasi_Kredit()
                 PB2.Value += 1
                 lblProcess.Text = strNoRek & " : " & strNama & " ----> " & Format(CDec(Jumlah), "###,##0") & ""
                 lblRemaining.Text = (Value - PB2.Value) & " Record Remaining Of " & Format(CDec(Value), "###,##0") & " Record"

@@ -95,4 +95,58 @@ Public Class JournalProcessTests
         Assert.Equal(280000.0, Aktiva)
         Assert.Equal(Aktiva, Passiva)
     End Sub
+    <Fact>
+    Public Sub Member_Savings_And_Deposit_Interest_Become_Journals()
+        Exec("INSERT INTO Anggota_Daftar (NoAnggota,Nama,Alamat) VALUES(7,'Wayan','Jl. Kenanga 3')")
+        Exec("INSERT INTO TBLNasabah (No_ID,Nama_Nasabah,Alamat,Telephone) VALUES('N1','Budi','Jl. Mawar 1','0812')")
+        Exec("INSERT INTO TBJ_Nasabah (No_Rek,No_ID,Suku_Bunga,Pajak_Bunga,Tgl_Simpan,JW,Simpanan,Jurnal_ID,TBS_Rek,Data_Lama,Auto_Perpanjang,Tahunan) VALUES('00000005','N1',6,0,'2020-01-01',12,10000000,'00','00000009',0,0,1)")
+        Settings.TBJ_Pajak_Min = 40000
+        UI(Sub()
+               Forms.MDI_Parent.Pajak_Bunga_Deposito = 20
+               With Forms.Anggota_Simpanan
+                   .Status = "New"
+                   .Show()
+                   .txtNoAnggota.Text = "7"
+                   .CEK_Anggota()
+                   .txtNominal.Text = "150000"
+                   .btnSimpan.Enabled = True
+                   .btnSimpan.PerformClick()
+               End With
+               Forms.MDI_Parent.mnuTBJ_Bunga.PerformClick()
+               Forms.TBJ_Nasabah_List.DG_CLICK()
+               Forms.Proses_Jurnal.Show()
+               Forms.Proses_Jurnal.btnProses.PerformClick()
+           End Sub)
+        For Each Q As String In {"SELECT Jurnal_ID FROM Anggota_Simpanan", "SELECT Jurnal_ID FROM TBJ_Bunga_Auto"}
+            Dim Id As String = Table(Q).Rows(0)(0)
+            Assert.Equal(1, Table("SELECT * FROM Jurnal_Head WHERE No_Trx=" & Id).Rows.Count)
+        Next
+        Dim Lines As DataTable = Table("SELECT KodeAkun,Debet,Kredit FROM Jurnal_Detail")
+        Assert.Equal(Lines.Compute("SUM(Debet)", ""), Lines.Compute("SUM(Kredit)", ""))
+        UI(Sub()
+               With Forms.MDI_Parent
+                   Assert.Equal(50000D, Lines.Select("KodeAkun='" & .By_Bunga_deposito & "'")(0)("Debet"))
+                   Assert.Equal(10000D, Lines.Select("KodeAkun='" & .Pajak_Bunga & "'")(0)("Kredit"))
+                   Assert.Equal(150000D, CDec(Lines.Compute("SUM(Kredit)", "KodeAkun IN ('" & .SimpananPokok & "','" & .SimpananWajib & "','" & .SimpananSukarela & "')")))
+               End With
+           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Savings_Interest_Run_Writes_Its_Journals()
+        Exec("INSERT INTO TBLNasabah (No_ID,Nama_Nasabah,Alamat,Telephone) VALUES('N1','Budi','Jl. Mawar 1','0812')")
+        Exec("INSERT INTO TBS_Nasabah (No_Rek,No_ID,Saldo_Awal,Suku_Bunga,Saldo_Min_Bunga,Aktif,Jurnal_ID,Pengendapan,Jenis) VALUES('00000001','N1',12000000,3,0,1,'000',0,'Umum')")
+        Settings.Pusat = True
+        UI(Sub()
+               Forms.MDI_Parent.mnuTBS_Bunga.PerformClick()
+               Forms.TBS_Bunga_Auto.btnSimpan.PerformClick()
+           End Sub)
+        Dim Bunga As Decimal = Table("SELECT Kredit FROM TBS_Transaksi WHERE Kode_Trx='4001'").Rows(0)(0)
+        Assert.True(Bunga > 0)
+        Dim Lines As DataTable = Table("SELECT KodeAkun,Debet,Kredit FROM Jurnal_Detail")
+        UI(Sub()
+               Assert.Equal(Bunga, Lines.Select("KodeAkun='" & Forms.MDI_Parent.By_Bunga_SS & "'")(0)("Debet"))
+               Assert.Equal(Bunga, Lines.Select("KodeAkun='" & Forms.MDI_Parent.Simpanan_Sukarela & "'")(0)("Kredit"))
+           End Sub)
+    End Sub
 End Class
