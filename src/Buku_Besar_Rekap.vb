@@ -377,7 +377,7 @@ Public Class Buku_Besar_Rekap
 
     Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
 
-        strSQLBB_Rekap = "SELECT * FROM BB_Rekap Where KodeAkun=@KodeAkun AND Tanggal BETWEEN @Dari AND @Sampai ORDER BY Tanggal"
+        strSQLBB_Rekap = "SELECT * FROM BB_Rekap Where Tanggal BETWEEN @Dari AND @Sampai ORDER BY Tanggal"
         strSQLBB_RekapQ = "SELECT * FROM BB_Rekap_Q Where KodeAkun=@KodeAkun AND Tanggal BETWEEN @Dari AND @Sampai ORDER BY Tanggal"
 
         ' txtNakun is filled only when CEK_Akun finds the account, so an empty name opens the

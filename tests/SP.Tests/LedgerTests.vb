@@ -1,0 +1,55 @@
+''' <summary>Ledger: Buku Besar Rekap, the comparative report process and the account and RAT grids.</summary>
+Public Class LedgerTests
+    Inherits TestBase
+
+    ''' <summary>Saves a BKM of this amount through its entry screen: Kas against income.</summary>
+    Private Sub BKM(ByVal Jumlah As Decimal)
+        UI(Sub()
+               Dim Form As Form = Forms.Transaksi_Kas_Masuk
+               Forms.Transaksi_Kas_Masuk.Status = "New"
+               Form.Show()
+               For Each Baris In {New With {.Posisi = "Debet", .Akun = "1101"}, New With {.Posisi = "Kredit", .Akun = "4111011003"}}
+                   Form.Controls("cmbPosisi").Text = Baris.Posisi
+                   Form.Controls("txtNokun").Text = Baris.Akun
+                   Forms.Transaksi_Kas_Masuk.CEK_Akun()
+                   Form.Controls("txtJumlah").Text = Jumlah.ToString
+                   CType(Form.Controls("btnTambah"), Button).PerformClick()
+               Next
+               CType(Form.Controls("btnSimpan"), Button).PerformClick()
+           End Sub)
+    End Sub
+
+    ''' <summary>Shows the main window, whose children these screens are, and forgets earlier messages.</summary>
+    Private Sub Utama()
+        Answer(MsgBoxResult.No)
+        UI(Sub() Forms.MDI_Parent.Show())
+        Answer(MsgBoxResult.Yes)
+        Messages.Clear()
+    End Sub
+
+    <Fact>
+    Public Sub Buku_Besar_Rekap_Lists_The_Account_With_Its_Running_Balance()
+        BKM(100000)
+        BKM(200000)
+        Utama()
+        Dim Rows As New List(Of Object())
+        UI(Sub()
+               Forms.MDI_Parent.mnuLABB.PerformClick()
+               With Forms.Buku_Besar
+                   .txtNokun.Text = "1101"
+                   .txtNakun.Text = "Kas"
+                   .btnRekap.PerformClick()
+               End With
+               With Forms.Buku_Besar_Rekap
+                   .btnRefresh.PerformClick()
+                   For Each R As DataGridViewRow In .DGJurnal.Rows
+                       If Not R.IsNewRow Then Rows.Add({R.Cells(3).Value, R.Cells(5).Value})
+                   Next
+               End With
+           End Sub)
+        Assert.Empty(Messages)
+        Assert.Equal(2, Rows.Count)
+        Assert.Equal({100000D, 100000D}, Rows(0))
+        Assert.Equal({200000D, 300000D}, Rows(1))
+    End Sub
+End Class
