@@ -23,6 +23,7 @@ Public Class Proses_Komparatif
             .Close()
         End With
         With Report_Accounting
+            .Show()
             .dtDari.Value = Dari
             .dtSampai.Value = GetLastDayOfMonth(Dari)
             .DEL_PA()
@@ -36,6 +37,7 @@ Public Class Proses_Komparatif
             .Connection = CONN.Open
             .Parameters.AddWithValue("@Bulan", cboTahun.Text & cboBulan.Text)
             .Parameters.AddWithValue("@RL", Report_Accounting.RL)
+            Report_Accounting.Close()
             .CommandText = "DELETE FROM R_NR"
             .ExecuteNonQuery()
             .CommandText = "INSERT INTO R_NR (CID,CategoryName,GID,GroupName,HID,Header_Name,KodeAkun,NamaAkun) " & _

@@ -52,4 +52,17 @@ Public Class LedgerTests
         Assert.Equal({100000D, 100000D}, Rows(0))
         Assert.Equal({200000D, 300000D}, Rows(1))
     End Sub
+
+    <Fact>
+    Public Sub Proses_Komparatif_Stores_The_Month_Balances()
+        BKM(100000)
+        BKM(200000)
+        Utama()
+        UI(Sub()
+               Forms.MDI_Parent.ProsesLaporanKomparatifToolStripMenuItem.PerformClick()
+               Forms.Proses_Komparatif.btnProses.PerformClick()
+           End Sub)
+        Assert.Contains("Sukses", Messages)
+        Assert.Equal(300000D, Table("SELECT Saldo FROM R_NRB WHERE KodeAkun='1101' AND Bulan='" & Format(Date.Today, "yyyyMM") & "'").Rows(0)(0))
+    End Sub
 End Class
