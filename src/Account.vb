@@ -37,7 +37,21 @@ Public Class Account
         Dim da As New SqlDataAdapter(cmd)
         da.Fill(DT)
         CONN.Close()
-        DG.DataSource = DT
+        ' The grid holds copies of DT's rows, unbound, each row tagged with its own: under Mono a
+        ' bound grid throws when a row is typed into its new row. Simpan writes them back.
+        DG.Rows.Clear()
+        DG.Columns.Clear()
+        For Each C As DataColumn In DT.Columns
+            Dim Kolom As DataGridViewColumn = New DataGridViewTextBoxColumn
+            If C.DataType Is GetType(Boolean) Then Kolom = New DataGridViewCheckBoxColumn
+            Kolom.Name = C.ColumnName
+            Kolom.HeaderText = C.ColumnName
+            Kolom.ValueType = C.DataType
+            DG.Columns.Add(Kolom)
+        Next
+        For Each R As DataRow In DT.Rows
+            DG.Rows(DG.Rows.Add(R.ItemArray)).Tag = R
+        Next
     End Sub
 
     Function Flag(ByVal Value As Object) As Boolean
@@ -47,7 +61,19 @@ Public Class Account
     ''' <summary>New grid rows are inserted into the selected category with a zero opening balance.</summary>
     Sub Simpan()
         DG.EndEdit()
-        Me.BindingContext(DT).EndCurrentEdit()
+        Dim Tetap As New List(Of DataRow)
+        For Each G As DataGridViewRow In DG.Rows
+            If G.IsNewRow Then Continue For
+            Dim Baris As DataRow = If(G.Tag, DT.Rows.Add())
+            Tetap.Add(Baris)
+            For Each C As DataColumn In DT.Columns
+                Dim Nilai As Object = If(G.Cells(C.ColumnName).Value, DBNull.Value)
+                If Not Nilai.Equals(Baris(C)) Then Baris(C) = Nilai
+            Next
+        Next
+        For Each R As DataRow In DT.Select()
+            If Not Tetap.Contains(R) Then R.Delete()
+        Next
         Dim cmd As New SqlCommand
         cmd.Connection = CONN.Open
         Try

@@ -21,7 +21,16 @@ Public MustInherit Class Data_Tahunan
         Try
             Dim da As New SqlDataAdapter(cmd)
             da.Fill(DT)
-            DG.DataSource = DT
+            ' The grid holds copies of DT's rows, unbound: under Mono a bound grid turns each cell
+            ' committed on its new row into a row of its own.
+            DG.Rows.Clear()
+            DG.Columns.Clear()
+            For Each C As DataColumn In DT.Columns
+                DG.Columns(DG.Columns.Add(C.ColumnName, C.ColumnName)).ValueType = C.DataType
+            Next
+            For Each R As DataRow In DT.Rows
+                DG.Rows.Add(R.ItemArray)
+            Next
             DG.Columns(Kolom_Tahun).Visible = False
         Catch ex As Exception
             MsgBox(System.Reflection.MethodBase.GetCurrentMethod().Name & " " & ex.Message, MsgBoxStyle.Critical)
@@ -31,7 +40,10 @@ Public MustInherit Class Data_Tahunan
 
     Sub Simpan()
         DG.EndEdit()
-        Me.BindingContext(DT).EndCurrentEdit()
+        DT.Rows.Clear()
+        For Each G As DataGridViewRow In DG.Rows
+            If Not G.IsNewRow Then DT.Rows.Add(G.Cells.Cast(Of DataGridViewCell).Select(Function(C) C.Value).ToArray)
+        Next
         Dim Cols As New List(Of String)
         Dim Pars As New List(Of String)
         For Each C As DataColumn In DT.Columns

@@ -65,4 +65,42 @@ Public Class LedgerTests
         Assert.Contains("Sukses", Messages)
         Assert.Equal(300000D, Table("SELECT Saldo FROM R_NRB WHERE KodeAkun='1101' AND Bulan='" & Format(Date.Today, "yyyyMM") & "'").Rows(0)(0))
     End Sub
+
+    ''' <summary>Types into the cells of the grid's new row as a user would, then presses the form's Simpan.</summary>
+    Private Sub Tambah(ByVal Form As Form, ByVal Values As Dictionary(Of String, String))
+        Dim DG As DataGridView = Form.Controls("DG")
+        Dim Baris As Integer = DG.NewRowIndex
+        For Each V In Values
+            DG.CurrentCell = DG.Rows(Baris).Cells(V.Key)
+            DG.BeginEdit(True)
+            DG.EditingControl.Text = V.Value
+        Next
+        DG.EndEdit()
+        CType(Form.Controls("btnSimpan"), Button).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub New_Account_Is_Saved_From_The_Grid()
+        Utama()
+        UI(Sub()
+               Forms.MDI_Parent.mnuAccountList.PerformClick()
+               Tambah(Forms.Account, New Dictionary(Of String, String) From {{"KodeAkun", "1101099"}, {"NamaAkun", "Kas Kecil"}, {"Normal_Post", "Debet"}})
+           End Sub)
+        Assert.Contains("Data Tersimpan.", Messages)
+        Assert.Equal("Kas Kecil", Table("SELECT NamaAkun FROM Akun_Daftar WHERE KodeAkun='1101099'").Rows(0)(0))
+    End Sub
+
+    <Fact>
+    Public Sub New_RAT_Year_Is_Saved_From_The_Grid()
+        Utama()
+        UI(Sub()
+               Forms.MDI_Parent.mnuLAKeuangan.PerformClick()
+               Forms.Report_Accounting.btnSetupRAT.PerformClick()
+               Tambah(Forms.RAT, New Dictionary(Of String, String) From {{"Tempat", "Aula"}, {"Jumlah_Anggota", "120"}})
+           End Sub)
+        Assert.Contains("Data Tersimpan.", Messages)
+        Dim R As DataRow = Table("SELECT * FROM RAT").Rows(0)
+        Assert.Equal(Date.Today.Year.ToString, R("TahunBuku"))
+        Assert.Equal("Aula", R("Tempat"))
+    End Sub
 End Class
