@@ -36,9 +36,10 @@ Public Class LoanViewsTests
         UI(Sub() Denda = Perpanjang().txtTunggakanDenda.Text)
         ' 1% of the 124,000 instalment for each of the 3 late months.
         Assert.Equal(Format(3720D, "###,##0"), Denda)
-        ' The bill runs to the end of next month (4 instalments) and fines all but the last.
-        Dim Bill As DataRow = Table("SELECT Pokok_Rp,Denda FROM PB_Tagihan_Bln_2 WHERE No_Rek='00000001'").Rows(0)
-        Assert.Equal(400000D, CDec(Bill("Pokok_Rp")))
+        ' Proses Tagihan bills to the end of next month (4 instalments) and fines all but the last.
+        UI(Sub() Forms.MDI_Parent.ProsesTagihanToolStripMenuItem.PerformClick())
+        Dim Bill As DataRow = Table("SELECT Pokok,Denda FROM PB_Multi_Payment WHERE No_Rek='00000001'").Rows(0)
+        Assert.Equal(400000D, CDec(Bill("Pokok")))
         Assert.Equal(3720D, CDec(Bill("Denda")))
     End Sub
 
