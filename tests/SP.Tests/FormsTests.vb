@@ -2,18 +2,6 @@
 Public Class FormsTests
     Inherits TestBase
 
-    ''' <summary>Presses Enter in a box by running the form's own KeyDown handler of that box.</summary>
-    Private Shared Sub Enter(ByVal f As Form, ByVal Box As String)
-        f.GetType.GetMethod(Box & "_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, New KeyEventArgs(Keys.Enter)})
-    End Sub
-
-    ''' <summary>A customer with a flat ("Menetap") loan of 1,200,000 over 12 months at 2%, paid out Bulan months ago.</summary>
-    Private Sub Pinjaman(ByVal Bulan As Integer)
-        Exec("INSERT INTO TBLNasabah (No_ID,Nama_Nasabah,Alamat,Telephone,TelegramID) VALUES('N001','Budi','Jl. Mawar 1','0812','')")
-        Exec("INSERT INTO PIUTANG_B_Nasabah (No_Rek,No_ID,Jenis,Realisasi,JW,JT,Pinjaman,Bunga,Angsuran,Adm,Materai,Tab_Wajib,TBS_Rek,Data_Lama,Jurnal_ID,Kas_ID) VALUES('00000001','N001','1','" &
-             Date.Today.AddMonths(-Bulan).ToString("yyyy-MM-dd") & "',12,'" & Date.Today.AddMonths(12 - Bulan).ToString("yyyy-MM-dd") & "',1200000,2,100000,0,0,0,'',0,'Auto','1101')")
-    End Sub
-
     ''' <summary>Enters the account, its instalment number and the amount paid, as the cashier does.</summary>
     Private Function Bayar(ByVal Jumlah As String) As PB_Angsuran
         Dim f As PB_Angsuran = Nothing

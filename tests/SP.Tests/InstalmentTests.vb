@@ -2,13 +2,6 @@
 Public Class InstalmentTests
     Inherits TestBase
 
-    ''' <summary>A flat loan of 1,200,000 over 12 months at 2%, paid out Bulan months ago.</summary>
-    Private Sub Pinjaman(ByVal Bulan As Integer)
-        Exec("INSERT INTO TBLNasabah (No_ID,Nama_Nasabah,Alamat,Telephone,TelegramID) VALUES('N001','Budi','Jl. Mawar 1','0812','')")
-        Exec("INSERT INTO PIUTANG_B_Nasabah (No_Rek,No_ID,Jenis,Realisasi,JW,JT,Pinjaman,Bunga,Angsuran,Adm,Materai,Tab_Wajib,TBS_Rek,Data_Lama,Jurnal_ID,Kas_ID) VALUES('00000001','N001','1','" &
-             Date.Today.AddMonths(-Bulan).ToString("yyyy-MM-dd") & "',12,'" & Date.Today.AddMonths(12 - Bulan).ToString("yyyy-MM-dd") & "',1200000,2,100000,0,0,0,'',0,'Auto','1101')")
-    End Sub
-
     ''' <summary>Opens Penerimaan Angsuran from its menu and list, and enters the loan number.</summary>
     Private Function Angsuran(ByVal No_Rek As String) As PB_Angsuran
         Dim f As PB_Angsuran = Nothing
@@ -17,7 +10,7 @@ Public Class InstalmentTests
                Forms.PB_Angsuran_List.btnNew.PerformClick()
                f = Forms.PB_Angsuran
                f.txtNo_Rek.Text = No_Rek
-               f.GetType.GetMethod("txtNo_Rek_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, New KeyEventArgs(Keys.Enter)})
+               Enter(f, "txtNo_Rek")
            End Sub)
         Return f
     End Function

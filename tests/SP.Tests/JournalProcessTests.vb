@@ -2,11 +2,6 @@
 Public Class JournalProcessTests
     Inherits TestBase
 
-    ''' <summary>Presses Enter in a box by running the form's own KeyDown handler of that box.</summary>
-    Private Shared Sub Enter(ByVal f As Form, ByVal Box As String)
-        f.GetType.GetMethod(Box & "_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, New KeyEventArgs(Keys.Enter)})
-    End Sub
-
     <Fact>
     Public Sub Teller_Rows_Of_The_Day_Become_Balanced_Journals()
         Exec("INSERT INTO TBLNasabah (No_ID,Nama_Nasabah,Alamat,Telephone) VALUES('N1','Budi','Jl. Mawar 1','0812')")

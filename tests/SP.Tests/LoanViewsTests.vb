@@ -12,11 +12,6 @@ Public Class LoanViewsTests
              Realisasi.ToString("yyyy-MM-dd") & "',12,'" & Realisasi.AddMonths(12).ToString("yyyy-MM-dd") & "',1200000,2,124000,0,0,0,'',0,'Auto','1101')")
     End Sub
 
-    ''' <summary>Presses Enter in a box by running the form's own KeyDown handler of that box.</summary>
-    Private Shared Sub Enter(ByVal f As Form, ByVal Box As String)
-        f.GetType.GetMethod(Box & "_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, New KeyEventArgs(Keys.Enter)})
-    End Sub
-
     ''' <summary>Opens Transaksi > Kredit > Perpanjangan and enters the loan's account.</summary>
     Private Function Perpanjang() As PB_Perpanjang
         ' The menu opens the screen inside the main window, so that window is shown first.

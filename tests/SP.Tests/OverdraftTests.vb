@@ -15,12 +15,6 @@ Public Class OverdraftTests
              "VALUES('" & No_Rek & "','" & No_Rek & "','" & Tgl.ToString("yyyy-MM-dd") & "','1000',0,0,0,'Pembukaan Rekening','00','admin','000000000')")
     End Sub
 
-    ''' <summary>Presses Enter in a box by running the form's own KeyDown handler of that box.</summary>
-    Private Shared Sub Enter(ByVal f As Form, ByVal Box As String, Optional ByVal Text As String = Nothing)
-        If Text IsNot Nothing Then f.Controls.Find(Box, True)(0).Text = Text
-        f.GetType.GetMethod(Box & "_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, New KeyEventArgs(Keys.Enter)})
-    End Sub
-
     <Fact>
     Public Sub Edited_Account_Saves()
         Editing = True
