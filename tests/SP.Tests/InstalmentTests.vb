@@ -43,10 +43,13 @@ Public Class InstalmentTests
     <Fact>
     Public Sub Proses_Tagihan_Writes_The_Bills_With_Their_Periode()
         Pinjaman(3)
+        ' 1,100,000 over 12 months: each instalment's principal rounds to 91,667, as SQL Server rounds it.
+        Exec("UPDATE PIUTANG_B_Nasabah SET Pinjaman=1100000")
         UI(Sub() Forms.MDI_Parent.ProsesTagihanToolStripMenuItem.PerformClick())
-        Dim Rows As DataTable = Table("SELECT Periode FROM PB_Multi_Payment WHERE No_Rek='00000001'")
+        Dim Rows As DataTable = Table("SELECT Periode,Pokok,Jml_Bulan FROM PB_Multi_Payment WHERE No_Rek='00000001'")
         Assert.Equal(1, Rows.Rows.Count)
-        Assert.Equal(CInt(Format(Date.Today.AddMonths(1), "MMyyyy")), CInt(Rows.Rows(0)(0)))
+        Assert.Equal(CInt(Format(Date.Today.AddMonths(1), "MMyyyy")), CInt(Rows.Rows(0)("Periode")))
+        Assert.Equal(91667D * CInt(Rows.Rows(0)("Jml_Bulan")), CDec(Rows.Rows(0)("Pokok")))
     End Sub
 
     <Fact>

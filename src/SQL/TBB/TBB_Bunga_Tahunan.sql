@@ -1,6 +1,6 @@
 CREATE VIEW TBB_Bunga_Bulanan AS
 SELECT Q.No_Rek, Q.Nama_Nasabah, Q.Saldo, Q.Suku_Bunga,
-       ROUND(Q.Saldo * Q.Suku_Bunga / 100 / 12, 0) AS Bunga,
+       ROUND(Q.Saldo * Q.Suku_Bunga / 100.0 / 12, 0) AS Bunga,
        Q.Tgl_Buka, Q.JT, Q.Jenis, Q.TBS_Rek
 FROM TBB_Nasabah_Q Q
 CROSS JOIN My_Setting S
