@@ -4,6 +4,7 @@ Imports System.Reflection
 Public Class Account_Category
     Public Status As String
     Dim cmdCategory As SqlCommand
+    Dim writeFailed As Boolean
     Public ID As Integer
     ''' <summary>
     ''' Proposes the next category ID as MAX(ID) + 1; an empty table returns DBNull, so the first
@@ -37,11 +38,14 @@ Public Class Account_Category
                 ' moves it to another ID.
                 .CommandText = "UPDATE Akun_Category SET ID=@ID,CategoryName=@Name Where ID=@ID"
             End If
+            writeFailed = False
             Try
                 .ExecuteNonQuery()
                 LOG("Edit/Insert", "Account Category", txtID.Text, 0, txtCategoryName.Text)
             Catch ex As Exception
                 MsgBox(System.Reflection.MethodBase.GetCurrentMethod().Name & " " & ex.Message, MsgBoxStyle.Critical)
+                writeFailed = True
+                Exit Sub
             End Try
         End With
         MsgBox("Data Tersimpan.", MsgBoxStyle.Information)
@@ -82,12 +86,15 @@ Public Class Account_Category
             .Connection = CONN.Open
             .CommandText = "Delete FROM Akun_Category Where ID=@ID"
             .Parameters.AddWithValue("@ID", txtID.Text)
+            writeFailed = False
             Try
                 .ExecuteNonQuery()
                 CONN.Close()
             Catch ex As Exception
                 MsgBox(System.Reflection.MethodBase.GetCurrentMethod().Name & " " & ex.Message, MsgBoxStyle.Critical)
                 CONN.Close()
+                writeFailed = True
+                Exit Sub
             End Try
         End With
         MsgBox("Data Terhapus.", MsgBoxStyle.Information)
@@ -145,6 +152,7 @@ Public Class Account_Category
         ' The tree in Account is reloaded after the write so it shows the change before this form
         ' closes.
         INS_Category()
+        If writeFailed Then Exit Sub
         Account.TREE_Category()
         CLEAR_TEXT()
         Me.Close()
@@ -153,6 +161,7 @@ Public Class Account_Category
         Msg = MsgBox("Yakin Akan Menghapus Kategori " & txtID.Text & "  " & txtCategoryName.Text & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo)
         If Msg = vbYes Then
             DELETE_Category()
+            If writeFailed Then Exit Sub
             Account.TREE_Category()
             CLEAR_TEXT()
             Me.Close()
