@@ -6,6 +6,7 @@ Public Class Anggota_Penarikan
     ''' </summary>
     Public Status As String
     Public SaldoLalu, Nominal, Saldo As Double
+    Private SimpanGagal As Boolean
 
     Sub GET_NUM()
         Dim cmd As New SqlClient.SqlCommand
@@ -68,6 +69,7 @@ Public Class Anggota_Penarikan
                 CONN.Close()
             Catch myerror As Exception
                 MsgBox(System.Reflection.MethodBase.GetCurrentMethod().Name & " " & myerror.Message, MsgBoxStyle.Critical)
+                SimpanGagal = True
                 CONN.Close()
             End Try
         End With
@@ -151,9 +153,8 @@ Public Class Anggota_Penarikan
 
     End Sub
     Sub HITUNG_Saldo()
-        If txtNominal.Text <> "" Then
-            ' Needs txtSaldo_Lalu to hold a number, so a member and savings type must be chosen
-            ' before an amount is typed.
+        If txtNominal.Text <> "" AndAlso txtSaldo_Lalu.Text <> "" Then
+            ' Runs only once a member and savings type have filled txtSaldo_Lalu with a number.
             SaldoLalu = CDbl(txtSaldo_Lalu.Text)
             Nominal = CDbl(txtNominal.Text)
             Saldo = SaldoLalu - Nominal
@@ -202,6 +203,7 @@ Public Class Anggota_Penarikan
                 CONN.Close()
             Catch myerror As Exception
                 MsgBox(System.Reflection.MethodBase.GetCurrentMethod().Name & " " & myerror.Message, MsgBoxStyle.Critical)
+                SimpanGagal = True
                 CONN.Close()
             End Try
         End With
@@ -233,6 +235,7 @@ Public Class Anggota_Penarikan
         Catch e As Exception
             MsgBox(System.Reflection.MethodBase.GetCurrentMethod().Name & " " & e.Message, MsgBoxStyle.Critical)
         End Try
+        CONN.Close()
 
     End Sub
     Sub GET_PARAMETER()
@@ -432,12 +435,17 @@ Public Class Anggota_Penarikan
     End Sub
 
     Private Sub btnSimpan_Click(sender As Object, e As EventArgs) Handles btnSimpan.Click
+        SimpanGagal = False
         If Status = "New" Then
             ' The placeholder row must exist before UPDATE_Simpanan, which only updates by NoTrx
-            ' and would touch no row otherwise.
+            ' and would touch no row otherwise. Once inserted, a retry after a failed update only
+            ' updates it.
             INS_NUM()
+            If SimpanGagal Then Exit Sub
+            Status = "Edit"
         End If
         UPDATE_Simpanan()
+        If SimpanGagal Then Exit Sub
         LOG("Insert", "Simpanan Anggota", txtNo_Trx.Text & " Anggota:" & txtNoAnggota.Text, txtNominal.Text, cboJenis.Text)
         Msg = MsgBox("Print Bukti?", vbQuestion + vbYesNo)
         If Msg = vbYes Then
@@ -461,6 +469,7 @@ Public Class Anggota_Penarikan
         ' Resets the screen for the next withdrawal, with a fresh transaction number and an
         ' updated list.
         CLEAR_Text()
+        btnSimpan.Enabled = False
         Status = "New"
         MsgBox("Data Tersimpan", MsgBoxStyle.Information)
         Anggota_Simpanan_List.btnRefresh.PerformClick()
