@@ -4,6 +4,7 @@ Imports System.Data.SqlClient
 Public Class Anggota_Simpanan
     Public Status As String
     Public SaldoLalu, Nominal, Saldo As Double
+    Private SimpanGagal As Boolean
     'Membuat No Transaksi Otomatis
     Sub GET_NUM()
         Dim ZERO As String
@@ -60,6 +61,7 @@ Public Class Anggota_Simpanan
                 CONN.Close()
             Catch ex As Exception
                 MsgBox(Reflection.MethodInfo.GetCurrentMethod.Name + " " + ex.Message, MsgBoxStyle.Critical)
+                SimpanGagal = True
                 CONN.Close()
             End Try
         End With
@@ -141,7 +143,7 @@ Public Class Anggota_Simpanan
         End Try
     End Sub
     Public Sub HITUNG_Saldo()
-        If txtNominal.Text = "" Then
+        If Not IsNumeric(txtNominal.Text) Or Not IsNumeric(txtSaldo_Lalu.Text) Then
         Else
             ' Reads the comma-grouped text back as numbers, so "1,500,000" plus "250,000" gives
             ' 1750000, shown as "1,750,000".
@@ -181,6 +183,7 @@ Public Class Anggota_Simpanan
                 CONN.Close()
             Catch ex As Exception
                 MsgBox(Reflection.MethodInfo.GetCurrentMethod.Name + " " + ex.Message, MsgBoxStyle.Critical)
+                SimpanGagal = True
                 CONN.Close()
             End Try
         End With
@@ -358,7 +361,7 @@ Public Class Anggota_Simpanan
     Private Sub txtNominal_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNominal.KeyDown
         ' Save stays disabled, as set in the designer, until Enter is pressed on a non-empty
         ' amount. This is the only place it gets enabled.
-        If e.KeyCode = Keys.Enter And txtNominal.Text <> "" Then
+        If e.KeyCode = Keys.Enter And IsNumeric(txtNominal.Text) Then
             HITUNG_Saldo()
             ' The amount is reformatted after the balance is computed. The new text raises
             ' TextChanged, which runs HITUNG_Saldo again on the grouped value.
@@ -393,12 +396,17 @@ Public Class Anggota_Simpanan
     End Sub
 
     Private Sub btnSimpan_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSimpan.Click
+        SimpanGagal = False
         If Status = "New" Then
             ' INS_NUM must run before UPDATE_Simpanan. The update matches on NoTrx and changes
-            ' nothing if the row was never inserted.
+            ' nothing if the row was never inserted. Once inserted, a retry after a failed update
+            ' only updates it.
             INS_NUM()
+            If SimpanGagal Then Exit Sub
+            Status = "Edit"
         End If
         UPDATE_Simpanan()
+        If SimpanGagal Then Exit Sub
         LOG("Insert", "Simpanan Anggota", txtNo_Trx.Text & " Anggota:" & txtNoAnggota.Text, CDbl(txtNominal.Text), cboJenis.Text)
         ' With Auto_Print off, No is the default button, so pressing Enter does not print. With it
         ' on, Yes is the default.
