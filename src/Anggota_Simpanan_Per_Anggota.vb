@@ -18,6 +18,8 @@ Public Class Anggota_Simpanan_Per_Anggota
                     DG_SIMPANAN()
                     btnPrint.Focus()
                 Else
+                    txtNama.Text = ""
+                    DG.DataSource = Nothing
                     MsgBox("Anggota tidak ditemukan. tekan F5 untuk mencari!")
                 End If
                 ' The connection is closed on both the found and not-found paths, and again in the
@@ -125,11 +127,11 @@ Public Class Anggota_Simpanan_Per_Anggota
 
     Private Sub txtNoRek_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtNo_Anggota.KeyDown
         If e.KeyCode = Keys.Enter Then
-            ' An empty number opens TBS_Nasabah_List, while F5 opens Anggota_List as the not-found
+            ' An empty number opens Anggota_List, the same list F5 opens as the not-found
             ' message suggests.
             If txtNo_Anggota.Text = "" Then
-                With TBS_Nasabah_List
-                    .Status_Form = "From TBS Transaksi Per Nasabah"
+                With Anggota_List
+                    .Status_Form = "From Laporan Simpanan"
                     If Mode <> "Basic" Then .MdiParent = MDI_Parent
                     .Show()
                     .Focus()
