@@ -44,6 +44,7 @@ Public Class Buku_Besar
                 daJurnal.Fill(dsJurnal, "MDT_Jurnal")
                 dtJurnal = dsJurnal.Tables("MDT_Jurnal")
             Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
             CONN.Close()
         End With
@@ -266,11 +267,17 @@ Public Class Buku_Besar
                 txtNokun.Select()
             End If
         Catch ex As Exception
+            txtNakun.Text = ""
+            MsgBox(ex.Message)
         End Try
         CONN.Close()
     End Sub
     Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
         strSQLDetail = "Select * From QJurnal_Detail Where KodeAkun=@KodeAkun AND Tanggal BETWEEN @Dari AND @Sampai Order By No_Trx"
+
+        If txtNokun.Text <> "" Then
+            CEK_Akun()
+        End If
 
         ' An empty name means no account was confirmed, so the account finder opens instead.
         If txtNakun.Text <> "" Then
