@@ -35,10 +35,10 @@ Public Class Buku_Besar_Rekap
             Try
                 .Connection = CONN.Open()
                 .Parameters.Clear()
-                ' The dates are sent as the short-format text shown in the pickers, so the server
-                ' converts them.
-                .Parameters.AddWithValue("@Dari", dtDari.Text)
-                .Parameters.AddWithValue("@Sampai", dtSampai.Text)
+                ' The dates are sent as the date part of the pickers' values, so the server gets
+                ' typed dates.
+                .Parameters.AddWithValue("@Dari", dtDari.Value.Date)
+                .Parameters.AddWithValue("@Sampai", dtSampai.Value.Date)
                 .Parameters.AddWithValue("@KodeAkun", Convert.ToString(txtNokun.Text))
 
                 .CommandText = strSQLBB_Rekap
@@ -60,8 +60,8 @@ Public Class Buku_Besar_Rekap
             Try
                 .Connection = CONN.Open()
                 .Parameters.Clear()
-                .Parameters.AddWithValue("@Dari", dtDari.Text)
-                .Parameters.AddWithValue("@Sampai", dtSampai.Text)
+                .Parameters.AddWithValue("@Dari", dtDari.Value.Date)
+                .Parameters.AddWithValue("@Sampai", dtSampai.Value.Date)
                 .Parameters.AddWithValue("@KodeAkun", Convert.ToString(txtNokun.Text))
 
                 .CommandText = strSQLBB_RekapQ
@@ -96,7 +96,7 @@ Public Class Buku_Besar_Rekap
             .ExecuteNonQuery()
         End With
 
-        SaldoAwal = Awal
+        Awal = Before
         If dtBB_RekapQ.Rows.Count > 0 Then
 
             Dim RowCount As Integer = dtBB_RekapQ.Rows.Count
@@ -230,7 +230,7 @@ Public Class Buku_Besar_Rekap
             ' Uses Tanggal < @Dari, while the period sums use BETWEEN, which includes both ends.
             ' Each entry is therefore counted either before the period or within it, never both.
             .CommandText = "Select Sum(Debet) From Jurnal_Detail Where Tanggal< @Dari AND KodeAkun=@KodeAkun"
-            .Parameters.AddWithValue("@Dari", dtDari.Text)
+            .Parameters.AddWithValue("@Dari", dtDari.Value.Date)
             .Parameters.AddWithValue("@KodeAkun", Convert.ToString(txtNokun.Text))
             Try
                 Reader = cmdSumJurnal.ExecuteReader
@@ -255,7 +255,7 @@ Public Class Buku_Besar_Rekap
         With cmdSumJurnal
             .Connection = CONN.Open()
             .CommandText = "Select Sum(Kredit) From Jurnal_Detail Where Tanggal< @Dari And KodeAkun=@KodeAkun"
-            .Parameters.AddWithValue("@Dari", dtDari.Text)
+            .Parameters.AddWithValue("@Dari", dtDari.Value.Date)
             .Parameters.AddWithValue("@KodeAkun", Convert.ToString(txtNokun.Text))
             txtSumKredit.Clear()
             Try
@@ -293,8 +293,8 @@ Public Class Buku_Besar_Rekap
             .Connection = CONN.Open()
             .CommandText = "Select Sum(Debet) From Jurnal_Detail Where KodeAkun=@KodeAkun AND Tanggal BETWEEN @Dari AND @Sampai"
             .Parameters.AddWithValue("@KodeAkun", Convert.ToString(txtNokun.Text))
-            .Parameters.AddWithValue("@Dari", dtDari.Text)
-            .Parameters.AddWithValue("@Sampai", dtSampai.Text)
+            .Parameters.AddWithValue("@Dari", dtDari.Value.Date)
+            .Parameters.AddWithValue("@Sampai", dtSampai.Value.Date)
             txtSumDebet.Clear()
             Try
                 Reader = cmdSumJurnal.ExecuteReader
@@ -319,8 +319,8 @@ Public Class Buku_Besar_Rekap
             .Connection = CONN.Open()
             .CommandText = "Select Sum(Kredit) From Jurnal_Detail Where KodeAkun=@KodeAkun AND Tanggal BETWEEN @Dari AND @Sampai"
             .Parameters.AddWithValue("@KodeAkun", Convert.ToString(txtNokun.Text))
-            .Parameters.AddWithValue("@Dari", dtDari.Text)
-            .Parameters.AddWithValue("@Sampai", dtSampai.Text)
+            .Parameters.AddWithValue("@Dari", dtDari.Value.Date)
+            .Parameters.AddWithValue("@Sampai", dtSampai.Value.Date)
             txtSumKredit.Clear()
             Try
                 Reader = cmdSumJurnal.ExecuteReader
@@ -393,7 +393,12 @@ Public Class Buku_Besar_Rekap
             SUM_DEBET()
             SUM_KREDIT()
             HITUNG_Saldo()
-            ProsesRekap()
+            btnRefresh.Enabled = False
+            Try
+                ProsesRekap()
+            Finally
+                btnRefresh.Enabled = True
+            End Try
 
             ' Reads BB_Rekap only after ProsesRekap has rebuilt it.
             SELECT_BB_Rekap()

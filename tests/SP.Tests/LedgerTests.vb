@@ -54,6 +54,24 @@ Public Class LedgerTests
     End Sub
 
     <Fact>
+    Public Sub Buku_Besar_Rekap_Starts_Its_Running_Balance_From_The_Balance_Before_The_Period()
+        BKM(100000)
+        Exec("UPDATE Jurnal_Detail SET Tanggal='2020-01-01'")
+        BKM(200000)
+        Utama()
+        Dim Saldo As Object = Nothing
+        UI(Sub()
+               Forms.MDI_Parent.mnuLABB.PerformClick()
+               Forms.Buku_Besar.txtNokun.Text = "1101"
+               Forms.Buku_Besar.txtNakun.Text = "Kas"
+               Forms.Buku_Besar.btnRekap.PerformClick()
+               Forms.Buku_Besar_Rekap.btnRefresh.PerformClick()
+               Saldo = Forms.Buku_Besar_Rekap.DGJurnal.Rows(0).Cells(5).Value
+           End Sub)
+        Assert.Equal(300000D, Saldo)
+    End Sub
+
+    <Fact>
     Public Sub Proses_Komparatif_Stores_The_Month_Balances()
         BKM(100000)
         BKM(200000)
