@@ -9,7 +9,7 @@ Partial Public Class DB_Upgrade
     ''' Drops and recreates each reporting view in a fixed order, one statement per call. Each step
     ''' sits in its own Try, so a failure in one step does not stop the next. A drop and its create
     ''' are not wrapped in a transaction. Errors whose message contains "already" are ignored, most
-    ''' others are appended to FileName, and some drop failures are ignored without any log entry.
+    ''' others are appended to FileName, and some drops pass over a missing view without a log entry.
     ''' Running the method again repeats every step.
     ''' </summary>
     Public Sub CREATE_VIEW()
@@ -27,17 +27,19 @@ Partial Public Class DB_Upgrade
                 ' failure is a line in the log.
                 .Connection = CONN.Open
                 ' DROP VIEW has no existence test here, so it raises an error on a database that
-                ' never had this view. The empty Catch absorbs that error so the create below
-                ' still runs.
+                ' never had this view. The Catch passes over that error so the create below
+                ' still runs, and logs any other server error from the drop.
                 .CommandText = "DROP VIEW [dbo].[TBJ_Max]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 ' The connection is assigned inside the Try, so a failure from CONN.Open counts as
-                ' a step error like any other. It is silent for a drop with an empty Catch and
-                ' logged for a create. If the server cannot be reached, every create adds a log
+                ' a step error like any other. A drop logs it unless it is a missing view, and a
+                ' create logs it. If the server cannot be reached, every create adds a log
                 ' line and the method still runs to the end.
                 .Connection = CONN.Open
                 ' The path is built by plain concatenation, so SQLFile has to end with a path
@@ -55,8 +57,8 @@ Partial Public Class DB_Upgrade
                 ' The test is a case-sensitive substring match on the message text. Any error
                 ' whose message contains "already" is dropped, whatever caused it, and a server
                 ' message worded in another language will not match and will be logged. If the
-                ' name belongs to an object of another kind, the silent drop above fails and this
-                ' create's "already" error is hidden too, so the step leaves nothing in the log.
+                ' name belongs to an object of another kind, the drop above fails and logs that
+                ' failure, while this create's "already" error is hidden.
                 If ex.Message.ToString.Contains("already") Then
 
                 Else
@@ -74,7 +76,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Anggota_Daftar_Q]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -92,7 +96,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Saham_Tahunan_Q]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -112,7 +118,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Anggota_Daftar_Q_Periodic]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -132,7 +140,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Piutang_B_Perpanjang_Q]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -152,7 +162,7 @@ Partial Public Class DB_Upgrade
                 ' view that does not exist fails with a message that does not say "already". On a
                 ' database without this view, that adds a log line here even when the create below
                 ' succeeds. The same holds for every other drop that carries this check instead of
-                ' an empty Catch.
+                ' the missing-view test.
                 .Connection = CONN.Open
                 .CommandText = "DROP VIEW [dbo].[Piutang_B_Anuitas]"
                 .ExecuteNonQuery()
@@ -708,7 +718,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Periodic_Anggota_Daftar_Q]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             ' The extension here is .VIW, not .sql. The name and extension must match the file on
             ' disk, or ReadAllText fails and the step is logged.
@@ -876,14 +888,16 @@ Partial Public Class DB_Upgrade
                     System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
                 End If
             End Try
-            ' The drops from here through Kls4 use an empty Catch again, so a view that is missing
-            ' at drop time leaves no log line.
+            ' The drops from here through Kls4 pass over a missing view again, so a view that is
+            ' missing at drop time leaves no log line.
             Try
                 .Connection = CONN.Open
                 .CommandText = "DROP VIEW [dbo].[TBS_Max_Transaksi]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -904,7 +918,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[TBS_Max]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -923,7 +939,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[TBJ_Bunga_Auto_Q]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -957,7 +975,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[CEK_KRK]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -976,7 +996,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[CEK_KRK_Trx]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -994,7 +1016,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[CEK_PBH]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1012,7 +1036,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[CEK_PBR]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1031,7 +1057,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[CEK_TBS]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1049,7 +1077,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[CEK_TBS_Duplicate]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1068,7 +1098,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[CEK_TBJ_Trx]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1087,7 +1119,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[CEK_TBJ]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1106,7 +1140,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[CEK_TBB]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1125,7 +1161,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Piutang_B_Max]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1143,7 +1181,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Piutang_B_Lunas]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1161,7 +1201,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Piutang_B_SMS_All]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1179,7 +1221,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Piutang_B_SMS_NotSend]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1198,7 +1242,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[TBS_SMS]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1217,7 +1263,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[rpt_A_Kas]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1238,7 +1286,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Periodic_TBS_Sum_Trx]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1257,7 +1307,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Periodic_TBS_Sum_Bunga]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1275,7 +1327,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Periodic_TBS_Sum_Adm]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1293,7 +1347,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Periodic_TBS_Sum_Pajak]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1312,7 +1368,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Periodic_TBS_Sum_Transaksi2]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1330,7 +1388,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Periodic_TBS_Nasabah_Q2]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1354,7 +1414,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Kls1]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1372,7 +1434,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Kls2]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1390,7 +1454,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Kls3]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1408,7 +1474,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Kls4]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1534,14 +1602,16 @@ Partial Public Class DB_Upgrade
                     System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
                 End If
             End Try
-            ' From here to the end of the method, every drop uses an empty Catch, and only create
-            ' failures are logged.
+            ' From here to the end of the method, every drop passes over a missing view and logs
+            ' its other server errors, as every create logs its failures.
             Try
                 .Connection = CONN.Open
                 .CommandText = "DROP VIEW [dbo].[TBB_Update_JT]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1560,7 +1630,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[rpt_Neraca_Lajur]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1578,7 +1650,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Periodic_Piutang_B_Perpanjang_Q]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1596,7 +1670,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Periodic_Piutang_B_Nasabah_Q]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1614,7 +1690,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Periodic_Piutang_B_Tunggakan]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1632,7 +1710,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Piutang_B_Tunggakan]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1653,7 +1733,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Periodic_Klasifikasi_Detail]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1671,7 +1753,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Periodic_Klasifikasi_Sum]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1689,7 +1773,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Periodic_Klasifikasi_NPL_Sum]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1720,7 +1806,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[TBS_Nasabah_Adm]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1738,7 +1826,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[TBB_Transaksi_Periodic_SelectedPeriod_SUM]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
 
             Try
@@ -1757,7 +1847,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[PIUTANG_B_Tunggakan_Android]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1778,7 +1870,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[System_Settings]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1797,7 +1891,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[PIUTANG_B_Header_Q]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1815,7 +1911,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Anggota_SHU]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1833,7 +1931,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Piutang_B_Header_CurrentMonth]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1851,7 +1951,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[PB_Multi_Payment_Q]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1869,7 +1971,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[PB_Tagihan_Bln]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1887,7 +1991,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[PB_Tagihan_Bln_1]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1905,7 +2011,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[PB_Tagihan_Bln_2]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1923,7 +2031,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Aktiva_Daftar_Q]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 .Connection = CONN.Open
@@ -1941,7 +2051,9 @@ Partial Public Class DB_Upgrade
                 .CommandText = "DROP VIEW [dbo].[Aktiva_Penyusutan_Q]"
                 .ExecuteNonQuery()
             Catch ex As Exception
-
+                If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                    System.IO.File.AppendAllText(FileName, String.Format("{0}{1}", System.Environment.NewLine, "  -" & ex.Message))
+                End If
             End Try
             Try
                 ' This is the last step. The method returns no result, so the log file is the only

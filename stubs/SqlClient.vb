@@ -538,6 +538,13 @@ Namespace Global.System.Data.SqlClient
             MyBase.New(message)
         End Sub
 
+        ''' <summary>SQL Server's error number where the program tests it: 3701 for a DROP of a view that does not exist.</summary>
+        Public ReadOnly Property Number As Integer
+            Get
+                Return If(Message.StartsWith("no such view"), 3701, 0)
+            End Get
+        End Property
+
         ''' <summary>SQLite's message without its "SQLite error" first line.</summary>
         Friend Shared Function MessageOf(ByVal ex As Exception) As String
             Dim Lines() As String = ex.Message.Split(New Char() {ControlChars.Cr, ControlChars.Lf}, StringSplitOptions.RemoveEmptyEntries)
