@@ -22,7 +22,7 @@ Partial Public Class DB_Upgrade
             Dim myCommand As New SqlCommand
             With myCommand
                 .Connection = CONN.Open
-                .CommandText = "ALTER TABLE Anggota_Daftar ALTER COLUMN NoAnggota int NOT NULL"
+                .CommandText = "IF OBJECT_ID('PK_Anggota_Daftar') IS NULL ALTER TABLE Anggota_Daftar ALTER COLUMN NoAnggota int NOT NULL"
                 .ExecuteNonQuery()
                 ' This fails when the table already has a primary key, and that message contains
                 ' "already", so a repeat run leaves no log entry. It also fails when NoAnggota
@@ -48,7 +48,7 @@ Partial Public Class DB_Upgrade
                 .Connection = CONN.Open
                 ' NoTrx is fixed at nvarchar(50) NOT NULL before the key. A NULL row or a value
                 ' longer than 50 characters makes the change fail, and the key is then skipped.
-                .CommandText = "ALTER TABLE Anggota_Simpanan ALTER COLUMN NoTrx nvarchar(50) NOT NULL"
+                .CommandText = "IF OBJECT_ID('PK_Anggota_Simpanan') IS NULL ALTER TABLE Anggota_Simpanan ALTER COLUMN NoTrx nvarchar(50) NOT NULL"
                 .ExecuteNonQuery()
                 .CommandText = "ALTER TABLE Anggota_Simpanan  ADD CONSTRAINT PK_Anggota_Simpanan PRIMARY KEY CLUSTERED (NoTrx)"
                 .ExecuteNonQuery()
@@ -66,7 +66,7 @@ Partial Public Class DB_Upgrade
                 .Connection = CONN.Open
                 ' Kode is set to two characters before it becomes the key. Any stored code longer
                 ' than two characters makes the change fail, and the key step fails with it.
-                .CommandText = "ALTER TABLE Anggota_Simpanan_Jenis ALTER COLUMN Kode nvarchar(2) NOT NULL"
+                .CommandText = "IF OBJECT_ID('PK_Anggota_Simpanan_Jenis') IS NULL ALTER TABLE Anggota_Simpanan_Jenis ALTER COLUMN Kode nvarchar(2) NOT NULL"
                 .ExecuteNonQuery()
                 .CommandText = "ALTER TABLE Anggota_Simpanan_Jenis  ADD CONSTRAINT PK_Anggota_Simpanan_Jenis PRIMARY KEY CLUSTERED (Kode)"
                 .ExecuteNonQuery()
@@ -84,7 +84,7 @@ Partial Public Class DB_Upgrade
                 .Connection = CONN.Open
                 ' numeric(18, 0) holds whole numbers of up to 18 digits. A NULL or a value with a
                 ' fractional part makes the change fail.
-                .CommandText = "ALTER TABLE Klasifikasi ALTER COLUMN Klasifikasi_ID numeric(18, 0) NOT NULL"
+                .CommandText = "IF OBJECT_ID('PK_Klasifikasi') IS NULL ALTER TABLE Klasifikasi ALTER COLUMN Klasifikasi_ID numeric(18, 0) NOT NULL"
                 .ExecuteNonQuery()
                 .CommandText = "ALTER TABLE Klasifikasi  ADD CONSTRAINT PK_Klasifikasi PRIMARY KEY CLUSTERED (Klasifikasi_ID)"
                 .ExecuteNonQuery()
@@ -102,7 +102,7 @@ Partial Public Class DB_Upgrade
                 .Connection = CONN.Open
                 ' No ALTER COLUMN comes before this key, so it relies on No_Trx already being NOT
                 ' NULL and free of duplicates. A later step changes this column to nvarchar(50)
-                ' NOT NULL, after the key is in place.
+                ' NOT NULL only while this key is absent.
                 .CommandText = "ALTER TABLE PIUTANG_B_Header  ADD CONSTRAINT PK_PIUTANG_B_Header PRIMARY KEY CLUSTERED (No_Trx)"
                 .ExecuteNonQuery()
             End With
@@ -119,7 +119,7 @@ Partial Public Class DB_Upgrade
                 .Connection = CONN.Open
                 ' Kode becomes nvarchar(5) NOT NULL. The codes '3' and '4' that later steps write
                 ' to Piutang_B_Jenis fit within five characters.
-                .CommandText = "ALTER TABLE PIUTANG_B_Jenis ALTER COLUMN Kode nvarchar(5) NOT NULL"
+                .CommandText = "IF OBJECT_ID('PK_PIUTANG_B_Jenis') IS NULL ALTER TABLE PIUTANG_B_Jenis ALTER COLUMN Kode nvarchar(5) NOT NULL"
                 .ExecuteNonQuery()
                 .CommandText = "ALTER TABLE PIUTANG_B_Jenis  ADD CONSTRAINT PK_PIUTANG_B_Jenis PRIMARY KEY CLUSTERED (Kode)"
                 .ExecuteNonQuery()
@@ -153,7 +153,7 @@ Partial Public Class DB_Upgrade
                 .Connection = CONN.Open
                 ' No_Rek becomes nvarchar(12) NOT NULL. An account number longer than 12
                 ' characters, or a NULL, makes the change fail, and the key is not attempted.
-                .CommandText = "ALTER TABLE PIUTANG_B_Nasabah ALTER COLUMN No_Rek nvarchar(12) NOT NULL"
+                .CommandText = "IF OBJECT_ID('PK_PIUTANG_B_Nasabah') IS NULL ALTER TABLE PIUTANG_B_Nasabah ALTER COLUMN No_Rek nvarchar(12) NOT NULL"
                 .ExecuteNonQuery()
                 .CommandText = "ALTER TABLE PIUTANG_B_Nasabah  ADD CONSTRAINT PK_PIUTANG_B_Nasabah PRIMARY KEY CLUSTERED (No_Rek)"
                 .ExecuteNonQuery()
@@ -170,7 +170,7 @@ Partial Public Class DB_Upgrade
             With myCommand
                 .Connection = CONN.Open
                 ' This relies on No_Trx already being NOT NULL and unique. A later step changes
-                ' this column's type as well.
+                ' this column's type only while this key is absent.
                 .CommandText = "ALTER TABLE TB_Header  ADD CONSTRAINT PK_TB_Header PRIMARY KEY CLUSTERED (No_Trx)"
                 .ExecuteNonQuery()
             End With
@@ -187,7 +187,7 @@ Partial Public Class DB_Upgrade
                 .Connection = CONN.Open
                 ' A clustered key on nvarchar(255) stays within SQL Server's 900-byte key limit:
                 ' 255 characters × 2 bytes = 510 bytes.
-                .CommandText = "ALTER TABLE TBJ_Nasabah ALTER COLUMN No_Rek nvarchar(255) NOT NULL"
+                .CommandText = "IF OBJECT_ID('PK_TBJ_Nasabah') IS NULL ALTER TABLE TBJ_Nasabah ALTER COLUMN No_Rek nvarchar(255) NOT NULL"
                 .ExecuteNonQuery()
                 .CommandText = "ALTER TABLE TBJ_Nasabah  ADD CONSTRAINT PK_TBJ_Nasabah PRIMARY KEY CLUSTERED (No_Rek)"
                 .ExecuteNonQuery()
@@ -220,7 +220,7 @@ Partial Public Class DB_Upgrade
                 .Connection = CONN.Open
                 ' No_ID becomes nvarchar(12) NOT NULL. An ID longer than 12 characters, or a NULL,
                 ' makes the change fail, and the key step is skipped.
-                .CommandText = "ALTER TABLE TBLNasabah ALTER COLUMN No_ID nvarchar(12) NOT NULL"
+                .CommandText = "IF OBJECT_ID('PK_TBLNasabah') IS NULL ALTER TABLE TBLNasabah ALTER COLUMN No_ID nvarchar(12) NOT NULL"
                 .ExecuteNonQuery()
                 .CommandText = "ALTER TABLE TBLNasabah  ADD CONSTRAINT PK_TBLNasabah PRIMARY KEY CLUSTERED (No_ID)"
                 .ExecuteNonQuery()
@@ -239,7 +239,7 @@ Partial Public Class DB_Upgrade
                 ' Kode is set to five characters before it becomes the key. The refill of this
                 ' table later in the method writes four-character codes. The key added here makes
                 ' any repeated code in that refill fail.
-                .CommandText = "ALTER TABLE TBS_Jenis_Trx ALTER COLUMN Kode nvarchar(5) NOT NULL"
+                .CommandText = "IF OBJECT_ID('PK_TBS_Jenis_Trx') IS NULL ALTER TABLE TBS_Jenis_Trx ALTER COLUMN Kode nvarchar(5) NOT NULL"
                 .ExecuteNonQuery()
                 .CommandText = "ALTER TABLE TBS_Jenis_Trx  ADD CONSTRAINT PK_TBS_Jenis_Trx PRIMARY KEY CLUSTERED (Kode)"
                 .ExecuteNonQuery()
@@ -257,7 +257,7 @@ Partial Public Class DB_Upgrade
                 .Connection = CONN.Open
                 ' As with TBJ_Nasabah, the key is 255 characters × 2 bytes = 510 bytes, under the
                 ' 900-byte limit.
-                .CommandText = "ALTER TABLE TBS_Nasabah ALTER COLUMN No_Rek nvarchar(255) NOT NULL"
+                .CommandText = "IF OBJECT_ID('PK_TBS_Nasabah') IS NULL ALTER TABLE TBS_Nasabah ALTER COLUMN No_Rek nvarchar(255) NOT NULL"
                 .ExecuteNonQuery()
                 .CommandText = "ALTER TABLE TBS_Nasabah  ADD CONSTRAINT PK_TBS_Nasabah PRIMARY KEY CLUSTERED (No_Rek)"
                 .ExecuteNonQuery()
@@ -730,7 +730,7 @@ Partial Public Class DB_Upgrade
             With myCommand
                 .Connection = CONN.Open
                 ' This relies on No_Trx already being NOT NULL and unique. A later step changes
-                ' the column's type as well.
+                ' the column's type only while this key is absent.
                 .CommandText = "ALTER TABLE KRK_Perpanjang  ADD CONSTRAINT PK_KRK_Perpanjang PRIMARY KEY CLUSTERED (No_Trx)"
                 .ExecuteNonQuery()
             End With
@@ -789,8 +789,8 @@ Partial Public Class DB_Upgrade
             Dim myCommand As New SqlCommand
             With myCommand
                 .Connection = CONN.Open
-                ' This relies on No_Trx being NOT NULL and unique. A later step also sets this
-                ' column to nvarchar(50) NOT NULL.
+                ' This relies on No_Trx being NOT NULL and unique. A later step sets this
+                ' column to nvarchar(50) NOT NULL only while this key is absent.
                 .CommandText = "ALTER TABLE TBB_Transaksi  ADD CONSTRAINT PK_TBB_Transaksi PRIMARY KEY CLUSTERED (No_Trx)"
                 .ExecuteNonQuery()
             End With
@@ -1990,12 +1990,16 @@ Partial Public Class DB_Upgrade
             Dim myCommand As New SqlCommand
             With myCommand
                 .Connection = CONN.Open
-                ' The Catch is empty. Any failure here is neither logged nor counted. Existing
-                ' rows get 0.
+                ' Any failure here is counted and logged. Existing rows get 0.
                 .CommandText = "IF COL_LENGTH('TBB_Nasabah', 'Bunga_B1') IS NULL ALTER TABLE TBB_Nasabah ADD [Bunga_B1] bit  NOT NULL Default(0)"
                 .ExecuteNonQuery()
             End With
         Catch ex As Exception
+            ErrorCount += 1
+            If ex.Message.ToString.Contains("already") Then
+            Else
+                System.IO.File.AppendAllText(FileName, Environment.NewLine & "  -" & ex.Message)
+            End If
         End Try
 
         Try
@@ -2438,29 +2442,29 @@ Partial Public Class DB_Upgrade
                 ' All 21 conversions share one Try. The first failure skips every table after it
                 ' in this list, so the order decides which tables are changed. Each conversion
                 ' fails if that table holds a NULL No_Trx or a value longer than 50 characters.
-                .CommandText = "ALTER TABLE KRK_Perpanjang ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
+                .CommandText = "IF OBJECT_ID('PK_KRK_Perpanjang') IS NULL ALTER TABLE KRK_Perpanjang ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
                 .ExecuteNonQuery()
                 .CommandText = "ALTER TABLE KRK_Perpanjang_Periodic ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
                 .ExecuteNonQuery()
-                .CommandText = "ALTER TABLE KRK_Transaksi ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
+                .CommandText = "IF OBJECT_ID('PK_KRK_Transaksi') IS NULL ALTER TABLE KRK_Transaksi ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
                 .ExecuteNonQuery()
                 .CommandText = "ALTER TABLE KRK_Transaksi_Periodic ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
                 .ExecuteNonQuery()
-                .CommandText = "ALTER TABLE PIUTANG_B_Header ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
+                .CommandText = "IF OBJECT_ID('PK_PIUTANG_B_Header') IS NULL ALTER TABLE PIUTANG_B_Header ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
                 .ExecuteNonQuery()
                 .CommandText = "ALTER TABLE PIUTANG_B_Header_Periodic ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
                 .ExecuteNonQuery()
-                .CommandText = "ALTER TABLE PIUTANG_B_Kurang ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
+                .CommandText = "IF OBJECT_ID('PK_PIUTANG_B_Kurang') IS NULL ALTER TABLE PIUTANG_B_Kurang ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
                 .ExecuteNonQuery()
                 .CommandText = "ALTER TABLE PIUTANG_B_Perpanjang ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
                 .ExecuteNonQuery()
                 .CommandText = "ALTER TABLE PIUTANG_B_Perpanjang_Periodic ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
                 .ExecuteNonQuery()
-                .CommandText = "ALTER TABLE TB_Header ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
+                .CommandText = "IF OBJECT_ID('PK_TB_Header') IS NULL ALTER TABLE TB_Header ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
                 .ExecuteNonQuery()
                 .CommandText = "ALTER TABLE TB_Header_Periodic ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
                 .ExecuteNonQuery()
-                .CommandText = "ALTER TABLE TBB_Transaksi ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
+                .CommandText = "IF OBJECT_ID('PK_TBB_Transaksi') IS NULL ALTER TABLE TBB_Transaksi ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
                 .ExecuteNonQuery()
                 .CommandText = "ALTER TABLE TBB_Transaksi_Periodic ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
                 .ExecuteNonQuery()
@@ -2470,13 +2474,13 @@ Partial Public Class DB_Upgrade
                 .ExecuteNonQuery()
                 .CommandText = "ALTER TABLE TBJ_Bunga_Auto_Periodic ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
                 .ExecuteNonQuery()
-                .CommandText = "ALTER TABLE TBJ_Transaksi ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
+                .CommandText = "IF OBJECT_ID('PK_TBJ_Transaksi') IS NULL ALTER TABLE TBJ_Transaksi ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
                 .ExecuteNonQuery()
                 .CommandText = "ALTER TABLE TBJ_Transaksi_Periodic ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
                 .ExecuteNonQuery()
                 .CommandText = "ALTER TABLE TBJ_Transaksi_Bunga ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
                 .ExecuteNonQuery()
-                .CommandText = "ALTER TABLE TBS_Transaksi ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
+                .CommandText = "IF OBJECT_ID('PK_TBS_Transaksi') IS NULL ALTER TABLE TBS_Transaksi ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
                 .ExecuteNonQuery()
                 .CommandText = "ALTER TABLE TBS_Transaksi_Periodic ALTER COLUMN [No_Trx] nvarchar(50) NOT NULL"
                 .ExecuteNonQuery()
@@ -2542,7 +2546,7 @@ Partial Public Class DB_Upgrade
                 ' The default is a fixed literal built once from Date.Today. Existing rows, and
                 ' any row inserted later without a value, get the date of the upgrade, not the
                 ' date of the insert.
-                .CommandText = "IF COL_LENGTH('Administrasi_Kredit', 'Realisasi') IS NULL ALTER TABLE Administrasi_Kredit ADD [Realisasi] smalldatetime  NOT NULL Default('" & Date.Today.Date & "')"
+                .CommandText = "IF COL_LENGTH('Administrasi_Kredit', 'Realisasi') IS NULL ALTER TABLE Administrasi_Kredit ADD [Realisasi] smalldatetime  NOT NULL Default('" & Date.Today.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "')"
                 .ExecuteNonQuery()
             End With
         Catch ex As Exception

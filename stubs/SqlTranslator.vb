@@ -1,7 +1,7 @@
 ' Part of the stand-in for SQL Server (see SqlClient.vb): turns the T-SQL the program sends into
 ' SQLite, only for the constructs the program uses:
 '   [dbo]./dbo. and N'' prefixes, ISNULL(, TOP n, SELECT ... INTO, + beside a string literal,
-'   IF COL_LENGTH(...) IS NULL <stmt>, IF [NOT] EXISTS (...) [BEGIN] ... [END] [ELSE ...],
+'   IF COL_LENGTH(...) IS NULL <stmt>, IF OBJECT_ID(...) IS NULL <stmt>, IF [NOT] EXISTS (...) [BEGIN] ... [END] [ELSE ...],
 '   ALTER TABLE ... ALTER COLUMN (types are advisory in SQLite: checked and accepted),
 '   ALTER TABLE ... ADD CONSTRAINT ... PRIMARY KEY (answers "already" like SQL Server when the table has one),
 '   ALTER TABLE T ADD [col] ... (SQLite's ADD COLUMN), INFORMATION_SCHEMA.COLUMNS,
@@ -243,6 +243,15 @@ Namespace Global.System.Data.SqlClient
                 Dim exists As Boolean = ColumnExists(conn, Unquote(m.Groups(1).Value), Unquote(m.Groups(2).Value))
                 result = -1
                 If exists = m.Groups(3).Success Then result = RunPart(cmd, m.Groups(4).Value)
+                Return True
+            End If
+
+            ' IF OBJECT_ID('name') IS [NOT] NULL <statement>: a table, view or index (a key made by ADD CONSTRAINT) of that name.
+            m = Text.RegularExpressions.Regex.Match(sql, "^\s*IF\s+OBJECT_ID\s*\(\s*N?'([^']*)'\s*\)\s+IS\s+(NOT\s+)?NULL\s+(.*)$", Opt)
+            If m.Success Then
+                Dim exists As Boolean = Convert.ToInt64(Scalar(conn, "SELECT COUNT(*) FROM sqlite_master WHERE name=@p0 COLLATE NOCASE", Unquote(m.Groups(1).Value))) > 0
+                result = -1
+                If exists = m.Groups(2).Success Then result = RunPart(cmd, m.Groups(3).Value)
                 Return True
             End If
 
