@@ -12,10 +12,10 @@ Public Class Jurnal_Umum
             Try
                 .Connection = CONN.Open
                 .Parameters.Clear()
-                ' Dates go to the query as the pickers' short-format display text, not as their
-                ' Value.
-                .Parameters.AddWithValue("@Dari", dtDari.Text)
-                .Parameters.AddWithValue("@Sampai", dtSampai.Text)
+                ' Dates go to the query as the pickers' Value dates, not as their display
+                ' text.
+                .Parameters.AddWithValue("@Dari", dtDari.Value.Date)
+                .Parameters.AddWithValue("@Sampai", dtSampai.Value.Date)
                 ' Always added, though only the keyword search query uses @Keyword.
                 .Parameters.AddWithValue("@Keyword", txtKeyword.Text)
                 .CommandText = strSQLDetail
@@ -25,6 +25,9 @@ Public Class Jurnal_Umum
                 daJurnal.Fill(dsJurnal, "MDT_Jurnal")
                 dtJurnal = dsJurnal.Tables("MDT_Jurnal")
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Critical)
+                dsJurnal.Clear()
+                dtJurnal = Nothing
             End Try
             CONN.Close()
         End With
@@ -93,8 +96,8 @@ Public Class Jurnal_Umum
             .Connection = CONN.Open
             ' These totals use only the date range and ignore any keyword.
             .CommandText = "Select Sum(Debet) From Jurnal_Detail Where Tanggal BETWEEN @Dari AND @Sampai"
-            .Parameters.AddWithValue("@Dari", dtDari.Text)
-            .Parameters.AddWithValue("@Sampai", dtSampai.Text)
+            .Parameters.AddWithValue("@Dari", dtDari.Value.Date)
+            .Parameters.AddWithValue("@Sampai", dtSampai.Value.Date)
         End With
         Reader = cmdSumJurnal.ExecuteReader
         txtSumDebet.Clear()
@@ -115,8 +118,8 @@ Public Class Jurnal_Umum
         With cmdSumJurnal
             .Connection = CONN.Open
             .CommandText = "Select Sum(Kredit) From Jurnal_Detail Where Tanggal BETWEEN @Dari AND @Sampai"
-            .Parameters.AddWithValue("@Dari", dtDari.Text)
-            .Parameters.AddWithValue("@Sampai", dtSampai.Text)
+            .Parameters.AddWithValue("@Dari", dtDari.Value.Date)
+            .Parameters.AddWithValue("@Sampai", dtSampai.Value.Date)
         End With
         Reader = cmdSumJurnal.ExecuteReader
         txtSumKredit.Clear()
@@ -146,9 +149,9 @@ Public Class Jurnal_Umum
                 ' querying.
                 If txtKeyword.Text <> "" Then
                     SELECT_Jurnal_Detail()
-                    If dtJurnal.Rows.Count > 0 Then
+                    If dtJurnal IsNot Nothing AndAlso dtJurnal.Rows.Count > 0 Then
                         DG()
-                    Else
+                    ElseIf dtJurnal IsNot Nothing Then
                         MsgBox("Transaksi Yang Mengandung Kata " & txtKeyword.Text & " Tidak Ditemukan", MsgBoxStyle.Information)
                     End If
                 Else
