@@ -14,8 +14,8 @@ Public Class Jurnal_Umum_Rekap
             Try
                 .Connection = CONN.Open
                 .Parameters.Clear()
-                .Parameters.AddWithValue("@Dari", dtDari.Text)
-                .Parameters.AddWithValue("@Sampai", dtSampai.Text)
+                .Parameters.AddWithValue("@Dari", dtDari.Value.Date)
+                .Parameters.AddWithValue("@Sampai", dtSampai.Value.Date)
                 .CommandText = strSQLDetail
                 daJurnal_Rekap = New SqlDataAdapter(cmdJurnal_Rekap)
                 ' The data set is cleared first so that Fill does not add this range's rows to the
@@ -90,8 +90,8 @@ Public Class Jurnal_Umum_Rekap
             ' This total reads Jurnal_Detail directly, whatever its Posted value, and not the
             ' grouped QJurnal_Detail query that feeds the grid.
             .CommandText = "Select Sum(Debet) From Jurnal_Detail Where Tanggal BETWEEN @Dari AND @Sampai"
-            .Parameters.AddWithValue("@Dari", dtDari.Text)
-            .Parameters.AddWithValue("@Sampai", dtSampai.Text)
+            .Parameters.AddWithValue("@Dari", dtDari.Value.Date)
+            .Parameters.AddWithValue("@Sampai", dtSampai.Value.Date)
         End With
         Reader = cmdSumJurnal.ExecuteReader
         txtSumDebet.Clear()
@@ -111,8 +111,8 @@ Public Class Jurnal_Umum_Rekap
         With cmdSumJurnal
             .Connection = CONN.Open
             .CommandText = "Select Sum(Kredit) From Jurnal_Detail Where Tanggal BETWEEN @Dari AND @Sampai"
-            .Parameters.AddWithValue("@Dari", dtDari.Text)
-            .Parameters.AddWithValue("@Sampai", dtSampai.Text)
+            .Parameters.AddWithValue("@Dari", dtDari.Value.Date)
+            .Parameters.AddWithValue("@Sampai", dtSampai.Value.Date)
         End With
         Reader = cmdSumJurnal.ExecuteReader
         txtSumKredit.Clear()
@@ -167,8 +167,8 @@ Public Class Jurnal_Umum_Rekap
             .Connection = CONN.Open()
             .CommandText = "Insert Into Jurnal_PI (No_Trx,Tanggal,Idx,KodeAkun,Debet,Kredit)" _
             + "SELECT No_Trx,Tanggal,Idx, KodeAkun,Debet, Kredit FROM Jurnal_Detail WHERE Posted=0 And Tanggal BETWEEN @Dari AND @Sampai"
-            .Parameters.AddWithValue("@Dari", dtDari.Text)
-            .Parameters.AddWithValue("@Sampai", dtSampai.Text)
+            .Parameters.AddWithValue("@Dari", dtDari.Value.Date)
+            .Parameters.AddWithValue("@Sampai", dtSampai.Value.Date)
             Try
                 .ExecuteNonQuery()
                 CONN.Close()
@@ -185,7 +185,7 @@ Public Class Jurnal_Umum_Rekap
             .Connection = CONN.Open()
             .CommandText = "Insert Into Jurnal_PA (No_Trx,Tanggal,Idx,KodeAkun,Debet,Kredit)" _
             + "SELECT No_Trx,Tanggal,Idx, KodeAkun,Debet, Kredit FROM Jurnal_Detail WHERE Posted=0 And Tanggal> @Sampai"
-            .Parameters.AddWithValue("@Sampai", dtSampai.Text)
+            .Parameters.AddWithValue("@Sampai", dtSampai.Value.Date)
             Try
                 .ExecuteNonQuery()
                 CONN.Close()
