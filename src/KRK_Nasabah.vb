@@ -137,8 +137,8 @@ Public Class KRK_Nasabah
         btnSimpan.Enabled = True
     End Sub
     ''' <summary>
-    ''' txtNotaris and txtAsuransi are emptied, not set to 0. Their Enter handlers put 0 back before
-    ''' the save converts them.
+    ''' txtNotaris and txtAsuransi are emptied, not set to 0. Their Enter handlers, or else the save
+    ''' itself, put 0 back before the save converts them.
     ''' </summary>
     Sub CLEAR_text()
         txtNo_ID.Text = ""
@@ -235,13 +235,16 @@ Public Class KRK_Nasabah
             txtNo_ID.Select()
             btnSimpan.Text = "Simpan"
         End Try
+        If Reader IsNot Nothing Then Reader.Close()
+        CONN.Close()
         txtNo_Rek.Enabled = False
         btnBatal.Enabled = True
-        ' This overrides the Data_Lama value just read from the record. When Chk_Lama changes,
-        ' Chk_Lama_CheckedChanged runs. Unchecking sets txtSaldo_Awal to 0, replacing the loaded
-        ' opening balance. Checking enables txtSaldo_Awal even after Disable_Content.
+        ' When Data_Awal is "Locked", a loaded record keeps its Data_Lama value and only a new
+        ' account is unchecked; otherwise this overrides the Data_Lama value just read from the
+        ' record. When Chk_Lama changes, Chk_Lama_CheckedChanged runs. Unchecking sets
+        ' txtSaldo_Awal to 0. Checking enables txtSaldo_Awal even after Disable_Content.
         If My.Settings.Data_Awal = "Locked" Then
-            Chk_Lama.Checked = False
+            If Status = "New" Then Chk_Lama.Checked = False
             Chk_Lama.Enabled = False
         Else
             Chk_Lama.Checked = True
@@ -571,6 +574,8 @@ Public Class KRK_Nasabah
             ' the current text is kept.
             If Status = "New" Then GET_NUM_JURNAL()
         End If
+        If txtNotaris.Text = "" Then txtNotaris.Text = 0
+        If txtAsuransi.Text = "" Then txtAsuransi.Text = 0
 
         Dim cmd As New SqlClient.SqlCommand
         With cmd
@@ -598,39 +603,40 @@ Public Class KRK_Nasabah
             .Parameters.AddWithValue("@Asuransi", Convert.ToDecimal(txtAsuransi.Text))
             .Parameters.AddWithValue("@Kas_ID", My.Settings.DefaultKas)
             .Parameters.AddWithValue("@Sektor", cboSektor.Text)
-            ' The button text, not Status, chooses INSERT or UPDATE. FIRST_Load and CEK_Rekening
-            ' set that text to "Simpan" or "Update".
+            ' The button text, not Status, chooses INSERT or UPDATE. FIRST_Load, CEK_Rekening and
+            ' a successful save set that text to "Simpan" or "Update".
             If btnSimpan.Text = "Simpan" Then
                 ' The INSERT has no column list, so the 21 values must stay in the table's column
                 ' order.
                 .CommandText = "INSERT INTO KRK_Nasabah VALUES(@No_Rek,@No_ID,@Nama,@Suku_Bunga,@Bunga_Giro,@Tgl_Buka,@JW,@JT,@Limit,@Adm,@Materai,@Saldo_Awal,@Jaminan,@No_PK,@Data_Lama,@Aktif,@Jurnal_ID,@Notaris,@Asuransi,@Kas_ID,@Sektor)"
-                ' INS_Transaksi runs here, when the command text is chosen. The opening
-                ' transaction row is therefore written before the account statement's
-                ' ExecuteNonQuery below, and outside its Try. If the account statement fails, that
-                ' row stays in place.
-                INS_Transaksi()
+                ' INS_Transaksi runs inside the Try below, after the account statement's
+                ' ExecuteNonQuery succeeds. If the account statement fails, no opening row is
+                ' written.
                 Tindakan = "Insert"
             ElseIf btnSimpan.Text = "Update" Then
                 ' Kas_ID is not in the SET list, so an update keeps the cash account stored at
                 ' insert time.
                 .CommandText = "UPDATE KRK_Nasabah SET No_ID=@No_ID,Nama=@Nama,Suku_Bunga=@Suku_Bunga,Bunga_Giro=@Bunga_Giro,Tgl_Buka=@Tgl_Buka,JW=@JW,JT=@JT,Limit=@Limit,Adm=@Adm,Materai=@Materai,Saldo_Awal=@Saldo_Awal,Jaminan=@Jaminan,No_PK=@No_PK,Data_Lama=@Data_Lama,Aktif=@Aktif,Jurnal_ID=@Jurnal_ID,Notaris=@Notaris, Asuransi=@Asuransi,Sektor=@Sektor WHERE No_Rek=@No_Rek"
-                ' The old opening row (Kode_Trx 1000) is deleted and written again. The account
-                ' then keeps exactly one opening row, carrying the current balance and date.
-                DEL_Transaksi()
-                INS_Transaksi()
+                ' The old opening row (Kode_Trx 1000) is deleted and written again after the
+                ' account statement succeeds. The account then keeps exactly one opening row,
+                ' carrying the current balance and date.
                 Tindakan = "Edit"
             End If
             Try
                 .ExecuteNonQuery()
+                If Tindakan = "Edit" Then DEL_Transaksi()
+                INS_Transaksi()
                 ' LOG runs only after the account statement succeeds.
                 LOG(Tindakan, "Nasabah Kredit RC", txtNo_Rek.Text, txtLimit.Text, "Ubah atau tambah nasabah")
                 Status = "Edit"
+                btnSimpan.Text = "Update"
                 MsgBox("Data tersimpan", MsgBoxStyle.Information)
             Catch ex As Exception
                 MsgBox("Error On Saving " & ex.Message, MsgBoxStyle.Critical)
             End Try
         End With
         cmd = Nothing
+        CONN.Close()
     End Sub
     Private Sub btnBatal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBatal.Click
         ' Clearing the number first lets FIRST_Load propose a fresh one, and Disable_Content then
@@ -726,7 +732,7 @@ Public Class KRK_Nasabah
         If e.KeyCode = Keys.Enter Then
             ' An empty or zero limit keeps focus here. Example: 10000000 is shown as "10,000,000"
             ' where the culture groups with commas.
-            If txtLimit.Text = "" Or CType(txtLimit.Text, Double) = 0 Then
+            If txtLimit.Text = "" OrElse CType(txtLimit.Text, Double) = 0 Then
                 Exit Sub
             End If
             txtLimit.Text = Format(CDec(txtLimit.Text), "###,##0")

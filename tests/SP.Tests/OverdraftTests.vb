@@ -65,4 +65,36 @@ Public Class OverdraftTests
         Assert.Equal(12000000D, Table("SELECT SUM(Debet) FROM KRK_Transaksi WHERE No_Rek='" & No_Rek & "' AND Kode_Trx='2001'").Rows(0)(0))
         Assert.Single(Messages, Function(m) m.Contains("Saldo Sudah Mencapai Limit"))
     End Sub
+
+    <Fact>
+    Public Sub New_Account_Saved_Twice_Keeps_One_Opening_Row()
+        UI(Sub()
+               Forms.MDI_Parent.Show()
+               Forms.MDI_Parent.mnuKRK.PerformClick()
+               Forms.KRK_Nasabah_List.btnNew.PerformClick()
+               Dim N As KRK_Nasabah = Forms.KRK_Nasabah
+               Enter(N, "txtNo_Rek", "00000002")
+               N.txtNo_ID.Text = "1"
+               N.txtLimit.Text = "5000000"
+               N.btnSimpan.PerformClick()
+               N.btnSimpan.PerformClick()
+           End Sub)
+        Assert.Equal(2, Messages.Where(Function(m) m.Contains("Data tersimpan")).Count)
+        Assert.Equal(1, Table("SELECT * FROM KRK_Transaksi WHERE No_Rek='00000002'").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Edited_Old_Account_Keeps_Opening_Balance()
+        Exec("UPDATE KRK_Nasabah SET Data_Lama=1, Saldo_Awal=500000")
+        Editing = True
+        UI(Sub()
+               Forms.MDI_Parent.Show()
+               Forms.MDI_Parent.mnuKRK.PerformClick()
+               Forms.KRK_Nasabah_List.DG_CLICK()
+               Forms.KRK_Nasabah.btnSimpan.PerformClick()
+           End Sub)
+        Assert.Equal(500000D, Table("SELECT Saldo_Awal FROM KRK_Nasabah").Rows(0)(0))
+        Assert.Equal(500000D, Table("SELECT Saldo FROM KRK_Transaksi WHERE Kode_Trx='1000'").Rows(0)(0))
+    End Sub
+
 End Class
