@@ -13,6 +13,7 @@ Public Class KRK_Perpanjang
     Dim Saldo_Lalu, Nominal, Saldo As Double
 
     Dim KRK_NoTrx As String
+    Dim Perpanjang_OK As Boolean
     Sub FIRST_LOAD()
         ' GET_NUM must run before INS_NUM, which inserts whatever number is in txtNo_Trx.
         GET_NUM()
@@ -105,9 +106,9 @@ Public Class KRK_Perpanjang
             UrutanID = 1
             FormatIDS = 1
         Else
-            ' Drops 9 leading characters here, compared with 8 in GET_NUM. The prefix built below
+            ' Drops 8 leading characters here, as in GET_NUM. The prefix built below
             ' must have this length for the sequence to parse.
-            UrutanID = count.Remove(0, 9)
+            UrutanID = count.Remove(0, 8)
             UrutanID = UrutanID + 1
             FormatIDS = UrutanID.ToString
         End If
@@ -188,6 +189,7 @@ Public Class KRK_Perpanjang
                 CONN.Close()
             Catch ex As Exception
                 MsgBox(Reflection.MethodBase.GetCurrentMethod.Name & " " & ex.Message, MsgBoxStyle.Critical)
+                CONN.Close()
             End Try
         End With
     End Sub
@@ -251,21 +253,23 @@ Public Class KRK_Perpanjang
     Sub UPDATE_Perpanjang()
         Dim cmdSave As New SqlClient.SqlCommand
 
-        With cmdSave
-            .Connection = CONN.Open
-            .Parameters.AddWithValue("@No_Trx", txtNo_Trx.Text)
-            .Parameters.AddWithValue("@No_Rek", txtNo_Rek.Text)
-            .Parameters.AddWithValue("@Tgl_Trx", dtTanggal.Value.Date)
-            .Parameters.AddWithValue("@JW", Convert.ToDecimal(txtJW.Text))
-            .Parameters.AddWithValue("@Limit", Convert.ToDecimal(txtLimit.Text))
-            .Parameters.AddWithValue("@Saldo", Convert.ToDecimal(txtSaldo.Text))
-            .Parameters.AddWithValue("@Adm", Convert.ToDecimal(txtAdm.Text))
-            .Parameters.AddWithValue("@Kas_ID", My.Settings.DefaultKas)
-            .CommandText = "UPDATE KRK_Perpanjang SET No_Trx=@No_Trx,No_Rek=@No_Rek,Tgl_Trx=@Tgl_Trx,JW=@JW,Limit=@Limit,Adm=@Adm,Kas_ID=@Kas_ID WHERE No_Trx=@No_Trx"
-        End With
-
+        Perpanjang_OK = False
         Try
+            With cmdSave
+                .Connection = CONN.Open
+                .Parameters.AddWithValue("@No_Trx", txtNo_Trx.Text)
+                .Parameters.AddWithValue("@No_Rek", txtNo_Rek.Text)
+                .Parameters.AddWithValue("@Tgl_Trx", dtTanggal.Value.Date)
+                .Parameters.AddWithValue("@JW", Convert.ToDecimal(txtJW.Text))
+                .Parameters.AddWithValue("@Limit", Convert.ToDecimal(txtLimit.Text))
+                .Parameters.AddWithValue("@Saldo", Convert.ToDecimal(txtSaldo.Text))
+                .Parameters.AddWithValue("@Adm", Convert.ToDecimal(txtAdm.Text))
+                .Parameters.AddWithValue("@Kas_ID", My.Settings.DefaultKas)
+                .CommandText = "UPDATE KRK_Perpanjang SET No_Trx=@No_Trx,No_Rek=@No_Rek,Tgl_Trx=@Tgl_Trx,JW=@JW,Limit=@Limit,Adm=@Adm,Kas_ID=@Kas_ID WHERE No_Trx=@No_Trx"
+            End With
+
             cmdSave.ExecuteNonQuery()
+            Perpanjang_OK = True
             CONN.Close()
         Catch ex As Exception
             MsgBox("Program Error" & ex.Message, MsgBoxStyle.Critical)
@@ -298,7 +302,13 @@ Public Class KRK_Perpanjang
             ' VALUES names no columns, so the twelve parameters must follow the column order of
             ' KRK_Transaksi.
             .CommandText = "INSERT INTO KRK_Transaksi VALUES(@No_Trx,@No_Rek,@Tgl_Trx,@Kode_Trx,@Debet,@Kredit,@Saldo,@Keterangan,@Jurnal_ID,@User_ID,@Jam,@Kas_ID)"
-            .ExecuteNonQuery()
+            Try
+                .ExecuteNonQuery()
+                CONN.Close()
+            Catch ex As Exception
+                MsgBox(Reflection.MethodBase.GetCurrentMethod.Name & " " & ex.Message, MsgBoxStyle.Critical)
+                CONN.Close()
+            End Try
         End With
     End Sub
 
@@ -306,6 +316,7 @@ Public Class KRK_Perpanjang
         ' UPDATE_Perpanjang fills the reserved row first. INS_Transaksi then books the admin fee
         ' as a debit.
         UPDATE_Perpanjang()
+        If Not Perpanjang_OK Then Exit Sub
         INS_Transaksi()
     End Sub
 
@@ -331,7 +342,7 @@ Public Class KRK_Perpanjang
         txtPekerjaan.Text = ""
         txtPhone.Text = ""
         txtTempat_L.Text = ""
-        txtTempat_L.Text = ""
+        txtTanggal_L.Text = ""
         txtAgama.Text = ""
         txtSex.Text = ""
         txtBunga.Text = ""
@@ -570,12 +581,12 @@ Public Class KRK_Perpanjang
             MsgBox("Perpanjang Sudah Ditutup. Perubahan tidak dapat dilakukan.", MsgBoxStyle.Information)
         Else
             SIMPAN()
+            LOG("Insert", "Perpanjang RC", txtNo_Rek.Text, 0, "")
             CLEAR_Text()
             btnSimpan.Enabled = False
             btnPrint.Enabled = False
             btnBatal.Enabled = False
             txtNo_Rek.Select()
-            LOG("Insert", "Perpanjang RC", txtNo_Rek.Text, 0, "")
             ' Status is set before FIRST_LOAD so that later date changes keep renumbering.
             Status = "New"
             FIRST_LOAD()
