@@ -37,6 +37,7 @@ Public Class KRK_Transaksi
     Dim Tgl_Trx As Date
     Dim Suku_Bunga As Decimal
     Dim Bunga_Giro As Decimal
+    Dim Gagal_Simpan As Boolean
 
     Private cmdKRK_Transaksi_ As SqlClient.SqlCommand
     Private daKRK_Transaksi_ As SqlClient.SqlDataAdapter
@@ -309,15 +310,20 @@ Public Class KRK_Transaksi
                         GET_Bunga()
                     Else
                         MsgBox("Nasabah Nonaktif. Masukkan kembali ID Nasabah, atau tekan F5 untuk mencari.", MsgBoxStyle.Exclamation)
+                        Reader.Close()
+                        CONN.Close()
                         Exit Sub
                     End If
 
                 Else
                     MsgBox("Nasabah tidak ditemukan. Masukkan kembali ID Nasabah, atau tekan F5 untuk mencari.", MsgBoxStyle.Exclamation)
+                    Reader.Close()
+                    CONN.Close()
                     Exit Sub
                 End If
             Catch ex As Exception
                 MsgBox("Error On CEK_Rekening " & ex.Message, MsgBoxStyle.Critical)
+                CONN.Close()
                 Exit Sub
             End Try
         End With
@@ -416,12 +422,14 @@ Public Class KRK_Transaksi
                 & "Kredit=@Kredit,Saldo=@Saldo,Keterangan=@Keterangan,Jurnal_ID=@Jurnal_ID,User_ID=@User_ID,Jam=@Jam WHERE No_Trx=@No_Trx"
         End With
 
+        Gagal_Simpan = False
         Try
             CMD.ExecuteNonQuery()
             CONN.Close()
         Catch ex As Exception
             MsgBox("Program Error" & ex.Message, MsgBoxStyle.Critical)
             CONN.Close()
+            Gagal_Simpan = True
         End Try
     End Sub
 
@@ -457,6 +465,7 @@ Public Class KRK_Transaksi
 
         Try
             CMD.ExecuteNonQuery()
+            CONN.Close()
         Catch ex As Exception
             MsgBox("Program Error" & ex.Message, MsgBoxStyle.Critical)
             CONN.Close()
@@ -477,6 +486,7 @@ Public Class KRK_Transaksi
         End If
 
         UPDATE_Transaksi()
+        If Gagal_Simpan Then Exit Sub
 
         ' Closing the account also marks it inactive, so CEK_Rekening rejects it afterwards.
         If cboJenisTrx.Text = "Penutupan" Then
@@ -492,6 +502,7 @@ Public Class KRK_Transaksi
             Catch ex As Exception
                 MsgBox("ERROR ON SET INACTIVE " & ex.Message, MsgBoxStyle.Critical)
             End Try
+            CONN.Close()
         End If
     End Sub
 
@@ -517,7 +528,7 @@ Public Class KRK_Transaksi
         txtPekerjaan.Text = ""
         txtPhone.Text = ""
         txtTempat_L.Text = ""
-        txtTempat_L.Text = ""
+        txtTanggal_L.Text = ""
         txtAgama.Text = ""
         txtSex.Text = ""
         txtBungaRC.Text = ""
@@ -684,6 +695,8 @@ Public Class KRK_Transaksi
                 Else
                     Adapemindahan = False
                 End If
+                Reader.Close()
+                CONN.Close()
                 If Adapemindahan = False Then
                     Msg = MsgBox("Pemindahan Saldo Bulan Lalu Belum Diproses. Proses Sekarang?", MsgBoxStyle.Question + MsgBoxStyle.YesNo)
                     If Msg = 6 Then
@@ -702,6 +715,7 @@ Public Class KRK_Transaksi
                 End If
             Catch ex As Exception
                 MsgBox(Reflection.MethodBase.GetCurrentMethod.Name & " " & ex.Message, MsgBoxStyle.Critical)
+                CONN.Close()
             End Try
         End With
     End Sub
@@ -1083,6 +1097,7 @@ Public Class KRK_Transaksi
                 Otorisasi()
             Else
                 SIMPAN()
+                If Gagal_Simpan Then Exit Sub
                 If My.Settings.Auto_Print = True Then
                     ' Auto_Print only changes which button is the default. In both cases 6 (Yes)
                     ' prints.
@@ -1126,8 +1141,9 @@ Public Class KRK_Transaksi
 
     Private Sub btnBatal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBatal.Click
         If Status = "New" Then
-            ' Only the reserved main row is deleted here.
+            ' The reserved main and interest rows are deleted here.
             DELETE_Transaksi()
+            DELETE_Transaksi_Bunga()
         End If
         CLEAR_Text()
         btnSimpan.Enabled = False
@@ -1135,6 +1151,7 @@ Public Class KRK_Transaksi
         dtTanggal.Select()
         Status = "New"
         Posted = False
+        FIRST_LOAD()
     End Sub
 
     Private Sub btnCari_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCari.Click

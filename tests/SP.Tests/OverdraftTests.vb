@@ -97,4 +97,22 @@ Public Class OverdraftTests
         Assert.Equal(500000D, Table("SELECT Saldo FROM KRK_Transaksi WHERE Kode_Trx='1000'").Rows(0)(0))
     End Sub
 
+    <Fact>
+    Public Sub Drawing_After_A_Cancelled_Entry_Is_Stored()
+        UI(Sub()
+               Forms.MDI_Parent.Show()
+               Forms.MDI_Parent.mnuKRKTrx.PerformClick()
+               Forms.KRK_Transaksi_List.btnNew.PerformClick()
+               Dim T As KRK_Transaksi = Forms.KRK_Transaksi
+               For Each Button As Button In {T.btnBatal, T.btnSimpan}
+                   Enter(T, "txtNo_Rek", No_Rek)
+                   T.cboJenisTrx.SelectedValue = "2001"
+                   Enter(T, "cboJenis")
+                   Enter(T, "txtNominal", "1000000")
+                   Enter(T, "txtKeterangan")
+                   Button.PerformClick()
+               Next
+           End Sub)
+        Assert.Equal(1, Table("SELECT * FROM KRK_Transaksi WHERE No_Rek='" & No_Rek & "' AND Kode_Trx='2001' AND Debet=1000000").Rows.Count)
+    End Sub
 End Class
