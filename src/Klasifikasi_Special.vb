@@ -106,11 +106,11 @@ Public Class Klasifikasi_Special
         Try
             Dim Cmd As New SqlCommand
             Cmd.Connection = CONN.Open
-            ' The UPDATE runs only when the account has a row here and also in Piutang_B_Nasabah;
+            ' The UPDATE runs when the account already has a row here;
             ' otherwise a new row is inserted. The INSERT lists no columns, so the table must hold
             ' No_Rek first and Klasifikasi second.
             Cmd.CommandText = "IF EXISTS (SELECT * FROM Klasifikasi_Special KS " & _
-                              " JOIN Piutang_B_Nasabah PB ON KS.No_Rek=PB.No_Rek WHERE KS.No_Rek=@No_Rek) " & _
+                              " WHERE KS.No_Rek=@No_Rek) " & _
                               "UPDATE Klasifikasi_Special SET Klasifikasi=@Klasifikasi WHERE No_Rek=@No_Rek " & _
                               "ELSE INSERT INTO Klasifikasi_Special VALUES(@No_Rek,@Klasifikasi)"
             Cmd.Parameters.AddWithValue("@No_Rek", txtNo_Rek.Text)
