@@ -139,7 +139,7 @@ Public Class List_Transaksi
     Private Sub btnRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRefresh.Click
         ' Rows are limited to the date range in the two pickers and to the current List_Type,
         ' ordered by transaction number.
-        StrSQLJurnal_Head = "Select * From Jurnal_Head Where Tanggal BETWEEN '" & dtDari.Text & "' AND '" & dtSampai.Text & "' AND " & _
+        StrSQLJurnal_Head = "Select * From Jurnal_Head Where Tanggal BETWEEN '" & dtDari.Value.Date.ToString("s") & "' AND '" & dtSampai.Value.Date.ToString("s") & "' AND " & _
                     "Jenis_Trx='" & List_Type & "' Order By No_Trx"
         SELECT_Jurnal_Head()
         DG_Jurnal_Head()
@@ -198,6 +198,7 @@ Public Class List_Transaksi
     Private Sub DG_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DG.CellDoubleClick
         ' Column 4 is read as the closed-period flag of the row. When it is True, the entry cannot
         ' be opened for editing until the book closing is cancelled.
+        If DG.CurrentRow Is Nothing Then Exit Sub
         If DG.Item(4, DG.CurrentRow.Index).Value = True Then
             MsgBox("Transaksi Ini Telah Ditutup. Batalkan Tutup Buku Untuk Melakukan Perubahan")
             Exit Sub
