@@ -197,7 +197,9 @@ Partial Public Class MDI_Parent
             End If
             Reader.Close()
         Catch ex As Exception
-            Reader.Close()
+            F_TBS_Trx = ""
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
+            MsgBox("ERROR Read SMS_Format " & ex.Message, MsgBoxStyle.Critical)
         End Try
         Try
             'TBB_Trx
@@ -213,7 +215,9 @@ Partial Public Class MDI_Parent
             End If
             Reader.Close()
         Catch ex As Exception
-            Reader.Close()
+            F_TBB_Trx = ""
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
+            MsgBox("ERROR Read SMS_Format " & ex.Message, MsgBoxStyle.Critical)
         End Try
         Try
             'PB_Trx
@@ -229,7 +233,9 @@ Partial Public Class MDI_Parent
             End If
             Reader.Close()
         Catch ex As Exception
-            Reader.Close()
+            F_PB_Trx = ""
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
+            MsgBox("ERROR Read SMS_Format " & ex.Message, MsgBoxStyle.Critical)
         End Try
         Try
             'KRK Trx
@@ -245,7 +251,9 @@ Partial Public Class MDI_Parent
             End If
             Reader.Close()
         Catch ex As Exception
-            Reader.Close()
+            F_KRK_Trx = ""
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
+            MsgBox("ERROR Read SMS_Format " & ex.Message, MsgBoxStyle.Critical)
         End Try
         Try
             'TBS Blast
@@ -261,7 +269,9 @@ Partial Public Class MDI_Parent
             End If
             Reader.Close()
         Catch ex As Exception
-            Reader.Close()
+            F_TBS_Blast = ""
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
+            MsgBox("ERROR Read SMS_Format " & ex.Message, MsgBoxStyle.Critical)
         End Try
         Try
             'PB Blast
@@ -277,7 +287,9 @@ Partial Public Class MDI_Parent
             End If
             Reader.Close()
         Catch ex As Exception
-            Reader.Close()
+            F_PB_Blast = ""
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
+            MsgBox("ERROR Read SMS_Format " & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
