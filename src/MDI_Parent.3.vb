@@ -286,9 +286,8 @@ Partial Public Class MDI_Parent
             ' AbortRetryIgnore (2) plus OkCancel (1) gives 3, the YesNoCancel style, so the dialog
             ' shows Yes, No and Cancel and the Yes/No/Cancel checks below match it.
             Msg = MsgBox("Backup Database ?", MsgBoxStyle.Question + MsgBoxStyle.AbortRetryIgnore + MsgBoxStyle.OkCancel)
-            ' The old backup file is deleted before the answer is checked, so it is gone even when
-            ' the user picks No or Cancel.
-            If My.Computer.FileSystem.FileExists(BackupFile) Then
+            ' The old backup file is deleted only when the user picks Yes, so No and Cancel keep it.
+            If Msg = MsgBoxResult.Yes AndAlso My.Computer.FileSystem.FileExists(BackupFile) Then
                 My.Computer.FileSystem.DeleteFile(BackupFile)
             End If
             If Msg = MsgBoxResult.Yes Then
@@ -386,6 +385,7 @@ Partial Public Class MDI_Parent
         End If
     End Sub
     Sub XMPP_Connect()
+        If xmpp IsNot Nothing Then xmpp.Close()
         xmpp = New agsXMPP.XmppClientConnection(jidSender.Server)
         Try
             xmpp.Open(jidSender.User, JID_Password)

@@ -40,6 +40,9 @@ Namespace Global.agsXMPP
             Throw New InvalidOperationException("No chat server here (stand-in): cannot connect to '" & Server & "'")
         End Sub
 
+        Public Sub Close()
+        End Sub
+
         Public Sub Send(ByVal presence As protocol.client.Presence)
         End Sub
     End Class

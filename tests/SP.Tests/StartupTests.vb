@@ -124,4 +124,13 @@ Public Class StartupTests
         Exec("BACKUP Database [" & Settings.DBName & "] TO DISK='" & BackupFile & "' WITH FORMAT")
         Assert.True(File.Exists(BackupFile))
     End Sub
+
+    <Fact>
+    Public Sub Cancel_On_Close_Keeps_The_Old_Backup()
+        Settings.Backup = Path.Combine(Folder, "KSP.Bak")
+        File.WriteAllText(Settings.Backup, "lama")
+        Answer(MsgBoxResult.Cancel)
+        UI(Sub() GetType(MDI_Parent).GetMethod("MDI_Parent_FormClosing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Forms.MDI_Parent, {Nothing, New FormClosingEventArgs(CloseReason.UserClosing, False)}))
+        Assert.True(File.Exists(Settings.Backup))
+    End Sub
 End Class
