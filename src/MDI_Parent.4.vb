@@ -110,7 +110,7 @@ Partial Public Class MDI_Parent
 
                 End If
             Catch ex As Exception
-
+                MsgBox(ex.Message, MsgBoxStyle.Critical)
             End Try
         End With
     End Sub
