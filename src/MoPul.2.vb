@@ -163,6 +163,7 @@ Partial Public Class MoPul
 
             Dim kodepulsa As String = txtKodePulsa.Text
             If kodepulsa = "" Then
+                Me.Cursor = Cursors.Default
                 Exit Sub
             ElseIf kodepulsa = "5" Or kodepulsa = "10" Or kodepulsa = "10" Or kodepulsa = "15" Or kodepulsa = "20" Or kodepulsa = "25" Or kodepulsa = "30" Or kodepulsa = "50" Or kodepulsa = "100" Then
                 txtKodePulsa.Text = pre & kodepulsa & "000"
@@ -179,6 +180,7 @@ Partial Public Class MoPul
         ElseIf cboTipe.Text = "PLN Prepaid" Then
             Dim kodepulsa As String = txtKodePulsa.Text
             If kodepulsa = "" Then
+                Me.Cursor = Cursors.Default
                 Exit Sub
             ElseIf kodepulsa = "20" Then
                 txtKodePulsa.Text = "hpln20000"
@@ -201,12 +203,14 @@ Partial Public Class MoPul
         ElseIf cboTipe.Text = "Mandiri E-Toll" Then
             Dim kodepulsa As String = txtKodePulsa.Text
             If kodepulsa = "" Then
+                Me.Cursor = Cursors.Default
                 Exit Sub
             ElseIf kodepulsa = "100" Then
                 txtKodePulsa.Text = "etoll100000"
             ElseIf kodepulsa = "200" Then
                 txtKodePulsa.Text = "etoll200000"
             Else
+                Me.Cursor = Cursors.Default
                 MsgBox("Mandiri E-Toll Nominal Hanya 100 dan 200", MsgBoxStyle.Information)
                 Exit Sub
             End If
@@ -242,7 +246,8 @@ Partial Public Class MoPul
 
         Reader = cmd.ExecuteReader
         ' When no row matches, txtHarga and txtHPP keep whatever text they held before.
-        If Reader.Read Then
+        Dim adaHarga As Boolean = Reader.Read
+        If adaHarga Then
             txtHarga.Text = Format(Reader("Harga"), "###,##0")
             txtHPP.Text = Reader("HPP")
         End If
@@ -250,7 +255,11 @@ Partial Public Class MoPul
 
         'HITUNG SALDO
         If cboCaraBayar.Text = "Tabungan" Then
-            HITUNG_Saldo(Convert.ToDouble(txtHarga.Text))
+            If adaHarga Then
+                HITUNG_Saldo(Convert.ToDouble(txtHarga.Text))
+            Else
+                isSaldoCukup = False
+            End If
         Else
             isSaldoCukup = True
         End If
@@ -545,8 +554,9 @@ Partial Public Class MoPul
                 End Try
             End If
             CONN.Close()
-        Catch
+        Catch ex As Exception
             CONN.Close()
+            MsgBox(System.Reflection.MethodBase.GetCurrentMethod().Name & " " & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
@@ -578,8 +588,9 @@ Partial Public Class MoPul
                 MsgBox("Nasabah tidak ditemukan. Masukkan kembali ID Nasabah, atau tekan F5 untuk mencari.", MsgBoxStyle.Exclamation)
             End If
             CONN.Close()
-        Catch
+        Catch ex As Exception
             CONN.Close()
+            MsgBox(System.Reflection.MethodBase.GetCurrentMethod().Name & " " & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
@@ -602,6 +613,7 @@ Partial Public Class MoPul
         Catch ex As Exception
             MsgBox(System.Reflection.MethodBase.GetCurrentMethod().Name & " " & ex.Message, MsgBoxStyle.Critical)
         End Try
+        CONN.Close()
         txtKodePulsa.Select()
     End Sub
 
