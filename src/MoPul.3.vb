@@ -9,25 +9,25 @@ Partial Public Class MoPul
     ''' </summary>
     Sub UPDATE_Transaksi()
         Dim CmdInsertLog As New SqlCommand()
-        With CmdInsertLog
-            .Connection = CONN.Open
-            .Parameters.AddWithValue("@No_Trx", txtNo_Trx.Text)
-            .Parameters.AddWithValue("@No_Rek", txtNo_Rek.Text)
-            .Parameters.AddWithValue("@Tgl_Trx", Date.Today.Date)
-            .Parameters.AddWithValue("@Kode_Trx", "5001")
-            ' Convert.ToDecimal throws on empty or non-numeric text. That happens here, outside
-            ' the Try, so the error message below does not cover it.
-            .Parameters.AddWithValue("@Debet", Convert.ToDecimal(txtHarga.Text))
-            .Parameters.AddWithValue("@Kredit", 0)
-            .Parameters.AddWithValue("@Saldo", Convert.ToDecimal(txtSaldo.Text))
-            .Parameters.AddWithValue("@Keterangan", "E-Comerce " & cboTipe.Text & "")
-            .Parameters.AddWithValue("@Jurnal_ID", "Auto")
-            .Parameters.AddWithValue("@User_ID", User_ID)
-            ' No_Trx is both set and matched, so the key never changes. If no row has that number,
-            ' nothing is updated and no error is raised.
-            .CommandText = "UPDATE TBS_Transaksi SET No_Trx=@No_Trx,No_Rek=@No_Rek,Tgl_Trx=@Tgl_Trx,Kode_Trx=@Kode_trx,Debet=@Debet,Kredit=@Kredit,Saldo=@Saldo,Keterangan=@Keterangan,Jurnal_ID=@Jurnal_ID,User_ID=@User_ID WHERE No_Trx=@No_Trx"
-        End With
         Try
+            With CmdInsertLog
+                .Connection = CONN.Open
+                .Parameters.AddWithValue("@No_Trx", txtNo_Trx.Text)
+                .Parameters.AddWithValue("@No_Rek", txtNo_Rek.Text)
+                .Parameters.AddWithValue("@Tgl_Trx", Date.Today.Date)
+                .Parameters.AddWithValue("@Kode_Trx", "5001")
+                ' Convert.ToDecimal throws on empty or non-numeric text. That happens inside
+                ' the Try, so the error message below covers it.
+                .Parameters.AddWithValue("@Debet", Convert.ToDecimal(txtHarga.Text))
+                .Parameters.AddWithValue("@Kredit", 0)
+                .Parameters.AddWithValue("@Saldo", Convert.ToDecimal(txtSaldo.Text))
+                .Parameters.AddWithValue("@Keterangan", "E-Comerce " & cboTipe.Text & "")
+                .Parameters.AddWithValue("@Jurnal_ID", "Auto")
+                .Parameters.AddWithValue("@User_ID", User_ID)
+                ' No_Trx is both set and matched, so the key never changes. If no row has that
+                ' number, nothing is updated and no error is raised.
+                .CommandText = "UPDATE TBS_Transaksi SET No_Trx=@No_Trx,No_Rek=@No_Rek,Tgl_Trx=@Tgl_Trx,Kode_Trx=@Kode_trx,Debet=@Debet,Kredit=@Kredit,Saldo=@Saldo,Keterangan=@Keterangan,Jurnal_ID=@Jurnal_ID,User_ID=@User_ID WHERE No_Trx=@No_Trx"
+            End With
             CmdInsertLog.ExecuteNonQuery()
             ' Posted is reset only when the update did not throw.
             Posted = False
@@ -62,7 +62,7 @@ Partial Public Class MoPul
             .DisplayMember = "Value"
             .ValueMember = "Key"
             ' SelectedIndex = 0 throws ArgumentOutOfRangeException when the dictionary is empty.
-            ' The other category lists raise the same error when their query returns no rows.
+            ' The other category lists check for items first, since their query can return no rows.
             .SelectedIndex = 0
         End With
     End Sub
@@ -81,7 +81,7 @@ Partial Public Class MoPul
             .DataSource = New BindingSource(cboTypeSource, Nothing)
             .DisplayMember = "Value"
             .ValueMember = "Key"
-            .SelectedIndex = 0
+            If .Items.Count > 0 Then .SelectedIndex = 0
         End With
     End Sub
 
@@ -98,7 +98,7 @@ Partial Public Class MoPul
             .DataSource = New BindingSource(cboTypeSource, Nothing)
             .DisplayMember = "Value"
             .ValueMember = "Key"
-            .SelectedIndex = 0
+            If .Items.Count > 0 Then .SelectedIndex = 0
         End With
     End Sub
 
@@ -114,7 +114,7 @@ Partial Public Class MoPul
             .DataSource = New BindingSource(cboTypeSource, Nothing)
             .DisplayMember = "Value"
             .ValueMember = "Key"
-            .SelectedIndex = 0
+            If .Items.Count > 0 Then .SelectedIndex = 0
         End With
     End Sub
 
@@ -130,7 +130,7 @@ Partial Public Class MoPul
             .DataSource = New BindingSource(cboTypeSource, Nothing)
             .DisplayMember = "Value"
             .ValueMember = "Key"
-            .SelectedIndex = 0
+            If .Items.Count > 0 Then .SelectedIndex = 0
         End With
     End Sub
 
@@ -146,7 +146,7 @@ Partial Public Class MoPul
             .DataSource = New BindingSource(cboTypeSource, Nothing)
             .DisplayMember = "Value"
             .ValueMember = "Key"
-            .SelectedIndex = 0
+            If .Items.Count > 0 Then .SelectedIndex = 0
         End With
     End Sub
 End Class
