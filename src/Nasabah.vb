@@ -175,8 +175,9 @@ Public Class Nasabah
         End Try
     End Sub
     ''' <summary>
-    ''' Loads an existing customer for editing. A DBNull column throws here, and the empty catch
-    ''' leaves the fields after it unfilled.
+    ''' Loads an existing customer for editing. A DBNull column throws here; the error is shown
+    ''' and saving is disabled until a customer is read whole, so partly filled fields are not
+    ''' written back.
     ''' </summary>
     Sub CEK_Nasabah()
         Dim CMD As New SqlCommand
@@ -205,10 +206,12 @@ Public Class Nasabah
                         rdo2.Checked = True
                     End If
                     cboWilayah.SelectedValue = Reader.Item("Wil")
+                    btnSimpan.Enabled = Editing
                 End If
             End With
         Catch ex As Exception
-
+            btnSimpan.Enabled = False
+            MsgBox(System.Reflection.MethodBase.GetCurrentMethod.Name & " " & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
     Private Sub btnTutup_Click(sender As Object, e As EventArgs) Handles btnTutup.Click
@@ -234,7 +237,7 @@ Public Class Nasabah
             MsgBox(System.Reflection.MethodBase.GetCurrentMethod.Name & " " & ex.Message, MsgBoxStyle.Critical)
         End Try
         If Jumlah > 0 Then
-            Msg = MsgBox("Untuk menghindari Duplikat Entri, Sudah ada " & Jumlah & " Nasabah Dengan Nama " & txtNama.Text & ". Lanjutkan Menyimpan?", MsgBoxStyle.Question + MsgBoxStyle.Critical + MsgBoxStyle.YesNo)
+            Msg = MsgBox("Untuk menghindari Duplikat Entri, Sudah ada " & Jumlah & " Nasabah Dengan Nama " & txtNama.Text & ". Lanjutkan Menyimpan?", MsgBoxStyle.Question + MsgBoxStyle.YesNo)
             If Msg = MsgBoxResult.No Then Exit Sub
         End If
         ' A duplicate name is still saved once the user confirms.
