@@ -165,7 +165,11 @@ Partial Public Class PB_Angsuran
                 Dim SisaKredit As Double = Reader.Item("Sisa")
                 If SisaKredit <= 0 Then
                     Msg = MsgBox("Kredit ini sudah lunas. Lanjutkan?", MsgBoxStyle.Question + MsgBoxStyle.YesNo)
-                    If Msg = vbNo Then Exit Sub
+                    If Msg = vbNo Then
+                        Reader.Close()
+                        CONN.Close()
+                        Exit Sub
+                    End If
                 End If
 
                 txtNo_Rek2.Text = txtNo_Rek.Text
@@ -243,6 +247,7 @@ Partial Public Class PB_Angsuran
                 btnBatal.PerformClick()
             End If
         Catch ex As Exception
+            MsgBox(System.Reflection.MethodInfo.GetCurrentMethod.Name & " " & ex.Message, MsgBoxStyle.Critical)
         End Try
         CONN.Close()
 
