@@ -24,6 +24,8 @@ Partial Public Class PB_Angsuran
                 TunggakanLalu = 0
             End If
         Catch ex As Exception
+            TunggakanLalu = 0
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
 
         Sisa = txtSisa.Text
@@ -46,9 +48,10 @@ Partial Public Class PB_Angsuran
 
                 ' Late with several installments charges every installment. Late with one
                 ' installment charges once. On time with several installments charges all but one.
+                Denda = 0
                 If Keterlambatan > 0 And Jumlah_Angsuran > 1 Then
-                    ' If PB_Perhitungan_Denda matches none of the four bases, Denda is not
-                    ' assigned in this block.
+                    ' If PB_Perhitungan_Denda matches none of the four bases, Denda stays 0
+                    ' in this block.
                     If My.Settings.PB_Perhitungan_Denda = "Angsuran" Then
                         Denda = Math.Ceiling(Persen_Denda / 100 * Angsuran * Jumlah_Angsuran / My.Settings.Pembulatan) * My.Settings.Pembulatan
                     ElseIf My.Settings.PB_Perhitungan_Denda = "Bunga" Then
@@ -153,6 +156,7 @@ Partial Public Class PB_Angsuran
                 TunggakanLalu = 0
             End If
         Catch ex As Exception
+            TunggakanLalu = 0
             MsgBox(ex.Message)
         End Try
 
@@ -169,11 +173,15 @@ Partial Public Class PB_Angsuran
         Dim Sisa2 As Double
 
         ' Sisa2 is the remaining balance prorated by days elapsed over days to the due date. E.g.
-        ' 3,000,000 with 10 of 30 days gives 1,000,000. A zero day span gives a non-finite value,
-        ' which CDec rejects.
+        ' 3,000,000 with 10 of 30 days gives 1,000,000. A zero day span takes the whole
+        ' remaining balance.
         JmlHariLalu = DateDiff(DateInterval.Day, dtLastPay.Value, dtTanggal.Value)
         JmlHariSampaiJT = DateDiff(DateInterval.Day, dtLastPay.Value, JT)
-        Sisa2 = Sisa / JmlHariSampaiJT * JmlHariLalu
+        If JmlHariSampaiJT = 0 Then
+            Sisa2 = Sisa
+        Else
+            Sisa2 = Sisa / JmlHariSampaiJT * JmlHariLalu
+        End If
         If txtJenis.Text = "Harian" Then
             If My.Settings.PB_Perhitungan_Denda = "Harian Calvarix" Then
                 If JmlHariLalu <= 35 Then
@@ -364,8 +372,9 @@ Partial Public Class PB_Angsuran
             Cmd.ExecuteNonQuery()
             ' The connection is closed whether or not the insert succeeds.
             CONN.Close()
-        Catch
+        Catch ex As Exception
             CONN.Close()
+            MsgBox("ERROR Insert PB_Kurang " & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
@@ -381,8 +390,9 @@ Partial Public Class PB_Angsuran
         Try
             Cmd.ExecuteNonQuery()
             CONN.Close()
-        Catch
+        Catch ex As Exception
             CONN.Close()
+            MsgBox("ERROR Update PB_Kurang " & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
