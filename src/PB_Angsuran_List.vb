@@ -5,6 +5,7 @@ Imports CrystalDecisions.CrystalReports.Engine
 
 Public Class PB_Angsuran_List
   Private AngsuranBiger As Boolean
+  Private HapusGagal As Boolean
   ''' <summary>
   ''' "%" matches every No_Trx. btnRefresh_Click replaces it before each query.
   ''' </summary>
@@ -144,6 +145,7 @@ Public Class PB_Angsuran_List
   ''' last one wins.
   ''' </summary>
   Public Sub CEK_Posted()
+    Posted = False
     If Me.DG.Item(10, DG.CurrentRow.Index).Value = "Auto" Then Exit Sub
     cmdJurnal_Head = New SqlCommand
     With cmdJurnal_Head
@@ -155,8 +157,11 @@ Public Class PB_Angsuran_List
         While Reader.Read
           Posted = Reader.GetBoolean(0)
         End While
+        Reader.Close()
+        CONN.Close()
       Catch ex As Exception
         MsgBox("ERROR Read Jurnal_ID " & ex.Message, MsgBoxStyle.Critical)
+        CONN.Close()
       End Try
     End With
   End Sub
@@ -180,8 +185,12 @@ Public Class PB_Angsuran_List
       Else
         AngsuranBiger = False
       End If
+      Reader.Close()
+      CONN.Close()
     Catch ex As Exception
-      AngsuranBiger = False
+      AngsuranBiger = True
+      MsgBox(Reflection.MethodBase.GetCurrentMethod.Name & " " & ex.Message, MsgBoxStyle.Critical)
+      CONN.Close()
     End Try
   End Sub
   Public Sub DELETE_PB_Header()
@@ -191,10 +200,13 @@ Public Class PB_Angsuran_List
       .CommandText = "DELETE FROM PIUTANG_B_Header Where No_Trx=@No_Trx"
       .Parameters.AddWithValue("@No_Trx", Me.DG.Item(0, DG.CurrentRow.Index).Value)
     End With
+    HapusGagal = False
     Try
       Cmd.ExecuteNonQuery()
       CONN.Close()
     Catch ex As Exception
+      HapusGagal = True
+      MsgBox(Reflection.MethodBase.GetCurrentMethod.Name & " " & ex.Message, MsgBoxStyle.Critical)
       CONN.Close()
     End Try
   End Sub
@@ -271,7 +283,11 @@ Public Class PB_Angsuran_List
     End With
     Try
       Cmd.ExecuteNonQuery()
+      CONN.Close()
     Catch ex As Exception
+      HapusGagal = True
+      MsgBox(Reflection.MethodBase.GetCurrentMethod.Name & " " & ex.Message, MsgBoxStyle.Critical)
+      CONN.Close()
 
     End Try
   End Sub
@@ -287,7 +303,11 @@ Public Class PB_Angsuran_List
     End With
     Try
       Cmd.ExecuteNonQuery()
+      CONN.Close()
     Catch ex As Exception
+      HapusGagal = True
+      MsgBox(Reflection.MethodBase.GetCurrentMethod.Name & " " & ex.Message, MsgBoxStyle.Critical)
+      CONN.Close()
 
     End Try
   End Sub
@@ -413,6 +433,7 @@ Public Class PB_Angsuran_List
                 ' Every step below reads the same DG.CurrentRow, so the grid must not be refreshed
                 ' until all of them have run. That is why btnRefresh.PerformClick comes last.
                 DELETE_PB_Header()
+                If HapusGagal = True Then Exit Sub
                 DELETE_TBS()
                 ' "Auto" rows have no Jurnal_Head number to delete, matching the early exit in
                 ' CEK_Posted.
@@ -428,7 +449,7 @@ Public Class PB_Angsuran_List
                 ' Columns are read by name here, still from the row just deleted, because the grid
                 ' has not been refreshed yet.
                 LOG("Delete", "Penerimaan Kredit", DG.Item("No_Trx", DG.CurrentRow.Index).Value & " Rek:" & DG.Item("No_Rek", DG.CurrentRow.Index).Value, DG.Item("Jumlah", DG.CurrentRow.Index).Value, "Hapus dari dafatar penerimman")
-                MsgBox("Data Terhapus.", MsgBoxStyle.Information)
+                If HapusGagal = False Then MsgBox("Data Terhapus.", MsgBoxStyle.Information)
                 btnRefresh.PerformClick()
               End If
             End If
@@ -611,7 +632,7 @@ Public Class PB_Angsuran_List
           crParameterDiscreteValue = New ParameterDiscreteValue
           ' An empty TBS_ID prints as cash. Otherwise the savings account held in TBS_ID is
           ' printed.
-          If Row.IsNull(14) Or Row.Item(14) = "" Then
+          If Row.IsNull(14) OrElse Row.Item(14) = "" Then
             crParameterDiscreteValue.Value = "Cash"
           Else
             crParameterDiscreteValue.Value = "Tabungan No.Rek " & Row.Item(14) & ""
@@ -653,6 +674,7 @@ Public Class PB_Angsuran_List
       End If
     Catch ex As Exception
       MsgBox("ERROR GETING PARAMETER " & ex.Message, MsgBoxStyle.Critical)
+      CONN.Close()
     End Try
   End Sub
   Private Sub DG_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DG.MouseDown
