@@ -227,6 +227,10 @@ Public Class PB_Multi_Payment
     End Sub
 
     Private Sub DG_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DG.CellEndEdit
+        ' A cleared cell holds a null, which is stored and shown as 0.
+        For Each Kolom As String In {"Pokok", "Bunga", "Denda"}
+            If IsDBNull(DG.Rows(DG.CurrentRow.Index).Cells(Kolom).Value) Then DG.Rows(DG.CurrentRow.Index).Cells(Kolom).Value = 0
+        Next
         Dim Pokok As Double = DG.Rows(DG.CurrentRow.Index).Cells("Pokok").Value
         Dim Bunga As Double = DG.Rows(DG.CurrentRow.Index).Cells("Bunga").Value
         Dim Denda As Double = DG.Rows(DG.CurrentRow.Index).Cells("Denda").Value
@@ -295,6 +299,9 @@ Public Class PB_Multi_Payment
             PB.Maximum = max
             PB.Value = 0
             Me.Cursor = Cursors.WaitCursor
+            btnRefresh.Enabled = False
+            btnProses.Enabled = False
+            txtCariNama.Enabled = False
 
             ' Each row is posted by inserting a header and then deleting its staging row. If an
             ' error stops the loop, rows already posted are gone from PB_Multi_Payment and the
@@ -340,6 +347,10 @@ Public Class PB_Multi_Payment
             Next
 
             Me.Cursor = Cursors.Default
+            PB.Value = 0
+            btnRefresh.Enabled = True
+            btnProses.Enabled = True
+            txtCariNama.Enabled = True
 
             MsgBox("Sukses", MsgBoxStyle.Information)
             btnRefresh.PerformClick()
@@ -351,6 +362,11 @@ Public Class PB_Multi_Payment
                 .btnRefresh.PerformClick()
             End With
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            PB.Value = 0
+            btnRefresh.Enabled = True
+            btnProses.Enabled = True
+            txtCariNama.Enabled = True
             MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub

@@ -53,6 +53,28 @@ Public Class InstalmentTests
     End Sub
 
     <Fact>
+    Public Sub Multi_Payment_Cleared_Cell_Saves_Zero()
+        Pinjaman(3)
+        UI(Sub() Forms.MDI_Parent.ProsesTagihanToolStripMenuItem.PerformClick())
+        Messages.Clear()
+        UI(Sub()
+               Dim f As PB_Multi_Payment = Forms.PB_Multi_Payment
+               f.Show()
+               f.cboBulan.Text = Format(Date.Today.AddMonths(1), "MM")
+               f.cboTahun.Text = Format(Date.Today.AddMonths(1), "yyyy")
+               f.btnRefresh.PerformClick()
+               ' A cell cleared by hand holds a null (Mono's grid keeps the old value, so it is set here).
+               f.DG.CurrentCell = f.DG.Rows(0).Cells("Bunga")
+               f.DG.CurrentCell.Value = DBNull.Value
+               f.GetType.GetMethod("DG_CellEndEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, Nothing})
+           End Sub)
+        Dim Bill As DataRow = Table("SELECT Pokok,Bunga,Denda,Jumlah FROM PB_Multi_Payment WHERE No_Rek='00000001'").Rows(0)
+        Assert.Equal(0D, CDec(Bill("Bunga")))
+        Assert.Equal(CDec(Bill("Pokok")) + CDec(Bill("Denda")), CDec(Bill("Jumlah")))
+        Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
     Public Sub Penarikan_Tabungan_Wajib_Menu_Shows_Its_Report()
         Dim Shown As String = ""
         UI(Sub()
