@@ -422,7 +422,7 @@ Partial Public Class PB_Nasabah
                 ' record with the box ticked save without asking.
                 If Chk_Lama.Checked Then
                     If Status = "New" Then
-                        Msg = MsgBox("'Data Lama' Tercentang. Realisasi Kredit Ini Tidak Akan Dijurnal. Lanjutkan?", MsgBoxStyle.YesNo + MsgBoxStyle.Question + MsgBoxStyle.Critical)
+                        Msg = MsgBox("'Data Lama' Tercentang. Realisasi Kredit Ini Tidak Akan Dijurnal. Lanjutkan?", MsgBoxStyle.YesNo + MsgBoxStyle.Question)
                         If Msg = vbNo Then
                             Exit Sub
                         End If
@@ -526,8 +526,9 @@ Partial Public Class PB_Nasabah
         Pinjaman = txtPinjaman.Text
         Administrasi = txtAdmIDR.Text
         Tabungan_Wajib = txtTab_WajibIDR.Text
+        Materai = txtMaterai.Text
         ' The net cash paid out. For example, 10,000,000 − 200,000 − 100,000 = 9,700,000. Materai
-        ' is not read here, so the Jumlah parameter uses its last stored value.
+        ' is read from its box, so the Jumlah parameter uses the current stamp duty.
         Penerimaan = Pinjaman - Administrasi - Tabungan_Wajib
         ' The amount in words on the cash-out voucher is the full loan, not the net amount.
         Bilangan = Terbilang(Pinjaman) & " Rupiah"
