@@ -55,6 +55,7 @@ Partial Public Class PB_Nasabah
         Catch ex As Exception
             ' On any error no number is proposed; focus goes to the account box so the user can
             ' type one.
+            CONN.Close()
             txtNo_Rek.Select()
         End Try
     End Sub
@@ -70,7 +71,11 @@ Partial Public Class PB_Nasabah
             .Parameters.Clear()
             .Parameters.AddWithValue("@No_Rek", txtNo_Rek.Text)
             .Parameters.AddWithValue("@Kas_ID", My.Settings.DefaultKas)
-            .ExecuteNonQuery()
+            Try
+                .ExecuteNonQuery()
+            Finally
+                CONN.Close()
+            End Try
         End With
     End Sub
     ''' <summary>
@@ -128,7 +133,10 @@ Partial Public Class PB_Nasabah
             Else
                 MsgBox("Nasabah tidak ditemukan. Masukkan kembali ID Nasabah, atau tekan F5 untuk mencari.", MsgBoxStyle.Exclamation)
             End If
+            Reader.Close()
+            CONN.Close()
         Catch
+            MsgBox("Error " & Err.Description)
             CONN.Close()
         End Try
     End Sub
