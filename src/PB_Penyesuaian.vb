@@ -23,6 +23,7 @@ Partial Public Class PB_Penyesuaian
     Dim Status_Bunga_Denda As Boolean
     Dim Realisasi As Date
     Dim Jumlah_Angsuran, Nomor_Angsuran As Integer
+    Dim Tersimpan As Boolean
 
     ''' <summary>
     ''' Only a "New" session reserves a transaction number; the other steps just reset the split
@@ -108,8 +109,8 @@ Partial Public Class PB_Penyesuaian
     End Sub
 
     ''' <summary>
-    ''' Fills the right-hand account panel from PIUTANG_B_Nasabah_Q. txtNama stays empty when no
-    ''' account was ever found, and txtNo_Rek_KeyDown uses that to decide whether to load the grid.
+    ''' Fills the right-hand account panel from PIUTANG_B_Nasabah_Q. The panel is emptied when the
+    ''' account is not found, and txtNo_Rek_KeyDown uses txtNama to decide whether to load the grid.
     ''' </summary>
     Sub CEK_Nasabah()
         Dim CMD As New SqlClient.SqlCommand
@@ -138,12 +139,29 @@ Partial Public Class PB_Penyesuaian
 
                 btnBatal.Enabled = True
             Else
+                CLEAR_Nasabah()
                 MsgBox("Nasabah Tidak Ditemukan. Masukkan kembali No. Nasabah atau tekan F5 untuk mencari.", MsgBoxStyle.Exclamation)
             End If
         Catch ex As Exception
-
+            CLEAR_Nasabah()
+            MsgBox(System.Reflection.MethodBase.GetCurrentMethod().Name + " " + ex.Message, MsgBoxStyle.Critical)
         End Try
         CONN.Close()
+    End Sub
+
+    Private Sub CLEAR_Nasabah()
+        txtNo_Rek2.Text = ""
+        txtNama.Text = ""
+        txtSuku_Bunga.Text = ""
+        txtJenis.Text = ""
+        txtRealisasi.Text = ""
+        txtJW.Text = ""
+        txtJT.Text = ""
+        txtPinjaman.Text = ""
+        txtAngsuran.Text = ""
+        txtSisa.Text = ""
+        btnSimpan.Enabled = False
+        btnPrint.Enabled = False
     End Sub
 
     ''' <summary>
@@ -303,8 +321,11 @@ Partial Public Class PB_Penyesuaian
         End With
         Try
             cmdPiutang_B_Head.ExecuteNonQuery()
+            Tersimpan = True
             MsgBox("Data Tersimpan.", vbOKOnly + vbInformation)
-        Catch
+        Catch ex As Exception
+            Tersimpan = False
+            MsgBox(System.Reflection.MethodBase.GetCurrentMethod().Name + " " + ex.Message, MsgBoxStyle.Critical)
         End Try
         CONN.Close()
     End Sub
@@ -386,7 +407,9 @@ Partial Public Class PB_Penyesuaian
         txtNo_Trx.Text = DG.Item(0, DG.CurrentRow.Index).Value
         txtNo_Rek.Text = DG.Item(1, DG.CurrentRow.Index).Value
         txtNo_Angsuran.Text = DG.Item(2, DG.CurrentRow.Index).Value
+        RemoveHandler dtTanggal.ValueChanged, AddressOf dtTanggal_ValueChanged
         dtTanggal.Text = DG.Item(3, DG.CurrentRow.Index).Value
+        AddHandler dtTanggal.ValueChanged, AddressOf dtTanggal_ValueChanged
         txtTgl_Angsuran.Text = DG.Item(4, DG.CurrentRow.Index).Value
         txtPokok.Text = Format(CDec(DG.Item(5, DG.CurrentRow.Index).Value), "###,##0")
         txtBunga.Text = Format(CDec(DG.Item(6, DG.CurrentRow.Index).Value), "###,##0")
@@ -712,6 +735,9 @@ Partial Public Class PB_Penyesuaian
     End Sub
     Private Sub txtJumlah_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles txtJumlah.KeyDown
         If e.KeyCode = Keys.Enter Then
+            If txtJumlah.Text = "" Then
+                txtJumlah.Text = 0
+            End If
             ' CLng rounds a halfway value to the even whole number, so 2.5 becomes 2 before
             ' conversion to words.
             Bilangan = Terbilang(CLng(Convert.ToDecimal(txtJumlah.Text))) + " Rupiah"
@@ -741,6 +767,7 @@ Partial Public Class PB_Penyesuaian
             End Select
             ' Printing also saves, so Print can be used on its own without pressing Save first.
             Simpan()
+            If Not Tersimpan Then Exit Sub
             Status = "New"
             Posted = False
             CLEAR_Text()
@@ -753,6 +780,7 @@ Partial Public Class PB_Penyesuaian
             MsgBox("Transaksi Sudah Ditutup. Perubahan tidak dapat dilakukan.", MsgBoxStyle.Information)
         Else
             Simpan()
+            If Not Tersimpan Then Exit Sub
             Status = "New"
             Posted = False
             CLEAR_Text()
@@ -824,8 +852,10 @@ Partial Public Class PB_Penyesuaian
             HITUNG_MANUAL()
             ' Enter on the penalty is the last step of the split and the one that enables saving
             ' and printing.
-            btnSimpan.Enabled = True
-            btnPrint.Enabled = True
+            If Status = "New" Then
+                btnSimpan.Enabled = True
+                btnPrint.Enabled = True
+            End If
             btnSimpan.Focus()
         End If
     End Sub

@@ -53,6 +53,22 @@ Public Class InstalmentTests
     End Sub
 
     <Fact>
+    Public Sub Penyesuaian_Row_Opened_From_The_Grid_Stays_Saved()
+        Pinjaman(2)
+        Dim Tgl As String = Date.Today.AddDays(-10).ToString("yyyy-MM-dd")
+        Exec("INSERT INTO PIUTANG_B_Header (No_Trx,No_Rek,No_Angsuran,Tgl_Bayar,Tgl_Angsuran,Pokok,Bunga,Denda,Jumlah,Jurnal_ID,Keterangan) VALUES('P1','00000001',1,'" &
+             Tgl & "','" & Tgl & "',100000,24000,0,124000,'Data Lama','Data Lama')")
+        UI(Sub()
+               Forms.PB_Penyesuaian_List.btnNew.PerformClick()
+               Dim f As PB_Penyesuaian = Forms.PB_Penyesuaian
+               Enter(f, "txtNo_Rek", "00000001")
+               f.DG.CurrentCell = f.DG.Rows(0).Cells(2)
+               f.GetType.GetMethod("DG_CellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, New DataGridViewCellEventArgs(2, 0)})
+           End Sub)
+        Assert.Equal(1, Table("SELECT * FROM PIUTANG_B_Header WHERE No_Trx='P1'").Rows.Count)
+    End Sub
+
+    <Fact>
     Public Sub Multi_Payment_Cleared_Cell_Saves_Zero()
         Pinjaman(3)
         UI(Sub() Forms.MDI_Parent.ProsesTagihanToolStripMenuItem.PerformClick())
