@@ -15,6 +15,7 @@ Public Class PB_Perpanjang
 
     Private Nominal As Double
     Private Saldo As Double
+    Private Perpanjang_Gagal As Boolean
 
     Private PB_NoTrx As String
     ''' <summary>
@@ -173,8 +174,8 @@ Public Class PB_Perpanjang
                     txtAgama.Text = Reader.Item("Agama")
                     txtSex.Text = Reader.Item("Sex")
                 End If
-            Catch
-
+            Catch ex As Exception
+                MsgBox(Reflection.MethodBase.GetCurrentMethod.Name + " " + ex.Message, MsgBoxStyle.Critical)
             End Try
         End With
 
@@ -260,8 +261,10 @@ Public Class PB_Perpanjang
                     dBunga += 0
                     dDenda += 0
                 End If
+                Reader.Close()
 
             Catch ex As Exception
+                MsgBox(Reflection.MethodBase.GetCurrentMethod.Name + " " + ex.Message, MsgBoxStyle.Critical)
                 dBunga += 0
                 dDenda += 0
             End Try
@@ -278,8 +281,10 @@ Public Class PB_Perpanjang
                 Else
                     dLalu += 0
                 End If
+                Reader.Close()
 
             Catch ex As Exception
+                MsgBox(Reflection.MethodBase.GetCurrentMethod.Name + " " + ex.Message, MsgBoxStyle.Critical)
                 dLalu += 0
             End Try
 
@@ -428,6 +433,7 @@ Public Class PB_Perpanjang
     ' Insert Perpanjangan
     Sub INSERT_Perpanjang()
         Dim cmdInsert As New SqlCommand
+        Perpanjang_Gagal = False
 
         Try
             With cmdInsert
@@ -462,6 +468,7 @@ Public Class PB_Perpanjang
             End With
         Catch ex As Exception
             MsgBox("ERROR INSERT Perpanjangan " + ex.Message, MsgBoxStyle.Critical)
+            Perpanjang_Gagal = True
         End Try
     End Sub
 
@@ -834,8 +841,9 @@ Public Class PB_Perpanjang
         End If
 
         ' Printing above reads the values on screen, so it must come before CLEAR_Text. Errors
-        ' inside INSERT_Perpanjang are shown and swallowed, and the header update still runs.
+        ' inside INSERT_Perpanjang are shown, and the save then stops before the header update.
         INSERT_Perpanjang()
+        If Perpanjang_Gagal Then Exit Sub
         INSERT_PB_Header()
         LOG("Insert", "Perpanjangan Kredit", txtNo_Trx.Text, txtPiutang.Text, txtNo_Rek.Text & "Tambah JW:" & txtJW2.Text)
         CLEAR_Text()
