@@ -15,6 +15,7 @@ Public Class PB_Topup
     Dim Jumlah_Angsuran, Nomor_Angsuran As Integer
     Dim Tanggal_Angsuran As Date
     Dim Jenis As String
+    Dim Perpanjang_OK As Boolean
     ''' <summary>
     ''' Order matters: GET_NUM_PB must set PB_Head before INS_NUM_PB inserts the placeholder header
     ''' with it. Each call reserves a new header row.
@@ -265,7 +266,7 @@ Public Class PB_Topup
             End Try
 
             ' Setting these boxes fires their TextChanged handlers. Each change of text
-            ' recalculates the total and writes an Edit log entry.
+            ' recalculates the total.
             txtTunggakanBunga.Text = Format(CDec(nBunga), "###,##0")
             txtTunggakanDenda.Text = Format(CDec(nDenda), "###,##0")
             txtTunggakanLalu.Text = Format(CDec(nAdm), "###,##0")
@@ -316,7 +317,7 @@ Public Class PB_Topup
         txtPekerjaan.Text = ""
         txtPhone.Text = ""
         txtTempat_L.Text = ""
-        txtTempat_L.Text = ""
+        txtTanggal_L.Text = ""
         txtAgama.Text = ""
         txtSex.Text = ""
 
@@ -436,10 +437,12 @@ Public Class PB_Topup
                                 "@Tagihan,@Cash,@Piutang,@Saldo,@PB_Head,@Jurnal_ID,@User_ID,@T_Bunga," & _
                                 "@T_Denda,@T_Lalu,@Kas_ID)"
                 .ExecuteNonQuery()
+                Perpanjang_OK = True
             End With
         Catch myerror As Exception
-            ' The error is shown and not rethrown, so btnSimpan goes on to INSERT_PB_Header and
-            ' the log entry.
+            ' The error is shown and not rethrown; Perpanjang_OK is set to False, so btnSimpan
+            ' stops before INSERT_PB_Header and the log entry.
+            Perpanjang_OK = False
             MsgBox("ERROR INSERT Perpanjangan " & myerror.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
@@ -943,8 +946,9 @@ Public Class PB_Topup
 
 
         Call INSERT_Perpanjang()
+        If Perpanjang_OK = False Then Exit Sub
         Call INSERT_PB_Header()
-        Call LOG("Insert", "Perpanjangan Kredit", txtNo_Trx.Text, txtPiutang.Text, txtNo_Rek.Text & "Tambah JW:" & txtJW2.Text)
+        Call LOG("Insert", "Perpanjangan Kredit", txtNo_Trx.Text, txtPiutang.Text, txtNo_Rek.Text & "Tambah JW:" & txtJW.Text)
         Call CLEAR_Text()
         btnSimpan.Enabled = False
         btnBatal.Enabled = False
@@ -1047,9 +1051,11 @@ Public Class PB_Topup
         ' The bill is reset to the arrears total without the admin fee. Enter in txtAdm must be
         ' pressed again to add the fee back.
         txtTagihan.Text = Format(CDec(Total), "###,##0")
-        ' Runs on every text change of the three arrears boxes, including changes made by code, so
-        ' each one writes a log entry.
-        LOG("Edit", "Perpanjangan Kredit", txtNo_Rek.Text, 0, "Tunggakan sebelumnya dirubah")
+        ' Runs on every text change of the three arrears boxes, including changes made by code; a
+        ' log entry is written only when one of those boxes has focus, that is, when typed by hand.
+        If txtTunggakanBunga.Focused OrElse txtTunggakanDenda.Focused OrElse txtTunggakanLalu.Focused Then
+            LOG("Edit", "Perpanjangan Kredit", txtNo_Rek.Text, 0, "Tunggakan sebelumnya dirubah")
+        End If
     End Sub
     Private Sub txtTunggakanBunga_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTunggakanBunga.TextChanged
         HITUNG_MANUAL_TUNGGAKAN()
