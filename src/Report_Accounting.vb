@@ -73,7 +73,7 @@ Public Class Report_Accounting
 
     ''' <summary>
     ''' Copies only unposted lines (Posted=0) dated within Dari..Sampai. The dates are sent as the
-    ''' pickers' short-format text.
+    ''' pickers' date values.
     ''' </summary>
     Public Sub COPY_PI()
         Dim CMD As New SqlCommand
@@ -81,8 +81,8 @@ Public Class Report_Accounting
             .Connection = CONN.Open
             .CommandText = "Insert Into Jurnal_PI (No_Trx,Tanggal,Idx,KodeAkun,Debet,Kredit)SELECT No_Trx,Tanggal,Idx, KodeAkun,Debet, " & _
                 "Kredit FROM Jurnal_Detail WHERE Posted=0 And Tanggal BETWEEN @Dari AND @Sampai"
-            .Parameters.AddWithValue("@Dari", dtDari.Text)
-            .Parameters.AddWithValue("@Sampai", dtSampai.Text)
+            .Parameters.AddWithValue("@Dari", dtDari.Value.Date)
+            .Parameters.AddWithValue("@Sampai", dtSampai.Value.Date)
             Try
                 .ExecuteNonQuery()
                 CONN.Close()
@@ -102,7 +102,7 @@ Public Class Report_Accounting
             .Connection = CONN.Open
             .CommandText = "Insert Into Jurnal_PA (No_Trx,Tanggal,Idx,KodeAkun,Debet,Kredit)SELECT No_Trx,Tanggal,Idx, KodeAkun,Debet, " & _
                "Kredit FROM Jurnal_Detail WHERE Posted=0 And Tanggal> @Sampai"
-            .Parameters.AddWithValue("@Sampai", dtSampai.Text)
+            .Parameters.AddWithValue("@Sampai", dtSampai.Value.Date)
             Try
                 .ExecuteNonQuery()
                 CONN.Close()
@@ -188,6 +188,7 @@ Public Class Report_Accounting
                 Aktiva = Reader.GetValue(1)
             Loop
         Catch X As Exception
+            MsgBox(Reflection.MethodInfo.GetCurrentMethod.Name & " " & X.Message, MsgBoxStyle.Critical)
             Aktiva = 0
         End Try
         CONN.Close()
@@ -209,6 +210,7 @@ Public Class Report_Accounting
                 Passiva = Reader.GetValue(1) + RL
             Loop
         Catch X As Exception
+            MsgBox(Reflection.MethodInfo.GetCurrentMethod.Name & " " & X.Message, MsgBoxStyle.Critical)
             Passiva = 0
         End Try
         CONN.Close()
@@ -520,8 +522,8 @@ Public Class Report_Accounting
             For I = 1 To 12
                 cboBulan1.Items.Add(I.ToString.PadLeft(2, "0"))
             Next
-            ' In January the first comparative month becomes 12, while cboTahun1 below keeps the
-            ' current year.
+            ' In January the first comparative month becomes 12, and cboTahun1 below takes the
+            ' previous year.
             If Bulan = 1 Then
                 .Text = 12
             Else
@@ -535,7 +537,7 @@ Public Class Report_Accounting
             For I = Tahun - 20 To Tahun + 20
                 cboTahun1.Items.Add(I)
             Next
-            .Text = Tahun
+            .Text = If(Bulan = 1, Tahun - 1, Tahun)
         End With
 
         With cboBulan2
@@ -628,6 +630,7 @@ Public Class Report_Accounting
                 .ExecuteNonQuery()
                 .CommandText = "INSERT INTO R_NRB2 SELECT * FROM R_NRB WHERE Bulan=@Bulan2"
                 .ExecuteNonQuery()
+                CONN.Close()
 
             End With
 
@@ -665,6 +668,7 @@ Public Class Report_Accounting
                 .ExecuteNonQuery()
                 .CommandText = "INSERT INTO R_LRB2 SELECT * FROM R_LRB WHERE Bulan=@Bulan2"
                 .ExecuteNonQuery()
+                CONN.Close()
 
             End With
 
@@ -700,6 +704,7 @@ Public Class Report_Accounting
                 .ExecuteNonQuery()
                 .CommandText = "INSERT INTO R_AKB2 SELECT * FROM R_AKB WHERE Bulan=@Bulan2"
                 .ExecuteNonQuery()
+                CONN.Close()
 
             End With
 
@@ -735,6 +740,7 @@ Public Class Report_Accounting
                 .ExecuteNonQuery()
                 .CommandText = "INSERT INTO R_NRT2 SELECT * FROM R_NRT WHERE Tahun=@Tahun2"
                 .ExecuteNonQuery()
+                CONN.Close()
 
             End With
 
@@ -770,6 +776,7 @@ Public Class Report_Accounting
                 .ExecuteNonQuery()
                 .CommandText = "INSERT INTO R_LRT2 SELECT * FROM R_LRT WHERE Tahun=@Tahun2"
                 .ExecuteNonQuery()
+                CONN.Close()
 
             End With
 
@@ -805,6 +812,7 @@ Public Class Report_Accounting
                 .ExecuteNonQuery()
                 .CommandText = "INSERT INTO R_AKT2 SELECT * FROM R_AKT WHERE Tahun=@Tahun2"
                 .ExecuteNonQuery()
+                CONN.Close()
 
             End With
 
@@ -996,6 +1004,8 @@ Public Class Report_Accounting
             MsgBox("Sukses", 64, Nothing)
         Catch X As Exception
             MsgBox(Reflection.MethodInfo.GetCurrentMethod.Name & " " & X.Message, MsgBoxStyle.Critical)
+        Finally
+            CONN.Close()
         End Try
 
     End Sub
@@ -1097,6 +1107,8 @@ Public Class Report_Accounting
             MsgBox("Sukses", 64, Nothing)
         Catch X As Exception
             MsgBox(Reflection.MethodInfo.GetCurrentMethod.Name & " " & X.Message, MsgBoxStyle.Critical)
+        Finally
+            CONN.Close()
         End Try
 
 
@@ -1129,7 +1141,7 @@ Public Class Report_Accounting
     Private Sub btnEditWord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditWord.Click
         'Jalankan Word
         Dim P As New Process
-        Dim PI As New ProcessStartInfo(Application.StartupPath & "\Report\Word\RAT.docx")
+        Dim PI As New ProcessStartInfo(Application.StartupPath & "\Report\Word\RAT.doc")
         PI.UseShellExecute = True
         PI.WindowStyle = ProcessWindowStyle.Normal
         P.StartInfo = PI
