@@ -27,7 +27,7 @@ Partial Public Class Reports_General
             Case "PB Angsuran Wilayah"
                 ' Value.Date drops the time of day, so the report gets midnight of the picked day.
                 ' For example, 14:30 on the picked date becomes 00:00 of that same date.
-                crParameterDiscreteValue.Value = PB_Angsuran_Per_User.dtDari.Value.Date
+                crParameterDiscreteValue.Value = PB_Angsuran_List.dtDari.Value.Date
             Case "KRK Transaksi Wilayah"
                 crParameterDiscreteValue.Value = KRK_Transaksi_List.dtDari.Value.Date
             Case "KRK Transaksi Bunga Wilayah"

@@ -42,6 +42,18 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub Region_Instalment_Report_Starts_On_The_List_Date()
+        Dim Dari As New Date(2026, 1, 1), Shown As String = ""
+        UI(Sub()
+               Forms.PB_Angsuran_List.dtDari.Value = Dari
+               ReportType = "PB Angsuran Wilayah"
+               Forms.Reports_General.Show()
+               Shown = Forms.Reports_General.CR.Text
+           End Sub)
+        Assert.Contains("Dari = " & Dari.ToString, Shown)
+    End Sub
+
+    <Fact>
     Public Sub Report_Form_Shows_Neraca_Saldo()
         Dim Shown As String = ""
         UI(Sub()
