@@ -8,8 +8,8 @@ Partial Public Class Reports_General
             .Connection = CONN.Open
             .CommandText = "SELECT (NamaPerusahaan),(Unit),(Alamat),(Tlp),(Promo) FROM System"
         End With
-        Reader = cmdSystem.ExecuteReader
         Try
+            Reader = cmdSystem.ExecuteReader
             ' Each row overwrites the previous values, so the last row wins; with no rows, earlier
             ' values stay.
             Do While Reader.Read
