@@ -1638,7 +1638,7 @@ Partial Public Class Reports_General
             Try
                 cryRpt.SetDatabaseLogon(My.Settings.UserID, My.Settings.Password)
             Catch ex As Exception
-                MsgBox("Set Manualy User ID = " & My.Settings.UserID & ", Password = " & My.Settings.Password & " " & ex.Message, MsgBoxStyle.Exclamation)
+                MsgBox("Set Manualy User ID = " & My.Settings.UserID & " " & ex.Message, MsgBoxStyle.Exclamation)
             End Try
         End If
     End Sub
