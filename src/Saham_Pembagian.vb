@@ -352,8 +352,9 @@ Public Class Saham_Pembagian
         With CMD
             .Connection = CONN.Open
             ' Credits the share net of tax, e.g. SHU 2,500,000 less PPH 250,000 gives 2,250,000.
-            .CommandText = "INSERT INTO Anggota_Simpanan VALUES(@NoTrx,'" & DateTime.Today.Date & "'," & NoAnggota & ",0,0," & SHU - PPH & ",@Akun)"
+            .CommandText = "INSERT INTO Anggota_Simpanan VALUES(@NoTrx,@Tanggal," & NoAnggota & ",0,0," & SHU - PPH & ",@Akun)"
             .Parameters.AddWithValue("@NoTrx", S_Trx & "")
+            .Parameters.AddWithValue("@Tanggal", DateTime.Today.Date)
             .Parameters.AddWithValue("@Akun", MDI_Parent.Laba_Ditahan & "")
             .ExecuteNonQuery()
         End With
@@ -384,7 +385,7 @@ Public Class Saham_Pembagian
             cmdExported = New SqlCommand
             cmdExported.Connection = CONN.Open
             cmdExported.CommandType = CommandType.Text
-            cmdExported.CommandText = "SELECT NoAnggota, FROM Anggota_SHU_Pembagian WHERE Tahun=@Tahun Order By NoAnggota ASC"
+            cmdExported.CommandText = "SELECT NoAnggota FROM Anggota_SHU_Pembagian WHERE Tahun=@Tahun Order By NoAnggota ASC"
             cmdExported.Parameters.AddWithValue("@Tahun", txtTahun.Text)
             daExported = New SqlDataAdapter(cmdExported)
             dsExported.Clear()
@@ -400,19 +401,6 @@ Public Class Saham_Pembagian
     Private Sub btnExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExport.Click
         Dim l_result As DialogResult = ExportFolder.ShowDialog()
         If l_result = Windows.Forms.DialogResult.OK Then
-            Dim CMD As New SqlCommand
-            Try
-                With CMD
-                    .Connection = CONN.Open
-                    ' This changes Anggota_Daftar itself, not only the export: every comma in
-                    ' every member name becomes a period.
-                    .CommandText = "UPDATE Anggota_Daftar SET Nama=REPLACE(Nama, ',', '.');"
-                    .ExecuteNonQuery()
-                End With
-            Catch ex As Exception
-                MsgBox(ex.Message)
-            End Try
-
             SELECT_Exported()
             ExcelPath = ExportFolder.SelectedPath & "\" & "Pembagian SHU.xls"
             WriteXLSFile(ExcelPath, dsExported, "SHU")
