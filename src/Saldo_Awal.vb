@@ -57,10 +57,10 @@ Public Class Saldo_Awal
         Dim com As New SqlClient.SqlCommand
         With com
             .Connection = CONN.Open
-            .CommandText = "Select Sum(Saldo_Awal) From Akun_Daftar Where CID=1"
+            .CommandText = "Select IsNull(Sum(Saldo_Awal),0) From Akun_Daftar Where CID=1"
             Try
-                ' With no accounts on this side, SUM returns NULL. Converting it throws, the catch
-                ' swallows it, and Aktiva and the text keep their earlier values.
+                ' With no accounts on this side, SUM returns NULL, which the query turns into 0 so
+                ' that Aktiva and the text show a zero total.
                 Reader = .ExecuteReader
                 While Reader.Read
                     Aktiva = Reader.GetValue(0)
@@ -126,9 +126,9 @@ Public Class Saldo_Awal
         Dim com As New SqlClient.SqlCommand
         With com
             .Connection = CONN.Open
-            .CommandText = "Select Sum(Saldo_Awal) From Akun_Daftar Where CID=2"
+            .CommandText = "Select IsNull(Sum(Saldo_Awal),0) From Akun_Daftar Where CID=2"
             Try
-                ' The same NULL case as in SUM_Aktiva applies here and leaves Passiva unchanged.
+                ' The same NULL case as in SUM_Aktiva applies here and gives Passiva a zero total.
                 Reader = .ExecuteReader
                 While Reader.Read
                     Passiva = Reader.GetValue(0)
@@ -206,6 +206,7 @@ Public Class Saldo_Awal
     End Sub
 
     Private Sub DGAktiva_CellMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DGAktiva.CellMouseClick
+        If DGAktiva.CurrentRow Is Nothing Then Exit Sub
         DG_Aktiva_to_Text()
         With Saldo_Update
             ' In Basic mode the editor opens as its own window. Otherwise it becomes an MDI child.
@@ -216,6 +217,7 @@ Public Class Saldo_Awal
     End Sub
 
     Private Sub DGPassiva_CellMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DGPassiva.CellMouseClick
+        If DGPassiva.CurrentRow Is Nothing Then Exit Sub
         DG_Passiva_to_Text()
         With Saldo_Update
             If Mode <> "Basic" Then .MdiParent = MDI_Parent
