@@ -22,6 +22,12 @@ Public Class Saldo_Update
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
+        Dim nilai As Decimal
+        If Not Decimal.TryParse(txtAwal.Text, nilai) Then
+            MsgBox("Saldo awal harus berupa angka.", MsgBoxStyle.Exclamation)
+            txtAwal.Focus()
+            Exit Sub
+        End If
         UPDATE_Akun()
         ' Totals are refreshed only after the update succeeds, so they show the saved balance.
         With Saldo_Awal
@@ -41,6 +47,10 @@ Public Class Saldo_Update
         If e.KeyCode = Keys.Enter Then
             ' Enter reformats the amount, e.g. 1234567.5 becomes "1,234,567.50"; the grouped text
             ' must still parse on save.
+            If Not IsNumeric(txtAwal.Text) Then
+                MsgBox("Saldo awal harus berupa angka.", MsgBoxStyle.Exclamation)
+                Exit Sub
+            End If
             txtAwal.Text = Format(CDec(txtAwal.Text), "###,##0.#0")
             btnSave.Focus()
         End If
