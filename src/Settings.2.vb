@@ -20,13 +20,14 @@ Partial Public Class Settings
                 With New SqlCommand
                     .Connection = CONN.Open
                     ' There is no WHERE clause, so every saver in TBS_Nasabah gets the new minimum
-                    ' balance. A failure is swallowed without notice, while the local setting
+                    ' balance. A failure is reported, while the local setting
                     ' keeps the new value.
                     .CommandText = "UPDATE TBS_Nasabah SET Saldo_Min_Bunga=@Saldo_Min_Bunga"
                     .Parameters.AddWithValue("@Saldo_Min_Bunga", My.Settings.TBS_Saldo_Minimum_Bunga)
                     Try
                         .ExecuteNonQuery()
                     Catch ex As Exception
+                        MsgBox("ERROR Saving Saldo_Min_Bunga " & ex.Message, MsgBoxStyle.Critical)
                     End Try
                 End With
             ElseIf Msg = MsgBoxResult.No Then
@@ -44,12 +45,13 @@ Partial Public Class Settings
                 My.Settings.TBS_Bunga = txtTBS_Bunga.Text
                 With New SqlCommand
                     .Connection = CONN.Open
-                    ' Yes rewrites the rate for every saver. Any error is swallowed.
+                    ' Yes rewrites the rate for every saver. Any error is reported.
                     .CommandText = "UPDATE TBS_Nasabah SET Suku_Bunga=@Suku_Bunga"
                     .Parameters.AddWithValue("@Suku_Bunga", My.Settings.TBS_Bunga)
                     Try
                         .ExecuteNonQuery()
                     Catch ex As Exception
+                        MsgBox("ERROR Saving Suku_Bunga " & ex.Message, MsgBoxStyle.Critical)
                     End Try
                 End With
             End If
@@ -149,23 +151,27 @@ Partial Public Class Settings
             Dim TBB_Baris As Integer
             ' Rounding is stored as 1 or 0 in the TBBPembulatan column.
             If My.Settings.TBBPembulatan = True Then TBB_Baris = 1 Else TBB_Baris = 0
-            ' Every Convert.ToDecimal here throws on empty or non-numeric text. Local settings
-            ' were already saved by then, so a failed database save leaves the two stores out of
-            ' step. There is no WHERE clause, so every row of My_Setting receives these values.
-            .CommandText = "UPDATE My_Setting SET PB_Denda=" + Convert.ToDecimal(My.Settings.PB_Denda).ToString + ",TBS_Saldo_Minimum =" + Convert.ToDecimal(My.Settings.TBS_Saldo_Minimum).ToString + ", PB_Perhitungan_Denda=@PB_Perhitungan_Denda,Toleransi=@Toleransi, TBS_Saldo_Minimum_Bunga=" + Convert.ToDecimal(My.Settings.TBS_Saldo_Minimum_Bunga).ToString + ",Pembulatan=" + Convert.ToDecimal(My.Settings.Pembulatan).ToString + ", TBBPerhitunganBunga=@TBBPerhitunganBunga,TBBPembulatan=" + Convert.ToDecimal(TBB_Baris).ToString + ",SMS='" & CInt(chkSMS.CheckState) & "', TBS_Pajak_Min=" + Convert.ToDecimal(txtTBS_Pajak_Min.Text).ToString + ",TBS_Pajak=" + Convert.ToDecimal(txtTBS_Pajak.Text).ToString + ", TBJ_Pajak=" + Convert.ToDecimal(txtTBJ_Pajak.Text).ToString + ", TBS_SMS_Min=" + Convert.ToDecimal(My.Settings.TBS_SMS_Min).ToString + ",PB_Otorisasi=" + Convert.ToDecimal(My.Settings.PB_Otorisasi).ToString + ",KRK_Otorisasi=" + Convert.ToDecimal(My.Settings.KRK_Otorisasi).ToString + ", TBS_Otorisasi=" + Convert.ToDecimal(My.Settings.TBS_Otorisasi).ToString + ",TBJ_Otorisasi=" + Convert.ToDecimal(My.Settings.TBJ_Otorisasi).ToString + ",TBB_Otorisasi=" + Convert.ToDecimal(My.Settings.TBB_Otorisasi).ToString + ", TBJ_Pajak_Min=" + Convert.ToDecimal(txtTBJ_Pajak_Min.Text).ToString + ", BPD_VA=@BPD_VA, BPD_HashKey=@BPD_HashKey, BPD_ByAntarRek=@BPD_ByAntarRek, BPD_ByAntarBank=@BPD_ByAntarBank, BPD_TransferLimit=@BPD_TransferLimit, MoPulUser=@MoPulUser, MoPulKey=@MoPulKey, PostpaidUpselling=" + Convert.ToDecimal(My.Settings.PostpaidUpselling).ToString + ", PLNUpselling=" + Convert.ToDecimal(My.Settings.PLNUpselling).ToString + ", PulsaUpselling=" + Convert.ToDecimal(My.Settings.PulsaUpselling).ToString + ""
-            .Parameters.AddWithValue("@PB_Perhitungan_Denda", My.Settings.PB_Perhitungan_Denda)
-            .Parameters.AddWithValue("@Toleransi", My.Settings.Toleransi)
-            .Parameters.AddWithValue("@BPD_ByAntarRek", My.Settings.BPD_ByAntarRek)
-            .Parameters.AddWithValue("@BPD_ByAntarBank", My.Settings.BPD_ByAntarBank)
-            .Parameters.AddWithValue("@BPD_TransferLimit", My.Settings.BPD_TransferLimit)
-            .Parameters.AddWithValue("@TBBPerhitunganBunga", My.Settings.TBBPerhitunganBunga)
-            .Parameters.AddWithValue("@BPD_VA", My.Settings.BPD_VA)
-            .Parameters.AddWithValue("@BPD_HashKey", My.Settings.BPD_HashKey)
-            .Parameters.AddWithValue("@MoPulUser", My.Settings.MoPulUser)
-            .Parameters.AddWithValue("@MoPulKey", My.Settings.MoPulKey)
-            ' This call sits outside any Try. If it fails, the exception leaves the handler before
-            ' the System update, the view rebuild and the restart message.
-            .ExecuteNonQuery()
+            Try
+                ' Every Convert.ToDecimal here throws on empty or non-numeric text. Local settings
+                ' were already saved by then, so a failed database save leaves the two stores out of
+                ' step. There is no WHERE clause, so every row of My_Setting receives these values.
+                .CommandText = "UPDATE My_Setting SET PB_Denda=" + Convert.ToDecimal(My.Settings.PB_Denda).ToString + ",TBS_Saldo_Minimum =" + Convert.ToDecimal(My.Settings.TBS_Saldo_Minimum).ToString + ", PB_Perhitungan_Denda=@PB_Perhitungan_Denda,Toleransi=@Toleransi, TBS_Saldo_Minimum_Bunga=" + Convert.ToDecimal(My.Settings.TBS_Saldo_Minimum_Bunga).ToString + ",Pembulatan=" + Convert.ToDecimal(My.Settings.Pembulatan).ToString + ", TBBPerhitunganBunga=@TBBPerhitunganBunga,TBBPembulatan=" + Convert.ToDecimal(TBB_Baris).ToString + ",SMS='" & CInt(chkSMS.CheckState) & "', TBS_Pajak_Min=" + Convert.ToDecimal(txtTBS_Pajak_Min.Text).ToString + ",TBS_Pajak=" + Convert.ToDecimal(txtTBS_Pajak.Text).ToString + ", TBJ_Pajak=" + Convert.ToDecimal(txtTBJ_Pajak.Text).ToString + ", TBS_SMS_Min=" + Convert.ToDecimal(My.Settings.TBS_SMS_Min).ToString + ",PB_Otorisasi=" + Convert.ToDecimal(My.Settings.PB_Otorisasi).ToString + ",KRK_Otorisasi=" + Convert.ToDecimal(My.Settings.KRK_Otorisasi).ToString + ", TBS_Otorisasi=" + Convert.ToDecimal(My.Settings.TBS_Otorisasi).ToString + ",TBJ_Otorisasi=" + Convert.ToDecimal(My.Settings.TBJ_Otorisasi).ToString + ",TBB_Otorisasi=" + Convert.ToDecimal(My.Settings.TBB_Otorisasi).ToString + ", TBJ_Pajak_Min=" + Convert.ToDecimal(txtTBJ_Pajak_Min.Text).ToString + ", BPD_VA=@BPD_VA, BPD_HashKey=@BPD_HashKey, BPD_ByAntarRek=@BPD_ByAntarRek, BPD_ByAntarBank=@BPD_ByAntarBank, BPD_TransferLimit=@BPD_TransferLimit, MoPulUser=@MoPulUser, MoPulKey=@MoPulKey, PostpaidUpselling=" + Convert.ToDecimal(My.Settings.PostpaidUpselling).ToString + ", PLNUpselling=" + Convert.ToDecimal(My.Settings.PLNUpselling).ToString + ", PulsaUpselling=" + Convert.ToDecimal(My.Settings.PulsaUpselling).ToString + ""
+                .Parameters.AddWithValue("@PB_Perhitungan_Denda", My.Settings.PB_Perhitungan_Denda)
+                .Parameters.AddWithValue("@Toleransi", My.Settings.Toleransi)
+                .Parameters.AddWithValue("@BPD_ByAntarRek", My.Settings.BPD_ByAntarRek)
+                .Parameters.AddWithValue("@BPD_ByAntarBank", My.Settings.BPD_ByAntarBank)
+                .Parameters.AddWithValue("@BPD_TransferLimit", My.Settings.BPD_TransferLimit)
+                .Parameters.AddWithValue("@TBBPerhitunganBunga", My.Settings.TBBPerhitunganBunga)
+                .Parameters.AddWithValue("@BPD_VA", My.Settings.BPD_VA)
+                .Parameters.AddWithValue("@BPD_HashKey", My.Settings.BPD_HashKey)
+                .Parameters.AddWithValue("@MoPulUser", My.Settings.MoPulUser)
+                .Parameters.AddWithValue("@MoPulKey", My.Settings.MoPulKey)
+                ' A failure here is reported, and the System update, the view rebuild and the
+                ' restart message still follow.
+                .ExecuteNonQuery()
+            Catch ex As Exception
+                MsgBox("ERROR Saving Setting " & ex.Message, MsgBoxStyle.Critical)
+            End Try
             Try
                 ' The parameters from the My_Setting update are cleared so they do not travel with
                 ' the System statement.
