@@ -39,6 +39,7 @@ Public Class TBB_AutoDebet
     Dim TBBSaldo_Lalu As Double
     Dim Jumlah As Double
     Dim TglPremi As Date
+    Dim blnProses As Boolean
 
     Sub SELECT_TBB_AutoDebet()
         Try
@@ -140,6 +141,7 @@ Public Class TBB_AutoDebet
     End Sub
 
     Sub Refresh_Data()
+        If blnProses Then Exit Sub
 
         ' Sukses IS NULL marks rows not yet posted; the processed query below is the same with IS
         ' NOT NULL, so each row appears in exactly one tab.
@@ -353,12 +355,15 @@ Public Class TBB_AutoDebet
     End Sub
 
     Sub PROSES_Transaksi()
+        If blnProses Then Exit Sub
         PB.Value = 0
         If dtTBB_AutoDebet.Rows.Count <= 0 Then
             MsgBox("No Data", MsgBoxStyle.Exclamation)
 
         Else
             PB.Maximum = dtTBB_AutoDebet.Rows.Count
+            blnProses = True
+            Try
             ' Walks the table from the last load, so only what the current filter showed gets
             ' posted. Ordinals 0, 1, 4, 5 are No_Rek, TBS_Rek, Premi, Tgl_Premi in the table's
             ' column order.
@@ -394,6 +399,9 @@ Public Class TBB_AutoDebet
 
                 PB.Value += 1
             Next
+            Finally
+                blnProses = False
+            End Try
             ' One log entry covers the whole batch, not one per row.
             LOG("Insert", "Auto Debet TBJ", "Multi", 0, "")
             ' Reloads both tabs so posted rows move to the processed list.
@@ -403,6 +411,7 @@ Public Class TBB_AutoDebet
     End Sub
 
     Sub CANCEL_TRX()
+        Dim trxBatal As SqlTransaction = Nothing
         Try
 
             If DGSukses.RowCount <= 0 Then
@@ -423,6 +432,8 @@ Public Class TBB_AutoDebet
 
                 Dim cmdDelete As New SqlCommand
                 cmdDelete.Connection = CONN.Open
+                trxBatal = cmdDelete.Connection.BeginTransaction()
+                cmdDelete.Transaction = trxBatal
                 cmdDelete.Parameters.AddWithValue("@No_Trx_TBS", No_Trx_TBS)
                 cmdDelete.Parameters.AddWithValue("@No_Trx_TBB", No_Trx_TBB)
                 cmdDelete.Parameters.AddWithValue("@No_Rek", No_Rek)
@@ -439,6 +450,7 @@ Public Class TBB_AutoDebet
                 ' red shortfall mark.
                 cmdDelete.CommandText = "UPDATE TBB_AutoDebet SET Tgl_Trx= NULL, No_Trx_TBB = NULL,No_Trx_TBS = NULL, Sukses = NULL, Keterangan = NULL WHERE No_Rek=@No_Rek AND Tgl_Premi=@Tgl_Premi"
                 cmdDelete.ExecuteNonQuery()
+                trxBatal.Commit()
                 cmdDelete = Nothing
 
                 ' Premi is read from the current row before Refresh_Data rebinds the grid.
@@ -446,7 +458,8 @@ Public Class TBB_AutoDebet
             End With
             Refresh_Data()
         Catch ex As Exception
-
+            If trxBatal IsNot Nothing AndAlso trxBatal.Connection IsNot Nothing Then trxBatal.Rollback()
+            MsgBox(System.Reflection.MethodInfo.GetCurrentMethod.Name & " " & ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 

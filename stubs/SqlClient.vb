@@ -88,6 +88,10 @@ Namespace Global.System.Data.SqlClient
             End Using
         End Sub
 
+        Public Function BeginTransaction() As SqlTransaction
+            Return New SqlTransaction With {.Inner = Inner.BeginTransaction(), .Connection = Me}
+        End Function
+
         Public Sub Close()
             CloseReaders()
             If Inner IsNot Nothing Then
@@ -99,6 +103,22 @@ Namespace Global.System.Data.SqlClient
 
         Public Sub Dispose() Implements IDisposable.Dispose
             Close()
+        End Sub
+    End Class
+
+    ''' <summary>A local transaction; SQLite runs every command of the connection inside it.</summary>
+    Public Class SqlTransaction
+        Friend Inner As Mono.Data.Sqlite.SqliteTransaction
+        Public Property Connection As SqlConnection
+
+        Public Sub Commit()
+            Inner.Commit()
+            Connection = Nothing
+        End Sub
+
+        Public Sub Rollback()
+            Inner.Rollback()
+            Connection = Nothing
         End Sub
     End Class
 
@@ -146,6 +166,7 @@ Namespace Global.System.Data.SqlClient
         Public Property Connection As SqlConnection
         Public Property CommandType As CommandType = CommandType.Text
         Public Property CommandTimeout As Integer = 30
+        Public Property Transaction As SqlTransaction
         Public ReadOnly Property Parameters As New SqlParameterCollection
 
         Public Sub New()
