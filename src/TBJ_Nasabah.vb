@@ -8,6 +8,7 @@ Public Class TBJ_Nasabah
 
     Public Status As String 'Variable untuk Status Form
     Private Jurnaling As Boolean
+    Private Reserved_Rek As String = ""
 
     ''' <summary>
     ''' Proposes MAX(No_Rek)+1 padded to eight digits: "00000042" converts to the Integer 42, which
@@ -68,6 +69,7 @@ Public Class TBJ_Nasabah
             .Parameters.AddWithValue("@Kas_ID", My.Settings.DefaultKas)
             Try
                 .ExecuteNonQuery()
+                Reserved_Rek = txtNo_Rek.Text
                 CONN.Close()
             Catch ex As Exception 'Eksekusi Exception Error.
                 MsgBox(Reflection.MethodInfo.GetCurrentMethod.Name & " " & ex.Message, MsgBoxStyle.Critical)
@@ -232,6 +234,7 @@ Public Class TBJ_Nasabah
                 If Posted = False Then 'If Jurnal pembayaran belum ditutup
                     If Editing = False Then
                         Disable_Content()
+                        btnSimpan.Enabled = False
                         MsgBox("Anda Tidak Mempunyai Akses Merubah Data.", MsgBoxStyle.Exclamation)
                     Else
                         Enable_Content()
@@ -241,6 +244,8 @@ Public Class TBJ_Nasabah
                 End If
             Else
                 'If data didnt exist then prepare insert features 
+                Reader.Close()
+                CONN.Close()
                 Status = "New" 'Ubah status menjadi New
                 ' No row has this number, so the number is reserved as typed (without GET_NUM's
                 ' padding) and the form switches to insert mode.
@@ -259,6 +264,8 @@ Public Class TBJ_Nasabah
         ' locked until Simpan or Batal resets the form.
         txtNo_Rek.Enabled = False
         btnBatal.Enabled = True
+        If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
+        CONN.Close()
     End Sub
     Sub GET_NUM_JURNAL() 'Prosedure mendapatkan nomor jurnal
         ' txtJurnal_ID is disabled, so a new deposit is saved with the literal "Auto" as Jurnal_ID
@@ -412,7 +419,7 @@ Public Class TBJ_Nasabah
     ''' </summary>
     Private Sub TBJ_Nasabah_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         If Status = "New" Then
-            If Not txtNo_Rek.Text = "" Then
+            If Not txtNo_Rek.Text = "" AndAlso txtNo_Rek.Text = Reserved_Rek Then
                 DELETE_TBJ_Nasabah()
             End If
         End If
@@ -488,7 +495,14 @@ Public Class TBJ_Nasabah
             If Msg = vbNo Then Exit Sub
         End If
         If Posted = False Then 'Jika tidak kunci buka
-            UPDATE_TBJ_Nasabah()
+            Try
+                UPDATE_TBJ_Nasabah()
+            Catch ex As Exception
+                CONN.Close()
+                MsgBox(Reflection.MethodInfo.GetCurrentMethod.Name & " " & ex.Message, MsgBoxStyle.Critical)
+                Exit Sub
+            End Try
+            Reserved_Rek = ""
             LOG("Edit/Insert", "Nasabah Deposito", txtNo_Rek.Text, txtSimpanan.Text, "")
             MsgBox("Data Tersimpan.", MsgBoxStyle.Information)
             ' LOG above must run before the number is cleared, since it records txtNo_Rek. GET_NUM
@@ -516,10 +530,11 @@ Public Class TBJ_Nasabah
         If Status = "New" Then
             ' Only an unsaved new deposit is deleted. Cancelling an edit discards the changes on
             ' screen but keeps the stored row.
-            If Not txtNo_Rek.Text = "" Then
+            If Not txtNo_Rek.Text = "" AndAlso txtNo_Rek.Text = Reserved_Rek Then
                 DELETE_TBJ_Nasabah()
             End If
         End If
+        Reserved_Rek = ""
         txtNo_Rek.Text = "" 'Merubahstatus No_Rek menjadi kosong
         txtJurnal_ID.Text = "" 'Merubahstatus Jurnal_ID menjadi kosong
         Posted = False

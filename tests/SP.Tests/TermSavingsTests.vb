@@ -92,4 +92,23 @@ Public Class TermSavingsTests
                End With
            End Sub)
     End Sub
+
+    ''' <summary>A deposit of 10,000,000, due since 2021.</summary>
+    Private Sub Deposito()
+        Exec("INSERT INTO TBJ_Nasabah (No_Rek,No_ID,Suku_Bunga,Pajak_Bunga,Tgl_Simpan,JW,Simpanan,Jurnal_ID,TBS_Rek,Data_Lama,Auto_Perpanjang,Tahunan) VALUES('00000005','N1',6,0,'2020-01-01',12,10000000,'00','',0,0,1)")
+    End Sub
+
+    <Fact>
+    Public Sub Closing_An_Unsaved_Entry_Keeps_The_Stored_Deposit()
+        Deposito()
+        UI(Sub()
+               With Forms.TBJ_Nasabah
+                   .Status = "New"
+                   .Show()
+                   .txtNo_Rek.Text = "00000005"
+                   .Close()
+               End With
+           End Sub)
+        Assert.Equal(1, Table("SELECT No_Rek FROM TBJ_Nasabah WHERE No_Rek='00000005'").Rows.Count)
+    End Sub
 End Class
