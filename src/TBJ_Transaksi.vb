@@ -15,6 +15,7 @@ Public Class TBJ_Transaksi
     Dim Normal_Post As String
     Dim Locked_Saldo As Double
     Dim No_Rek_Kredit As String
+    Dim Proses_Gagal As Boolean
     Public Sub GET_NUM()
         ' MAX compares text, which matches numeric order only while every counter is zero-padded
         ' to the same 4 digits. The prefix uses today's date, not dtTanggal.
@@ -83,17 +84,17 @@ Public Class TBJ_Transaksi
             Try
                 Reader = CMD_Nasabah.ExecuteReader
                 If Reader.Read Then
-                    txtNo_Identitas.Text = Reader("No_Identitas")
-                    txtNama.Text = Reader("Nama_Nasabah")
-                    txtAlamat.Text = Reader("Alamat")
-                    txtKota.Text = Reader("Kota")
-                    txtProv.Text = Reader("Provinsi")
-                    txtPekerjaan.Text = Reader("Pekerjaan")
-                    txtPhone.Text = Reader("Telephone")
-                    txtTempat_L.Text = Reader("TempatLahir")
-                    txtTanggal_L.Text = Reader("TanggalLahir")
-                    txtAgama.Text = Reader("Agama")
-                    txtSex.Text = Reader("Sex")
+                    txtNo_Identitas.Text = Reader("No_Identitas") & ""
+                    txtNama.Text = Reader("Nama_Nasabah") & ""
+                    txtAlamat.Text = Reader("Alamat") & ""
+                    txtKota.Text = Reader("Kota") & ""
+                    txtProv.Text = Reader("Provinsi") & ""
+                    txtPekerjaan.Text = Reader("Pekerjaan") & ""
+                    txtPhone.Text = Reader("Telephone") & ""
+                    txtTempat_L.Text = Reader("TempatLahir") & ""
+                    txtTanggal_L.Text = Reader("TanggalLahir") & ""
+                    txtAgama.Text = Reader("Agama") & ""
+                    txtSex.Text = Reader("Sex") & ""
                 End If
                 CONN.Close()
             Catch
@@ -135,7 +136,8 @@ Public Class TBJ_Transaksi
                     MsgBox("Nasabah tidak ditemukan. Masukkan kembali ID Nasabah, atau tekan F5 untuk mencari.", MsgBoxStyle.Exclamation)
                 End If
                 CONN.Close()
-            Catch
+            Catch ex As Exception
+                MsgBox(Reflection.MethodBase.GetCurrentMethod.Name & " " & ex.Message, vbCritical)
                 CONN.Close()
             End Try
         End With
@@ -147,7 +149,7 @@ Public Class TBJ_Transaksi
     Public Sub HITUNG_Saldo()
         Saldo_Lalu = txtSaldo_Lalu.Text
         If txtNominal.Text <> "" Then
-            Nominal = txtNominal.Text
+            If Not Double.TryParse(txtNominal.Text, Nominal) Then Nominal = 0
         Else
             ' Setting "0" re-enters through TextChanged, which sets Nominal to 0. Without it
             ' Nominal would keep its previous value.
@@ -179,10 +181,12 @@ Public Class TBJ_Transaksi
             .CommandText = "UPDATE TBJ_Transaksi SET No_Trx=@No_Trx,No_Rek=@No_Rek,Tgl_Trx=@Tgl_Trx," & _
                             "Jumlah=@Jumlah,Keterangan=@Keterangan,Jurnal_ID=@Jurnal_ID,Penalti=@Penalti WHERE No_Trx=@No_Trx"
         End With
+        Proses_Gagal = False
         Try
             CMD_Update.ExecuteNonQuery()
             CONN.Close()
         Catch ex As Exception
+            Proses_Gagal = True
             MsgBox("Program Error" & ex.Message, MsgBoxStyle.Critical)
             CONN.Close()
         End Try
@@ -214,7 +218,7 @@ Public Class TBJ_Transaksi
         txtPekerjaan.Text = ""
         txtPhone.Text = ""
         txtTempat_L.Text = ""
-        txtTempat_L.Text = ""
+        txtTanggal_L.Text = ""
         txtAgama.Text = ""
         txtSex.Text = ""
         ' Clearing also drops approval, so the next save is checked again.
@@ -252,6 +256,7 @@ Public Class TBJ_Transaksi
             .CommandText = "SELECT * FROM TBJ_Jaminan WHERE No_Rek_Tab=@No_Rek_Tab"
             .Parameters.AddWithValue("@No_Rek_Tab", txtNo_Rek.Text)
         End With
+        Proses_Gagal = False
         Try
             Reader = Command.ExecuteReader
             If Reader.Read Then
@@ -261,8 +266,10 @@ Public Class TBJ_Transaksi
                 Locked_Saldo = 0
             End If
         Catch ex As Exception
+            Proses_Gagal = True
             MsgBox(Reflection.MethodBase.GetCurrentMethod.Name & " " & ex.Message, vbCritical)
         End Try
+        CONN.Close()
     End Sub
     Public Sub GET_NUM_JURNAL()
         txtJurnal_ID.Text = "Auto"
@@ -542,6 +549,7 @@ Public Class TBJ_Transaksi
         ' Runs on every click, including the one made from Otorisasi, so a pledged deposit is
         ' blocked both before approval and before saving.
         CEK_Jaminan()
+        If Proses_Gagal Then Exit Sub
         ' Only the first pledge row read counts. Any remaining credit above 0 blocks the
         ' withdrawal.
         If Locked_Saldo > 0 Then
@@ -553,6 +561,7 @@ Public Class TBJ_Transaksi
             Otorisasi()
         Else
             SIMPAN()
+            If Proses_Gagal Then Exit Sub
             ' Auto_Print only picks the default button; the user is always asked.
             If My.Settings.Auto_Print = True Then
                 Msg = MsgBox("Print Transaksi?", vbQuestion + MsgBoxStyle.YesNo)
@@ -578,6 +587,11 @@ Public Class TBJ_Transaksi
             ' Resets for the next withdrawal. Autorizhed goes back to False so each save is
             ' approved on its own.
             Status = "New"
+            If txtNo_Trx.Text = "" Then
+                GET_NUM()
+                GET_NUM_JURNAL()
+                INS_NUM()
+            End If
             Autorizhed = False
         End If
     End Sub
@@ -590,6 +604,11 @@ Public Class TBJ_Transaksi
         btnBatal.Enabled = False
         dtTanggal.Select()
         Status = "New"
+        If txtNo_Trx.Text = "" Then
+            GET_NUM()
+            GET_NUM_JURNAL()
+            INS_NUM()
+        End If
         Posted = False
     End Sub
     Private Sub btnCari_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCari.Click

@@ -111,4 +111,26 @@ Public Class TermSavingsTests
            End Sub)
         Assert.Equal(1, Table("SELECT No_Rek FROM TBJ_Nasabah WHERE No_Rek='00000005'").Rows.Count)
     End Sub
+
+    <Fact>
+    Public Sub Withdrawal_Entered_After_An_Edit_Is_Saved()
+        Deposito()
+        Exec("INSERT INTO TBJ_Transaksi VALUES('T1','00000005'," & Tgl(Today) & ",1000,'Lama','Auto','1101',0)")
+        Editing = True
+        Answer(MsgBoxResult.No)
+        UI(Sub()
+               Forms.TBJ_Transaksi_List.Show()
+               Forms.TBJ_Transaksi_List.btnRefresh.PerformClick()
+               Forms.TBJ_Transaksi_List.btnEdit.PerformClick()
+               With Forms.TBJ_Transaksi
+                   .btnBatal.PerformClick()
+                   Enter(Forms.TBJ_Transaksi, "txtNo_Rek", "00000005")
+                   Enter(Forms.TBJ_Transaksi, "txtKeterangan")
+                   .btnSimpan.PerformClick()
+               End With
+           End Sub)
+        Dim Saved = Table("SELECT Jumlah FROM TBJ_Transaksi WHERE No_Rek='00000005' AND No_Trx<>'T1'")
+        Assert.Equal(1, Saved.Rows.Count)
+        Assert.Equal(9999000D, Saved.Rows(0)(0))
+    End Sub
 End Class
