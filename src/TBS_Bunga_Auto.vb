@@ -104,8 +104,11 @@ Public Class TBS_Bunga_Auto
                     txtBebanBunga.Text = Format(CDec(Reader.GetValue(0)), "###,##0")
                 End If
             Loop
+            Reader.Close()
+            CONN.Close()
         Catch ex As Exception
             MsgBox(System.Reflection.MethodBase.GetCurrentMethod().Name & " " & ex.Message, MsgBoxStyle.Critical)
+            CONN.Close()
         End Try
     End Sub
 
@@ -323,6 +326,8 @@ Public Class TBS_Bunga_Auto
                 For Each Row As DataRow In dtTBS_Bunga.Rows
                     Application.DoEvents()
                     Me.strNoRek = Row.Item(0)
+                    Me.strNama = Row.Item(1)
+                    Me.Jumlah = Row.Item(6)
                     Me.Jenis = Row.Item("Jenis")
                     Me.Saldo_Min = Row.Item("Saldo_Min")
                     PB.Value += 1
