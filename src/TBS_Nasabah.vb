@@ -147,7 +147,7 @@ Public Class TBS_Nasabah
         btnNew.Enabled = False
         btnCariKolektor.Enabled = False
 
-        btnSimpan.Enabled = True
+        btnSimpan.Enabled = False
 
         Chk_Lama.Enabled = False
         chkAktif.Enabled = False
@@ -155,12 +155,14 @@ Public Class TBS_Nasabah
 
     Public Sub Enable_Content()
         ' With Data_Awal "Locked" no account can be marked as old data. Any other value defaults
-        ' to old data and lets the user change it.
+        ' a new account to old data and lets the user change it.
         If My.Settings.Data_Awal = "Locked" Then
             Chk_Lama.Checked = False
             Chk_Lama.Enabled = False
         Else
-            Chk_Lama.Checked = True
+            If Status = "New" Then
+                Chk_Lama.Checked = True
+            End If
             Chk_Lama.Enabled = True
         End If
 
@@ -379,6 +381,7 @@ Public Class TBS_Nasabah
             If Reader.Read = True Then
                 txtNamaKolektor.Text = Reader.Item("Nama")
             Else
+                txtNamaKolektor.Text = ""
                 MsgBox("Kolektor Tidak Ditemukan", MsgBoxStyle.Critical)
             End If
         Catch ex As Exception
@@ -470,8 +473,9 @@ Public Class TBS_Nasabah
                 If PicGambar.Image IsNot Nothing Then
                     ' The stored signature is always a 135 by 135 PNG, whatever size the picture
                     ' box holds.
-                    Dim newImage As Image = ResizeImage(PicGambar.Image, New Size(135, 135), False)
-                    newImage.Save(ms, System.Drawing.Imaging.ImageFormat.Png) 'Save internal picturebox picture to memory stream object
+                    Using newImage As Image = ResizeImage(PicGambar.Image, New Size(135, 135), False)
+                        newImage.Save(ms, System.Drawing.Imaging.ImageFormat.Png) 'Save internal picturebox picture to memory stream object
+                    End Using
                     Dim bytePicture As Byte() = ms.ToArray() 'Convert memory stream to array bytes
                     .Parameters.AddWithValue("@TTD", bytePicture)
                     bGambar = True
@@ -881,7 +885,9 @@ Public Class TBS_Nasabah
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
         OFDAmbil_Gambar.Filter = "Image File (*.jpg;*.jpeg;*.bmp;*.png)|*.jpg;*.jpeg;*.bmp;*.png"
         OFDAmbil_Gambar.RestoreDirectory = True
-        OFDAmbil_Gambar.ShowDialog()
+        If OFDAmbil_Gambar.ShowDialog() <> DialogResult.OK Then
+            Exit Sub
+        End If
 
         ' Exits when no file name is set, as after cancelling the dialog before any file was
         ' picked.

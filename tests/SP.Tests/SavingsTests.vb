@@ -113,6 +113,19 @@ Public Class SavingsTests
     End Sub
 
     <Fact>
+    Public Sub Edited_Account_Keeps_Its_Old_Data_Flag()
+        Exec("INSERT INTO TBS_Nasabah (No_Rek,No_ID,Suku_Bunga,Saldo_Awal,Aktif,Jurnal_ID,Pajak_Bunga,Potongan_Bulanan,Saldo_Min_Bunga,Kolektor,Adm,Jenis,Pengendapan) VALUES('00000001','N1',2,0,1,'000',0,0,0,'K01',1,'Umum',0)")
+        Settings.Data_Awal = "On Progress"
+        Editing = True
+        UI(Sub()
+               Forms.TBS_Nasabah.Show()
+               Enter(Forms.TBS_Nasabah, "txtNo_Rek", "00000001")
+               Forms.TBS_Nasabah.btnSimpan.PerformClick()
+           End Sub)
+        Assert.Equal("000", Table("SELECT Jurnal_ID FROM TBS_Nasabah WHERE No_Rek='00000001'").Rows(0)(0))
+    End Sub
+
+    <Fact>
     Public Sub Collective_Counter_Prints_The_Collectors_Own_Entries()
         Mode = "Basic"
         UI(Sub()
