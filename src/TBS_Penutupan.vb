@@ -192,14 +192,14 @@ Public Class TBS_Penutupan
                     ' the next number is drawn. Reordering or batching these calls would give two
                     ' rows the same No_Trx.
                     GET_NUM_TBS()
-                    ' An insert error is only shown in a message box, and the account below is
-                    ' still set inactive.
+                    ' An insert error is shown in a message box and stops the run before the
+                    ' account below is set inactive.
                     INSERT_TBS_Transaksi()
                     Dim cmd As New SqlClient.SqlCommand
                     With cmd
                         .Connection = CONN.Open
                         ' Closing only clears the Aktif flag, and the account row itself stays.
-                        .CommandText = "UPDATE TBS_Nasabah SET Aktif=0 WHERE No_Rek=@No_Rek"
+                        .CommandText = "UPDATE TBS_Nasabah SET Aktif=0 WHERE No_Rek=@No_Rek; DELETE FROM TBS_Max_Temp WHERE No_Rek=@No_Rek"
                         .Parameters.AddWithValue("@No_Rek", strNoRek)
                         .ExecuteNonQuery()
                     End With
@@ -209,8 +209,8 @@ Public Class TBS_Penutupan
                     lblProcess.Text = strNoRek & " : " & strNama & " ----> " & Format(CDec(Jumlah), "###,##0") & ""
                     lblRemaining.Text = N - PB.Value & " Record Remaining"
                 Next
-                ' Refresh re-reads TBS_Max_Temp, which this loop leaves unchanged, so the closed
-                ' accounts stay listed until Get Data rebuilds it.
+                ' Refresh re-reads TBS_Max_Temp, from which this loop removes each closed account,
+                ' so only accounts not yet closed stay listed.
                 btnRefresh.PerformClick()
                 Me.Cursor = Cursors.Default
                 btnTutup.Enabled = True
@@ -219,6 +219,8 @@ Public Class TBS_Penutupan
         Catch ex As Exception
             MsgBox("Program Error" & vbCrLf & Err.Description)
             CONN.Close()
+            Me.Cursor = Cursors.Default
+            btnTutup.Enabled = True
         End Try
     End Sub
     Public Sub PROSES_Penutupan2()
@@ -333,6 +335,7 @@ Public Class TBS_Penutupan
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox("ERROR INSERT TBS_Transaksi " & ex.Message, MsgBoxStyle.Critical)
+            Throw
         End Try
     End Sub
 
@@ -615,7 +618,7 @@ Public Class TBS_Penutupan
 
     Private Sub txtMinSaldo_KeyDown(sender As Object, e As KeyEventArgs) Handles txtMinSaldo.KeyDown
         If e.KeyCode = Keys.Enter Then
-            If txtMinSaldo.Text = "" Then
+            If txtMinSaldo.Text = "" OrElse Not IsNumeric(txtMinSaldo.Text) Then
                 Exit Sub
             Else
                 txtMinSaldo.Text = Format(CDec(txtMinSaldo.Text), "###,##0")
@@ -665,6 +668,7 @@ Public Class TBS_Penutupan
             Exit Sub
         End If
         btnSimpan.Enabled = False
+        btnSimpan2.Enabled = False
         Msg = MsgBox("Anda Yakin Akan Menutup Seluruh TaPenutupann Dengan Saldo Dibawah " & Format(CDec(txtMinSaldo.Text), "###,##0") & " dan Transaksi Terakhir Dibawah " & dtLast.Text & "?", MsgBoxStyle.Exclamation + MsgBoxStyle.YesNoCancel)
         If Msg = vbYes Then
             Msg = MsgBox("PERHATIAN. PROSES INI TIDAK DAPAT DIBATALKAN. LANJUTKAN?", MsgBoxStyle.Critical + MsgBoxStyle.YesNoCancel)

@@ -141,4 +141,24 @@ Public Class SavingsTests
         Assert.EndsWith("rptTBS_Transaksi_List_Kolektif.rpt", cryRpt.FileName)
         Assert.Contains("{TBS_Transaksi.Kolektor}='K01'", cryRpt.RecordSelectionFormula)
     End Sub
+
+    <Fact>
+    Public Sub Bulk_Close_Pressed_Twice_Withdraws_Each_Balance_Once()
+        Accounts()
+        Exec("INSERT INTO TBLNasabah (No_ID,Nama_Nasabah) VALUES('N1','Budi')")
+        Settings.Pusat = True
+        UI(Sub()
+               With Forms.TBS_Penutupan
+                   .Show()
+                   .dtLast.Value = Today
+                   .txtMinSaldo.Text = "500000"
+                   .btnGet.PerformClick()
+                   .btnSimpan.PerformClick()
+                   .btnSimpan.PerformClick()
+               End With
+           End Sub)
+        Dim dt = Table("SELECT Debet FROM TBS_Transaksi WHERE Kode_Trx='2002'")
+        Assert.Equal(1, dt.Rows.Count)
+        Assert.Equal(100000D, dt.Rows(0)(0))
+    End Sub
 End Class
