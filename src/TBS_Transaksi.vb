@@ -22,6 +22,7 @@ Public Class TBS_Transaksi
     Dim Pengendapan As Double
     Dim Reactivate As Boolean = False
     Dim TelegramID As String
+    Dim Update_Gagal As Boolean = False
 
     ''' <summary>
     ''' For a new entry, GET_NUM must precede INS_NUM and GET_NUM_Tf, which read txtNo_Trx.
@@ -376,11 +377,11 @@ Public Class TBS_Transaksi
                     ' ends up in force. A lock of 0 skips this check.
                     If Saldo < Locked_Saldo And Locked_Saldo > 0 Then
                         MsgBox("Penarikan melebihi saldo terkunci sebagai jaminan. Saldo terkecil yang terkunci adalah Rp. " & Format(CDec(Locked_Saldo), "###,##0") & ". Jumlah penarikan akan disesuaikan.")
-                        txtNominal.Text = Format(CDec(Saldo_Lalu - Locked_Saldo), "###,##0")
+                        txtNominal.Text = Format(CDec(Math.Max(Saldo_Lalu - Locked_Saldo, 0)), "###,##0")
                         txtNominal.SelectAll()
                     ElseIf Saldo < Pengendapan Then
                         MsgBox("Penarikan melebihi endapan terkecil yang diperbolehkan. Endapan terkecil adalah Rp. " & Format(CDec(Pengendapan), "###,##0") & ". Jumlah penarikan akan disesuaikan.")
-                        txtNominal.Text = Format(CDec(Saldo_Lalu - Pengendapan), "###,##0")
+                        txtNominal.Text = Format(CDec(Math.Max(Saldo_Lalu - Pengendapan, 0)), "###,##0")
                         txtNominal.SelectAll()
                     End If
                 End If
@@ -437,6 +438,7 @@ Public Class TBS_Transaksi
             Posted = False
         Catch ex As Exception
             MsgBox("ERROR Update Transaksi " & ex.Message, MsgBoxStyle.Critical)
+            Update_Gagal = True
         End Try
     End Sub
     Public Sub UPDATE_Transaksi_tf()
@@ -488,7 +490,9 @@ Public Class TBS_Transaksi
     ''' caller.
     ''' </summary>
     Public Sub SIMPAN()
+        Update_Gagal = False
         UPDATE_Transaksi()
+        If Update_Gagal = True Then Exit Sub
         If cboJenis.Text = "Transfer" Then
             UPDATE_Transaksi_tf()
         End If
@@ -522,7 +526,7 @@ Public Class TBS_Transaksi
         txtPekerjaan.Text = ""
         txtPhone.Text = ""
         txtTempat_L.Text = ""
-        txtTempat_L.Text = ""
+        txtTanggal_L.Text = ""
         txtAgama.Text = ""
         txtSex.Text = ""
     End Sub
@@ -756,7 +760,7 @@ Public Class TBS_Transaksi
         If e.KeyCode = Keys.Enter Then
             If txtNominal.Text = "" Then
                 MsgBox("Input Nominal", MsgBoxStyle.Exclamation)
-            ElseIf txtNominal.Text = 0 And cboJenis.Text <> "Penutupan" Then
+            ElseIf (Not IsNumeric(txtNominal.Text) OrElse txtNominal.Text = 0) And cboJenis.Text <> "Penutupan" Then
                 MsgBox("Input Nominal", MsgBoxStyle.Exclamation)
             Else
                 HITUNG_Saldo()
@@ -833,6 +837,10 @@ Public Class TBS_Transaksi
                 Otorisasi()
             Else
                 SIMPAN()
+                If Update_Gagal = True Then
+                    Autorizhed = False
+                    Exit Sub
+                End If
                 LOG("Insert", "Transaksi Tabungan", txtNo_Trx.Text, txtNominal.Text, txtKeterangan.Text)
                 Msg = (MsgBox("Print Transaksi?", MsgBoxStyle.Question + vbYesNo + MsgBoxStyle.DefaultButton2))
                 ' 6 is the Yes result of MsgBox.

@@ -161,4 +161,26 @@ Public Class SavingsTests
         Assert.Equal(1, dt.Rows.Count)
         Assert.Equal(100000D, dt.Rows(0)(0))
     End Sub
+
+    <Fact>
+    Public Sub Withdrawal_From_A_Balance_Below_The_Minimum_Is_Not_Booked_Negative()
+        Accounts()
+        Exec("UPDATE TBS_Nasabah SET Pengendapan=150000 WHERE No_Rek='00000001'")
+        Answer(MsgBoxResult.No)
+        UI(Sub()
+               With Forms.TBS_Transaksi
+                   .Status = "New"
+                   .Show()
+                   .txtNo_Rek.Text = "00000001"
+                   .CEK_Rekening()
+                   .cboJenis.SelectedValue = "2001"
+                   .txtNominal.Text = "10000"
+                   .btnSimpan.Enabled = True
+                   .btnSimpan.PerformClick()
+               End With
+           End Sub)
+        Dim Row = Table("SELECT Debet, Saldo FROM TBS_Transaksi WHERE Kode_Trx='2001'").Rows(0)
+        Assert.Equal(0D, Row("Debet"))
+        Assert.Equal(100000D, Row("Saldo"))
+    End Sub
 End Class
