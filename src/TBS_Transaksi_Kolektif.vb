@@ -29,6 +29,7 @@ Public Class TBS_Transaksi_Kolektif
     ''' </summary>
     Dim Reactivate As Boolean = False
     Dim TelegramID As String
+    Dim Update_Gagal As Boolean = False
 
     Public Sub FIRST_LOAD()
 
@@ -307,7 +308,10 @@ Public Class TBS_Transaksi_Kolektif
                 MsgBox("Rekening tidak ditemukan. Masukkan kembali No Rekening Tujuan atau Klik Tombil Cari", MsgBoxStyle.Exclamation)
                 txtNo_Rek_Tf.Select()
             End If
+            CONN.Close()
         Catch ex As Exception
+            MsgBox(System.Reflection.MethodInfo.GetCurrentMethod.Name + " " + ex.Message, MsgBoxStyle.Critical)
+            CONN.Close()
         End Try
     End Sub
 
@@ -330,8 +334,10 @@ Public Class TBS_Transaksi_Kolektif
 
                 Locked_Saldo = 0
             End If
+            CONN.Close()
         Catch ex As Exception
             MsgBox(System.Reflection.MethodInfo.GetCurrentMethod.Name + " " + ex.Message, MsgBoxStyle.Critical)
+            CONN.Close()
         End Try
     End Sub
 
@@ -465,8 +471,12 @@ Public Class TBS_Transaksi_Kolektif
         Try
             UPD.ExecuteNonQuery()
             Posted = False
+            Update_Gagal = False
+            CONN.Close()
         Catch ex As Exception
             MsgBox("ERROR Update Transaksi " + ex.Message, MsgBoxStyle.Critical)
+            Update_Gagal = True
+            CONN.Close()
         End Try
     End Sub
 
@@ -494,8 +504,10 @@ Public Class TBS_Transaksi_Kolektif
         Try
             UPD_tf.ExecuteNonQuery()
             Posted = False
+            CONN.Close()
         Catch ex As Exception
             MsgBox("ERROR Update Transaksi Tujuan" + ex.Message, MsgBoxStyle.Critical)
+            CONN.Close()
         End Try
     End Sub
 
@@ -505,7 +517,11 @@ Public Class TBS_Transaksi_Kolektif
             .Connection = CONN.Open
             .CommandText = "UPDATE TBS_Nasabah SET Aktif=0 WHERE No_Rek=@No_Rek"
             .Parameters.AddWithValue("@No_Rek", txtNo_Rek.Text)
-            .ExecuteNonQuery()
+            Try
+                .ExecuteNonQuery()
+            Finally
+                CONN.Close()
+            End Try
         End With
     End Sub
 
@@ -515,7 +531,11 @@ Public Class TBS_Transaksi_Kolektif
             .Connection = CONN.Open
             .CommandText = "UPDATE TBS_Nasabah SET Aktif=1 WHERE No_Rek=@No_Rek"
             .Parameters.AddWithValue("@No_Rek", txtNo_Rek.Text)
-            .ExecuteNonQuery()
+            Try
+                .ExecuteNonQuery()
+            Finally
+                CONN.Close()
+            End Try
         End With
     End Sub
 
@@ -525,6 +545,9 @@ Public Class TBS_Transaksi_Kolektif
     ''' </summary>
     Public Sub SIMPAN()
         UPDATE_Transaksi()
+        If Update_Gagal Then
+            Exit Sub
+        End If
 
         If cboJenis.Text = "Transfer" Then
             UPDATE_Transaksi_tf()
@@ -561,7 +584,7 @@ Public Class TBS_Transaksi_Kolektif
         txtPekerjaan.Text = ""
         txtPhone.Text = ""
         txtTempat_L.Text = ""
-        txtTempat_L.Text = ""
+        txtTanggal_L.Text = ""
         txtAgama.Text = ""
         txtSex.Text = ""
     End Sub
@@ -610,21 +633,25 @@ Public Class TBS_Transaksi_Kolektif
             Reader = CMD.ExecuteReader
             If Reader.Read Then
                 txtNamaKolektor.Text = Reader("Nama")
+                Reader.Close()
+                CONN.Close()
                 Fill_DG()
                 txtNo_Rek.Select()
             Else
+                Reader.Close()
+                CONN.Close()
                 txtNamaKolektor.Text = ""
                 MsgBox("Kolektor Tidak Ditemukan", MsgBoxStyle.Critical)
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
+            CONN.Close()
         End Try
     End Sub
 
     Sub Fill_DG()
-        ' Lists entries dated Today, whatever dtTanggal shows. The date is concatenated into the
-        ' SQL as text.
-        strSQLTBS_Transaksi = "Select * From TBS_Transaksi Where Tgl_Trx = '" & Date.Today.Date & "' AND Kolektor=@Kolektor Order By No_Trx"
+        ' Lists entries dated Today, whatever dtTanggal shows. The date is passed as a parameter.
+        strSQLTBS_Transaksi = "Select * From TBS_Transaksi Where Tgl_Trx = @Tgl_Trx AND Kolektor=@Kolektor Order By No_Trx"
         SELECT_TBS_Transaksi()
         DG_TBS_Transaksi()
         FORMAT_DG()
@@ -640,6 +667,7 @@ Public Class TBS_Transaksi_Kolektif
                 .CommandType = CommandType.Text
                 .CommandText = strSQLTBS_Transaksi
                 .Parameters.AddWithValue("@Kolektor", txtKolektor.Text)
+                .Parameters.AddWithValue("@Tgl_Trx", Date.Today.Date)
             End With
 
             daTBS_Transaksi = New SqlDataAdapter(cmdTBS_Transaksi)
@@ -701,7 +729,8 @@ Public Class TBS_Transaksi_Kolektif
         Dim CMD As New SqlCommand
         With CMD
             .Connection = CONN.Open
-            .CommandText = "Select SUM([Debet]), SUM([Kredit]) From TBS_Transaksi Where Tgl_Trx = '" & Date.Today.Date & "' AND Kolektor=@Kolektor "
+            .CommandText = "Select SUM([Debet]), SUM([Kredit]) From TBS_Transaksi Where Tgl_Trx = @Tgl_Trx AND Kolektor=@Kolektor "
+            .Parameters.AddWithValue("@Tgl_Trx", Date.Today.Date)
             .Parameters.AddWithValue("@Kolektor", txtKolektor.Text)
         End With
         Reader = CMD.ExecuteReader
@@ -800,13 +829,17 @@ Public Class TBS_Transaksi_Kolektif
         Dim CEK As New SqlCommand
         With CEK
             .Connection = CONN.Open
-            .CommandText = "Select * From TBS_Transaksi Where Tgl_Trx = '" & Date.Today.Date & "' AND Kolektor=@Kolektor AND No_Rek=@No_Rek"
+            .CommandText = "Select * From TBS_Transaksi Where Tgl_Trx = @Tgl_Trx AND Kolektor=@Kolektor AND No_Rek=@No_Rek"
+            .Parameters.AddWithValue("@Tgl_Trx", Date.Today.Date)
             .Parameters.AddWithValue("@Kolektor", txtKolektor.Text)
             .Parameters.AddWithValue("@No_Rek", txtNo_Rek.Text)
             Reader = .ExecuteReader
+            Dim Ada_Trx As Boolean = Reader.Read
+            Reader.Close()
+            CONN.Close()
             ' Warns about a second entry for the same account, collector and day. Answering No
             ' runs Batal, which deletes the reserved row and clears the form.
-            If Reader.Read Then
+            If Ada_Trx Then
                 Msg = MsgBox("Rekening Ini Sudah Melakukan Transaksi. Lanjutkan Transaksi ?", MsgBoxStyle.YesNo + MsgBoxStyle.Question)
                 If Msg = MsgBoxResult.No Then
                     Batal()
@@ -953,9 +986,11 @@ Public Class TBS_Transaksi_Kolektif
                     txtNo_Rek.Text = txtNo_Rek.Text.ToString.PadLeft(8, "0")
                 End If
                 Cek_Double_Trx()
-                CEK_Rekening()
-                CEK_Nasabah()
-                CEK_Jaminan()
+                If txtNo_Rek.Text <> "" Then
+                    CEK_Rekening()
+                    CEK_Nasabah()
+                    CEK_Jaminan()
+                End If
             End If
         ElseIf e.KeyCode = Keys.F5 Then
             btnCari.PerformClick()
@@ -1005,6 +1040,7 @@ Public Class TBS_Transaksi_Kolektif
                 DELETE_Transaksi()
             End If
             GET_NUM()
+            GET_NUM_Tf()
             INS_NUM()
             GET_NUM_JURNAL()
         End If
@@ -1112,6 +1148,10 @@ Public Class TBS_Transaksi_Kolektif
         End If
 
         SIMPAN()
+        If Update_Gagal Then
+            Autorizhed = False
+            Exit Sub
+        End If
 
         Call LOG("Insert", "Transaksi Tabungan", txtNo_Trx.Text, txtNominal.Text, txtKeterangan.Text)
 
@@ -1180,11 +1220,12 @@ Public Class TBS_Transaksi_Kolektif
         If Status = "New" Then
             DELETE_Transaksi()
         End If
+        Status = "New"
+        btnSimpan.Text = "Save"
         CLEAR_Text()
         btnSimpan.Enabled = False
         btnBatal.Enabled = False
         dtTanggal.Select()
-        Status = "New"
         Posted = False
     End Sub
 
@@ -1263,6 +1304,9 @@ Public Class TBS_Transaksi_Kolektif
 
         ' HITUNG_Saldo_Lalu must run before DG_to_TEXT. CEK_Rekening then leaves txtSaldo_Lalu
         ' alone, because Status is already "Edit".
+        If Status = "New" Then
+            DELETE_Transaksi()
+        End If
         HITUNG_Saldo_Lalu()
         DG_to_TEXT()
         Status = "Edit"
@@ -1302,9 +1346,9 @@ Public Class TBS_Transaksi_Kolektif
                         End If
                         MsgBox("Transaksi Terhapus.", MsgBoxStyle.Information)
                         Fill_DG()
-                    Else
-                        MsgBox("Anda Tidak Dapat Melakukan Perubahan Terhadap Data Ini. ", MsgBoxStyle.Exclamation)
                     End If
+                Else
+                    MsgBox("Anda Tidak Dapat Melakukan Perubahan Terhadap Data Ini. ", MsgBoxStyle.Exclamation)
                 End If
             End If
 
@@ -1341,6 +1385,9 @@ Public Class TBS_Transaksi_Kolektif
         ElseIf cboJenis.Text = "Transfer" Then
             txtNo_Rek_Tf.Enabled = True
             btnCari_Tf.Enabled = True
+            If txtNo_Trx.Text <> "" Then
+                GET_NUM_Tf()
+            End If
 
             ' A transfer keeps Nominal disabled until the target's balance is loaded;
             ' CEK_Rekening_Tf then enables it.

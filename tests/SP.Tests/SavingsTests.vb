@@ -183,4 +183,31 @@ Public Class SavingsTests
         Assert.Equal(0D, Row("Debet"))
         Assert.Equal(100000D, Row("Saldo"))
     End Sub
+
+    <Fact>
+    Public Sub Collector_Entry_After_Cancelling_An_Edit_Is_Saved()
+        Accounts()
+        Exec("UPDATE TBS_Transaksi SET Tgl_Trx=" & Tgl(Today) & ", Kolektor='K01' WHERE No_Trx='T1'")
+        Editing = True
+        UI(Sub()
+               With Forms.TBS_Transaksi_Kolektif
+                   .Status = "New"
+                   .Show()
+                   .txtKolektor.Text = "K01"
+                   .CEK_Kolektor()
+                   .GetType.GetMethod("DG_CellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Forms.TBS_Transaksi_Kolektif, {Nothing, Nothing})
+                   .btnBatal.Enabled = True
+                   .btnBatal.PerformClick()
+                   .txtNo_Rek.Text = "00000001"
+                   .CEK_Rekening()
+                   .cboJenis.SelectedValue = "1001"
+                   .txtNominal.Text = "20000"
+                   .btnSimpan.Enabled = True
+                   .btnSimpan.PerformClick()
+               End With
+           End Sub)
+        Assert.Equal(1, Table("SELECT No_Trx FROM TBS_Transaksi WHERE Kolektor='K01' AND Kredit=20000").Rows.Count)
+        ' Only the number reserved for the next entry is left without an account.
+        Assert.Equal(1, Table("SELECT No_Trx FROM TBS_Transaksi WHERE No_Rek IS NULL").Rows.Count)
+    End Sub
 End Class
