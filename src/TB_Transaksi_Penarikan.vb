@@ -124,7 +124,7 @@ Public Class TB_Transaksi_Penarikan
                     If Me.Status = "New" Then
                         txtSaldo_Lalu.Text = Format(CDec(Reader.GetValue(13)), "###,##0")
                     End If
-                    If Reader.GetValue(0) > 0 Then
+                    If Reader.GetValue(13) > 0 Then
                         txtNominal.Select()
                     Else
                         MsgBox("Nasabah ini tidak memiliki Tabungan Wajib yang bisa ditarik. Silahkan pilih Nasabah Lain.!!", vbExclamation)
@@ -577,6 +577,9 @@ JUMP:   theId = Format(dtTanggal.Value, "yyMMdd") & theMax.ToString()
                 MsgBox("Penarikan lebih besar dari saldo. Penarikan akan disesuaikan.")
                 Me.txtNominal.Text = Saldo
                 Me.txtNominal.Select()
+            ElseIf Nominal < 0 Then
+                Me.txtNominal.Text = 0
+                Me.txtNominal.Select()
             Else
                 txtNominal.Text = Format(CDec(txtNominal.Text), "###,##0")
                 txtKeterangan.Select()
@@ -625,9 +628,15 @@ JUMP:   theId = Format(dtTanggal.Value, "yyMMdd") & theMax.ToString()
         btnPrint.Enabled = False
         btnBatal.Enabled = False
         dtTanggal.Select()
-        ' Resets the form for the next withdrawal. Unlike printing, this does not reserve new
-        ' numbers here.
+        ' Resets the form for the next withdrawal and reserves its numbers unless the date change
+        ' already did.
         Status = "New"
+        If txtNo_Trx.Text = "" Then
+            GET_NUM()
+            INS_NUM()
+            GET_NUM_JURNAL()
+            INS_NUM_JURNAL()
+        End If
 
     End Sub
 
@@ -646,6 +655,12 @@ JUMP:   theId = Format(dtTanggal.Value, "yyMMdd") & theMax.ToString()
         btnBatal.Enabled = False
         dtTanggal.Select()
         Status = "New"
+        If txtNo_Trx.Text = "" Then
+            GET_NUM()
+            INS_NUM()
+            GET_NUM_JURNAL()
+            INS_NUM_JURNAL()
+        End If
         ' Clears the closed-period flag for the next transaction.
         Posted = False
     End Sub
