@@ -18,6 +18,8 @@ Public Class Tutup_Buku_Batal
             Try
                 cmd.ExecuteNonQuery()
             Catch ex As Exception
+                CONN.Close()
+                Throw
             End Try
             CONN.Close()
         End With
@@ -32,6 +34,8 @@ Public Class Tutup_Buku_Batal
             Try
                 cmd.ExecuteNonQuery()
             Catch ex As Exception
+                CONN.Close()
+                Throw
             End Try
             CONN.Close()
         End With
@@ -47,7 +51,7 @@ Public Class Tutup_Buku_Batal
                 .ExecuteNonQuery()
                 CONN.Close()
             Catch ex As Exception
-                ' Only this step reports its error, prefixed with the method name.
+                ' This step reports its own error, prefixed with the method name.
                 MsgBox(System.Reflection.MethodBase.GetCurrentMethod.Name & " " & ex.Message, MsgBoxStyle.Critical)
                 CONN.Close()
             End Try
@@ -61,6 +65,8 @@ Public Class Tutup_Buku_Batal
             Try
                 cmd.ExecuteNonQuery()
             Catch ex As Exception
+                CONN.Close()
+                Throw
             End Try
             CONN.Close()
         End With
@@ -73,6 +79,8 @@ Public Class Tutup_Buku_Batal
             Try
                 cmd.ExecuteNonQuery()
             Catch ex As Exception
+                CONN.Close()
+                Throw
             End Try
             CONN.Close()
         End With
@@ -87,6 +95,8 @@ Public Class Tutup_Buku_Batal
             Try
                 cmd.ExecuteNonQuery()
             Catch ex As Exception
+                CONN.Close()
+                Throw
             End Try
             CONN.Close()
         End With
@@ -160,9 +170,11 @@ Public Class Tutup_Buku_Batal
                 While Reader.Read
                     ' Retained earnings = RL_Awal total − posted debits + posted credits. For
                     ' example, 500 − 100 + 300 = 700.
-                    SHU = (Reader.GetValue(0) - Debet) + Kredit
+                    SHU = (If(Reader.IsDBNull(0), 0.0, CDbl(Reader.GetValue(0))) - Debet) + Kredit
                 End While
             Catch ex As Exception
+                CONN.Close()
+                Throw
             End Try
             CONN.Close()
         End With
@@ -178,6 +190,8 @@ Public Class Tutup_Buku_Batal
             Try
                 cmd.ExecuteNonQuery()
             Catch ex As Exception
+                CONN.Close()
+                Throw
             End Try
             CONN.Close()
         End With
@@ -189,7 +203,7 @@ Public Class Tutup_Buku_Batal
         Bulan = 12
 
         Me.dtDari.Value = "1/1/" & Tahun
-        Me.dtSampai.Value = Bulan & "/31/" & Tahun
+        Me.dtSampai.Value = New Date(CInt(Tahun), CInt(Bulan), 31)
         ' Dari, when set by the caller, overrides the default start of 1 January of the current
         ' year.
         If Dari <> "" Then dtDari.Value = Dari
@@ -197,15 +211,20 @@ Public Class Tutup_Buku_Batal
     Private Sub btnProses_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnProses.Click
         ' When a caller sets Dari, the user must confirm, sees a completion message, and the form
         ' closes afterwards. Otherwise the process runs without confirmation.
-        If Dari <> "" Then
-            Msg = MsgBox("Apakah anda yakin akan membatalkan tutup buku pada periode tersebut.?", MsgBoxStyle.Question + MsgBoxStyle.YesNo)
-            If Msg = vbYes Then
+        Try
+            If Dari <> "" Then
+                Msg = MsgBox("Apakah anda yakin akan membatalkan tutup buku pada periode tersebut.?", MsgBoxStyle.Question + MsgBoxStyle.YesNo)
+                If Msg = vbYes Then
+                    Call Batal()
+                    MsgBox("Proses Batal Tutup Buku Selesai", MsgBoxStyle.Information)
+                End If
+            Else
                 Call Batal()
-                MsgBox("Proses Batal Tutup Buku Selesai", MsgBoxStyle.Information)
             End If
-        Else
-            Call Batal()
-        End If
+        Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+        End Try
 
     End Sub
     ''' <summary>

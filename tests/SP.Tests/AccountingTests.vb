@@ -142,6 +142,20 @@ Public Class AccountingTests
     End Sub
 
     <Fact>
+    Public Sub Batal_Opens_On_A_Day_First_Machine()
+        UI(Sub()
+               Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+               Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("id-ID")
+               Try
+                   Forms.Tutup_Buku_Batal.Show()
+                   Assert.Equal(New Date(Date.Today.Year, 12, 31), Forms.Tutup_Buku_Batal.dtSampai.Value.Date)
+               Finally
+                   Threading.Thread.CurrentThread.CurrentCulture = Culture
+               End Try
+           End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Closing_Twice_Copies_The_Lines_Once()
         Jurnal_Bulan_Lalu()
         Proses(False)
