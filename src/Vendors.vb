@@ -75,6 +75,7 @@ Public Class Vendors
             Catch ex As Exception
                 MsgBox(System.Reflection.MethodBase.GetCurrentMethod.Name + " " + ex.Message, MsgBoxStyle.Critical)
                 CONN.Close()
+                Text_Status = "Not OK"
             End Try
         End With
     End Sub
@@ -119,8 +120,9 @@ Public Class Vendors
             ' values.
             SQLVendor = "UPDATE System SET NamaPerusahaan=@Naper, Unit=@Unit, Deskripsi=@Deskripsi, Alamat=@Alamat, Tlp=@Tel, Promo=@Promo, Web_ID=@Web_ID, WA=@WA"
             UPDATE_Vendor()
-            ' UPDATE_Vendor catches its own errors, so the clear, reload and LOG below run even
-            ' when the update failed.
+            ' UPDATE_Vendor catches its own errors and sets Text_Status to "Not OK" when the update
+            ' failed, so the clear, reload and LOG below run only after a successful update.
+            If Text_Status <> "OK" Then Exit Sub
             CLEAR_TEXT()
             FIRST_LOAD()
             LOG("Edit", "Perusahaan", "", 0, "Modifikasi Data Perusahaan")
