@@ -33,8 +33,8 @@ Public Class Buku_Besar
             Try
                 .Connection = CONN.Open
                 .Parameters.Clear()
-                .Parameters.AddWithValue("@Dari", dtDari.Text)
-                .Parameters.AddWithValue("@Sampai", dtSampai.Text)
+                .Parameters.AddWithValue("@Dari", dtDari.Value.Date)
+                .Parameters.AddWithValue("@Sampai", dtSampai.Value.Date)
                 .Parameters.AddWithValue("@KodeAkun", Convert.ToString(txtNokun.Text))
                 .CommandText = strSQLDetail
                 daJurnal = New SqlDataAdapter(cmdJurnal)
@@ -128,7 +128,7 @@ Public Class Buku_Besar
             ' Uses a strict "<", so entries dated on dtDari count in the range sums, not in the
             ' opening balance.
             .CommandText = "Select Sum(Debet) From Jurnal_Detail Where Tanggal< @Dari AND KodeAkun=@KodeAkun"
-            .Parameters.AddWithValue("@Dari", dtDari.Text)
+            .Parameters.AddWithValue("@Dari", dtDari.Value.Date)
             .Parameters.AddWithValue("@KodeAkun", Convert.ToString(txtNokun.Text))
         End With
         Try
@@ -151,7 +151,7 @@ Public Class Buku_Besar
         With cmdSumJurnal
             .Connection = CONN.Open
             .CommandText = "Select Sum(Kredit) From Jurnal_Detail Where Tanggal< @Dari And KodeAkun=@KodeAkun"
-            .Parameters.AddWithValue("@Dari", dtDari.Text)
+            .Parameters.AddWithValue("@Dari", dtDari.Value.Date)
             .Parameters.AddWithValue("@KodeAkun", Convert.ToString(txtNokun.Text))
         End With
         txtSumKredit.Clear()
@@ -190,8 +190,8 @@ Public Class Buku_Besar
             ' opening-balance queries stops.
             .CommandText = "Select Sum(Debet) From Jurnal_Detail Where KodeAkun=@KodeAkun AND Tanggal BETWEEN @Dari AND @Sampai"
             .Parameters.AddWithValue("@KodeAkun", Convert.ToString(txtNokun.Text))
-            .Parameters.AddWithValue("@Dari", dtDari.Text)
-            .Parameters.AddWithValue("@Sampai", dtSampai.Text)
+            .Parameters.AddWithValue("@Dari", dtDari.Value.Date)
+            .Parameters.AddWithValue("@Sampai", dtSampai.Value.Date)
         End With
         txtSumDebet.Clear()
         Try
@@ -212,8 +212,8 @@ Public Class Buku_Besar
             .Connection = CONN.Open
             .CommandText = "Select Sum(Kredit) From Jurnal_Detail Where KodeAkun=@KodeAkun AND Tanggal BETWEEN @Dari AND @Sampai"
             .Parameters.AddWithValue("@KodeAkun", Convert.ToString(txtNokun.Text))
-            .Parameters.AddWithValue("@Dari", dtDari.Text)
-            .Parameters.AddWithValue("@Sampai", dtSampai.Text)
+            .Parameters.AddWithValue("@Dari", dtDari.Value.Date)
+            .Parameters.AddWithValue("@Sampai", dtSampai.Value.Date)
         End With
         txtSumKredit.Clear()
         Try
