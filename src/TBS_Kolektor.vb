@@ -90,6 +90,7 @@ Public Class TBS_Kolektor
     End Sub
 
     Private Sub DG_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DG.CellDoubleClick
+        If DG.CurrentRow Is Nothing Then Exit Sub
         txtID_Kolektor.Text = DG.Item(0, DG.CurrentRow.Index).Value
         txtNama.Text = DG.Item(1, DG.CurrentRow.Index).Value
         txtAlamat.Text = DG.Item(2, DG.CurrentRow.Index).Value
