@@ -97,6 +97,7 @@ Public Class TBB_Nasabah
             If Reader.Read Then
                 txtNamaKolektor.Text = Reader.GetValue(0) & ""
             Else
+                txtNamaKolektor.Text = ""
                 MsgBox("Kolektor Tidak Ditemukan", MsgBoxStyle.Critical)
             End If
             Reader.Close()
