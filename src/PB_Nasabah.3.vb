@@ -302,7 +302,7 @@ Partial Public Class PB_Nasabah
             If Reader.Read Then
                 txtNamaKolektor.Text = Reader.Item("Nama")
             Else
-                ' When no match is found, txtNamaKolektor keeps whatever name it showed before.
+                txtNamaKolektor.Text = ""
                 MsgBox("Kolektor Tidak Ditemukan", MsgBoxStyle.Critical)
             End If
 
