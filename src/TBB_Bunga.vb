@@ -103,9 +103,11 @@ Public Class TBB_Bunga
                     txtBebanBunga.Text = Format(CDec(Reader.GetValue(0)), "###,##0")
                 End If
             End While
+            Reader.Close()
         Catch ex As Exception
             MsgBox(System.Reflection.MethodInfo.GetCurrentMethod.Name & " " & ex.Message, MsgBoxStyle.Critical)
         End Try
+        CONN.Close()
     End Sub
     ''' <summary>
     ''' Reads the Posted flag of this month's journal. If no row exists, Posted keeps the value it
