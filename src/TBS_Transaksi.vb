@@ -891,11 +891,12 @@ Public Class TBS_Transaksi
         If Status = "New" Then
             DELETE_Transaksi()
         End If
+        Status = "New"
+        btnSimpan.Text = "Save"
         CLEAR_Text()
         btnSimpan.Enabled = False
         btnBatal.Enabled = False
         dtTanggal.Select()
-        Status = "New"
         Posted = False
     End Sub
     Private Sub btnCari_Click(sender As Object, e As EventArgs) Handles btnCari.Click
