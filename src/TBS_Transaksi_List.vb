@@ -55,6 +55,7 @@ Public Class TBS_Transaksi_List
         End If
         Dim Nominal As Decimal = Row("Debet") + Row("Kredit")
         With TBS_Transaksi
+            If .Status = "New" Then .DELETE_Transaksi()
             .Status = "Edit"
             If Mode <> "Basic" Then .MdiParent = MDI_Parent
             .Show()
