@@ -397,14 +397,14 @@ Public Class TBS_Transaksi_Kolektif
                         ' 500,000, held 100,000 and request 450,000 give 400,000. Setting the text
                         ' fires txtNominal_TextChanged, which runs this method again with the new
                         ' amount.
-                        txtNominal.Text = Format(CDec(Saldo_Lalu - Locked_Saldo), "###,##0")
+                        txtNominal.Text = Format(CDec(Math.Max(Saldo_Lalu - Locked_Saldo, 0)), "###,##0")
                         txtNominal.SelectAll()
                     Else
                         If Saldo < Pengendapan Then
                             MsgBox("Penarikan melebihi endapan terkecil yang diperbolehkan. Endapan terkecil adalah Rp. " & Format(CDec(Pengendapan), "###,##0") & ". Jumlah penarikan akan disesuaikan.")
                             ' Same adjustment against Pengendapan. Previous 300,000, endapan
                             ' 50,000 and request 280,000 give 250,000.
-                            txtNominal.Text = Format(CDec(Saldo_Lalu - Pengendapan), "###,##0")
+                            txtNominal.Text = Format(CDec(Math.Max(Saldo_Lalu - Pengendapan, 0)), "###,##0")
                             txtNominal.SelectAll()
                         End If
                     End If
