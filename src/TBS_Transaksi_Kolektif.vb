@@ -379,6 +379,7 @@ Public Class TBS_Transaksi_Kolektif
                 txtNominal.Text = 0
             End If
         End If
+        If Not IsNumeric(txtNominal.Text) Then Exit Sub
 
         Nominal = CDbl(txtNominal.Text)
         If Normal_Post = "Debet" Then
@@ -1050,7 +1051,7 @@ Public Class TBS_Transaksi_Kolektif
         If e.KeyCode = Keys.Enter Then
             If txtNominal.Text = "" Then
                 MsgBox("Input Nominal", MsgBoxStyle.Exclamation)
-            ElseIf CDbl(txtNominal.Text) = 0 And cboJenis.Text <> "Penutupan" Then
+            ElseIf (Not IsNumeric(txtNominal.Text) OrElse CDbl(txtNominal.Text) = 0) And cboJenis.Text <> "Penutupan" Then
                 MsgBox("Input Nominal", MsgBoxStyle.Exclamation)
             Else
                 HITUNG_Saldo()
