@@ -568,7 +568,7 @@ JUMP:   theId = Format(dtTanggal.Value, "yyMMdd") & theMax.ToString()
     ''' then formats it and moves on.
     ''' </summary>
     Private Sub txtNominal_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNominal.KeyDown
-        If txtNominal.Text = "" Then Exit Sub
+        If Not IsNumeric(txtNominal.Text) Then Exit Sub
         If e.KeyCode = Keys.Enter Then
             Dim Saldo As Double = CDbl(Me.txtSaldo_Lalu.Text)
             Dim Nominal As Double = CDbl(Me.txtNominal.Text)
