@@ -153,7 +153,7 @@ Public Class Anggota_Penarikan
 
     End Sub
     Sub HITUNG_Saldo()
-        If txtNominal.Text <> "" AndAlso txtSaldo_Lalu.Text <> "" Then
+        If IsNumeric(txtNominal.Text) AndAlso txtSaldo_Lalu.Text <> "" Then
             ' Runs only once a member and savings type have filled txtSaldo_Lalu with a number.
             SaldoLalu = CDbl(txtSaldo_Lalu.Text)
             Nominal = CDbl(txtNominal.Text)
@@ -401,7 +401,7 @@ Public Class Anggota_Penarikan
     End Sub
 
     Private Sub txtNominal_KeyDown(sender As Object, e As KeyEventArgs) Handles txtNominal.KeyDown
-        If e.KeyCode = Keys.Enter And txtNominal.Text <> "" Then
+        If e.KeyCode = Keys.Enter And IsNumeric(txtNominal.Text) Then
             HITUNG_Saldo()
             ' Reformatting with thousand separators raises TextChanged again, so HITUNG_Saldo runs
             ' a second time on the formatted text.
