@@ -429,6 +429,7 @@ Public Class Anggota_Simpanan
             cryRpt.PrintToPrinter(1, False, 1, 0)
         End If
         CLEAR_Text()
+        btnSimpan.Enabled = False
         ' Resetting Status to "New" makes the next save insert a fresh number again.
         Status = "New"
         Anggota_Simpanan_List.btnRefresh.PerformClick()

@@ -51,6 +51,24 @@ Public Class MembersTests
     End Sub
 
     <Fact>
+    Public Sub Member_Deposit_And_Withdrawal_Are_Saved_Once_Until_A_New_Amount()
+        Exec("INSERT INTO Anggota_Simpanan VALUES('S1','2024-01-02',7,100000,0,0,'1101')")
+        Answer(MsgBoxResult.No)
+        UI(Sub()
+               For Each f As Form In {Forms.Anggota_Simpanan, Forms.Anggota_Penarikan}
+                   CObj(f).Status = "New"
+                   f.Show()
+                   Enter(f, "txtNoAnggota", "7")
+                   Enter(f, "txtNominal", "40000")
+                   Dim Simpan As Button = f.Controls.Find("btnSimpan", True)(0)
+                   Simpan.PerformClick()
+                   Simpan.PerformClick()
+               Next
+           End Sub)
+        Assert.Equal("3 100000", String.Join(" ", Table("SELECT COUNT(*), SUM(SP) FROM Anggota_Simpanan").Rows(0).ItemArray))
+    End Sub
+
+    <Fact>
     Public Sub Region_Refuses_A_Duplicate_Name_And_Saves_An_Edited_Region()
         Answer(MsgBoxResult.No)
         UI(Sub() Forms.MDI_Parent.Show())
