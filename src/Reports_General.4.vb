@@ -36,7 +36,7 @@ Partial Public Class Reports_General
                 ' Kolektor column of TBS_Transaksi, whereas 'TBS Transaksi Per Kolektor' filters
                 ' on TBS_Nasabah_Q.Kolektor. Rows with Jurnal_ID '00' are left out here, as in
                 ' every transaction list carrying that condition.
-                cryRpt.RecordSelectionFormula = "{TBS_Transaksi.Tgl_Trx} IN #" & TBS_Transaksi_Per_Kolektor.dtDari.Value.Date & "# TO #" & TBS_Transaksi_Per_Kolektor.dtSampai.Value.Date & "# AND {TBS_Transaksi.Kolektor}='" & FormulaString(TBS_Transaksi_Per_Kolektor.txtKolektor.Text) & "' AND {TBS_Transaksi.Jurnal_ID}<>'00'"
+                cryRpt.RecordSelectionFormula = "{TBS_Transaksi.Tgl_Trx} IN #" & FormulaDate(TBS_Transaksi_Per_Kolektor.dtDari.Value.Date) & "# TO #" & FormulaDate(TBS_Transaksi_Per_Kolektor.dtSampai.Value.Date) & "# AND {TBS_Transaksi.Kolektor}='" & FormulaString(TBS_Transaksi_Per_Kolektor.txtKolektor.Text) & "' AND {TBS_Transaksi.Jurnal_ID}<>'00'"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -184,7 +184,7 @@ Partial Public Class Reports_General
                 cryRpt.Load(Application.StartupPath & "\Report\rptPB_Header Wilayah.rpt")
                 ' The region code is quoted through FormulaString, and the payment dates come from
                 ' PB_Angsuran_List, so both must hold current values when this report opens.
-                cryRpt.RecordSelectionFormula = "{Wilayah.Kode}='" & FormulaString(Wilayah.KodeWil) & "' AND {PIUTANG_B_Header_Q.Tgl_Bayar} IN #" & PB_Angsuran_List.dtDari.Value.Date & "# TO #" & PB_Angsuran_List.dtSampai.Value.Date & "#"
+                cryRpt.RecordSelectionFormula = "{Wilayah.Kode}='" & FormulaString(Wilayah.KodeWil) & "' AND {PIUTANG_B_Header_Q.Tgl_Bayar} IN #" & FormulaDate(PB_Angsuran_List.dtDari.Value.Date) & "# TO #" & FormulaDate(PB_Angsuran_List.dtSampai.Value.Date) & "#"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -192,7 +192,7 @@ Partial Public Class Reports_General
             Case "KRK Transaksi Wilayah"
                 cryRpt.Close()
                 cryRpt.Load(Application.StartupPath & "\Report\KRK\rptKRK_Transaksi_List Wilayah.rpt")
-                cryRpt.RecordSelectionFormula = " {KRK_Transaksi.Jurnal_ID}<>'00' AND {Wilayah.Kode}='" & FormulaString(Wilayah.KodeWil) & "' AND {KRK_Transaksi.Tgl_Trx} IN #" & KRK_Transaksi_List.dtDari.Value.Date & "# TO #" & KRK_Transaksi_List.dtSampai.Value.Date & "#"
+                cryRpt.RecordSelectionFormula = " {KRK_Transaksi.Jurnal_ID}<>'00' AND {Wilayah.Kode}='" & FormulaString(Wilayah.KodeWil) & "' AND {KRK_Transaksi.Tgl_Trx} IN #" & FormulaDate(KRK_Transaksi_List.dtDari.Value.Date) & "# TO #" & FormulaDate(KRK_Transaksi_List.dtSampai.Value.Date) & "#"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -203,7 +203,7 @@ Partial Public Class Reports_General
                 ' KRK interest takes four Kode values, 4001, 4002, 5001 and 5002, while the TBS
                 ' and TBB interest lists take only 4001 and 4002. Keep this list identical to the
                 ' one in 'KRK Bunga'.
-                cryRpt.RecordSelectionFormula = "{Wilayah.Kode}='" & FormulaString(Wilayah.KodeWil) & "' AND {KRK_Transaksi.Tgl_Trx} IN #" & KRK_Transaksi_List.dtDari.Value.Date & "# TO #" & KRK_Transaksi_List.dtSampai.Value.Date & "# AND ({KRK_Jenis_Trx.Kode}='4001' OR {KRK_Jenis_Trx.Kode}='4002' OR {KRK_Jenis_Trx.Kode}='5001' OR {KRK_Jenis_Trx.Kode}='5002')"
+                cryRpt.RecordSelectionFormula = "{Wilayah.Kode}='" & FormulaString(Wilayah.KodeWil) & "' AND {KRK_Transaksi.Tgl_Trx} IN #" & FormulaDate(KRK_Transaksi_List.dtDari.Value.Date) & "# TO #" & FormulaDate(KRK_Transaksi_List.dtSampai.Value.Date) & "# AND ({KRK_Jenis_Trx.Kode}='4001' OR {KRK_Jenis_Trx.Kode}='4002' OR {KRK_Jenis_Trx.Kode}='5001' OR {KRK_Jenis_Trx.Kode}='5002')"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -211,7 +211,7 @@ Partial Public Class Reports_General
             Case "TBS Transaksi Per Wilayah"
                 cryRpt.Close()
                 cryRpt.Load(Application.StartupPath & "\Report\rptTBS_Transaksi_List Wilayah.rpt")
-                cryRpt.RecordSelectionFormula = "{Wilayah.Kode}='" & FormulaString(Wilayah.KodeWil) & "' AND {TBS_Transaksi.Tgl_Trx} IN #" & TBS_Transaksi_List.dtDari.Value.Date & "# TO #" & TBS_Transaksi_List.dtSampai.Value.Date & "# AND {TBS_Transaksi.Jurnal_ID}<>'00'"
+                cryRpt.RecordSelectionFormula = "{Wilayah.Kode}='" & FormulaString(Wilayah.KodeWil) & "' AND {TBS_Transaksi.Tgl_Trx} IN #" & FormulaDate(TBS_Transaksi_List.dtDari.Value.Date) & "# TO #" & FormulaDate(TBS_Transaksi_List.dtSampai.Value.Date) & "# AND {TBS_Transaksi.Jurnal_ID}<>'00'"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -221,7 +221,7 @@ Partial Public Class Reports_General
                 cryRpt.Load(Application.StartupPath & "\Report\rptTBS_Bunga_List Wilayah.rpt")
                 ' These are the same two Kode values as in 'TBS Bunga'; a change of codes has to
                 ' be made in both places.
-                cryRpt.RecordSelectionFormula = "{Wilayah.Kode}='" & FormulaString(Wilayah.KodeWil) & "' AND {TBS_Transaksi.Tgl_Trx} IN #" & TBS_Transaksi_List.dtDari.Value.Date & "# TO #" & TBS_Transaksi_List.dtSampai.Value.Date & "# AND ({TBS_Jenis_Trx.Kode}='4001' OR {TBS_Jenis_Trx.Kode}='4002')"
+                cryRpt.RecordSelectionFormula = "{Wilayah.Kode}='" & FormulaString(Wilayah.KodeWil) & "' AND {TBS_Transaksi.Tgl_Trx} IN #" & FormulaDate(TBS_Transaksi_List.dtDari.Value.Date) & "# TO #" & FormulaDate(TBS_Transaksi_List.dtSampai.Value.Date) & "# AND ({TBS_Jenis_Trx.Kode}='4001' OR {TBS_Jenis_Trx.Kode}='4002')"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -229,7 +229,7 @@ Partial Public Class Reports_General
             Case "TBB Transaksi Per Wilayah"
                 cryRpt.Close()
                 cryRpt.Load(Application.StartupPath & "\Report\TBB\rptTBB_Transaksi_List Wilayah.rpt")
-                cryRpt.RecordSelectionFormula = "{Wilayah.Kode}='" & FormulaString(Wilayah.KodeWil) & "' AND {TBB_Transaksi.Tgl_Trx} IN #" & TBB_Transaksi_List.dtDari.Value.Date & "# TO #" & TBB_Transaksi_List.dtSampai.Value.Date & "# AND {TBB_Transaksi.Jurnal_ID}<>'00'"
+                cryRpt.RecordSelectionFormula = "{Wilayah.Kode}='" & FormulaString(Wilayah.KodeWil) & "' AND {TBB_Transaksi.Tgl_Trx} IN #" & FormulaDate(TBB_Transaksi_List.dtDari.Value.Date) & "# TO #" & FormulaDate(TBB_Transaksi_List.dtSampai.Value.Date) & "# AND {TBB_Transaksi.Jurnal_ID}<>'00'"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -239,7 +239,7 @@ Partial Public Class Reports_General
                 cryRpt.Load(Application.StartupPath & "\Report\TBB\rptTBB_Bunga_List Wilayah.rpt")
                 ' Interest rows are chosen here by Kode, whereas 'TBB Bunga' chooses them by the
                 ' Jenis text 'Bunga'.
-                cryRpt.RecordSelectionFormula = "{Wilayah.Kode}='" & FormulaString(Wilayah.KodeWil) & "' AND {TBB_Transaksi.Tgl_Trx} IN #" & TBB_Transaksi_List.dtDari.Value.Date & "# TO #" & TBB_Transaksi_List.dtSampai.Value.Date & "# AND ({TBB_Jenis_Trx.Kode}='4001' OR {TBB_Jenis_Trx.Kode}='4002')"
+                cryRpt.RecordSelectionFormula = "{Wilayah.Kode}='" & FormulaString(Wilayah.KodeWil) & "' AND {TBB_Transaksi.Tgl_Trx} IN #" & FormulaDate(TBB_Transaksi_List.dtDari.Value.Date) & "# TO #" & FormulaDate(TBB_Transaksi_List.dtSampai.Value.Date) & "# AND ({TBB_Jenis_Trx.Kode}='4001' OR {TBB_Jenis_Trx.Kode}='4002')"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -516,7 +516,7 @@ Partial Public Class Reports_General
                 cryRpt.Load(Application.StartupPath & "\Report\rptPB_Realisasi.rpt")
                 ' Realisasi is matched inclusively from dtDari to dtSampai. The Kolektor and Rekap
                 ' variants below use the same formula and differ only in the .rpt file.
-                cryRpt.RecordSelectionFormula = "{PIUTANG_B_Nasabah_Q.Realisasi}IN #" & PB_Realisasi.dtDari.Value.Date & "# TO #" & PB_Realisasi.dtSampai.Value.Date & "#"
+                cryRpt.RecordSelectionFormula = "{PIUTANG_B_Nasabah_Q.Realisasi}IN #" & FormulaDate(PB_Realisasi.dtDari.Value.Date) & "# TO #" & FormulaDate(PB_Realisasi.dtSampai.Value.Date) & "#"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -524,7 +524,7 @@ Partial Public Class Reports_General
             Case "PB Realisasi Kolektor"
                 cryRpt.Close()
                 cryRpt.Load(Application.StartupPath & "\Report\rptPB_Realisasi_Kolektor.rpt")
-                cryRpt.RecordSelectionFormula = "{PIUTANG_B_Nasabah_Q.Realisasi}IN #" & PB_Realisasi.dtDari.Value.Date & "# TO #" & PB_Realisasi.dtSampai.Value.Date & "#"
+                cryRpt.RecordSelectionFormula = "{PIUTANG_B_Nasabah_Q.Realisasi}IN #" & FormulaDate(PB_Realisasi.dtDari.Value.Date) & "# TO #" & FormulaDate(PB_Realisasi.dtSampai.Value.Date) & "#"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -532,7 +532,7 @@ Partial Public Class Reports_General
             Case "PB Realisasi Kolektor Rekap"
                 cryRpt.Close()
                 cryRpt.Load(Application.StartupPath & "\Report\rptPB_Realisasi_kolektor_Rekap.rpt")
-                cryRpt.RecordSelectionFormula = "{PIUTANG_B_Nasabah_Q.Realisasi}IN #" & PB_Realisasi.dtDari.Value.Date & "# TO #" & PB_Realisasi.dtSampai.Value.Date & "#"
+                cryRpt.RecordSelectionFormula = "{PIUTANG_B_Nasabah_Q.Realisasi}IN #" & FormulaDate(PB_Realisasi.dtDari.Value.Date) & "# TO #" & FormulaDate(PB_Realisasi.dtSampai.Value.Date) & "#"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -542,14 +542,14 @@ Partial Public Class Reports_General
                 cryRpt.Load(Application.StartupPath & "\Report\rptPB_Nasabah_JT.rpt")
                 ' Date.Today is read when the form loads, so the cut-off stays fixed until the
                 ' report is opened again. Loans due today are included.
-                cryRpt.RecordSelectionFormula = "{PIUTANG_B_Nasabah_Q.JT} <= #" & Date.Today.Date & "# And {PIUTANG_B_Nasabah_Q.Status}>0"
+                cryRpt.RecordSelectionFormula = "{PIUTANG_B_Nasabah_Q.JT} <= #" & FormulaDate(Date.Today.Date) & "# And {PIUTANG_B_Nasabah_Q.Status}>0"
                 GET_PARAMETER()
                 CrDBLogin()
                 CR.ReportSource = cryRpt
             Case "PB Angsuran"
                 cryRpt.Close()
                 cryRpt.Load(Application.StartupPath & "\Report\rptPB_Header.rpt")
-                cryRpt.RecordSelectionFormula = "{PIUTANG_B_Header_Q.Tgl_Bayar} IN #" & PB_Angsuran_List.dtDari.Value.Date & "# TO #" & PB_Angsuran_List.dtSampai.Value.Date & "#"
+                cryRpt.RecordSelectionFormula = "{PIUTANG_B_Header_Q.Tgl_Bayar} IN #" & FormulaDate(PB_Angsuran_List.dtDari.Value.Date) & "# TO #" & FormulaDate(PB_Angsuran_List.dtSampai.Value.Date) & "#"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -557,7 +557,7 @@ Partial Public Class Reports_General
             Case "PB Angsuran Rekap Kolektor"
                 cryRpt.Close()
                 cryRpt.Load(Application.StartupPath & "\Report\rptPB_Header_Kolektor_Rekap.rpt")
-                cryRpt.RecordSelectionFormula = "{PIUTANG_B_Header_Q.Tgl_Bayar} IN #" & PB_Angsuran_List.dtDari.Value.Date & "# TO #" & PB_Angsuran_List.dtSampai.Value.Date & "#"
+                cryRpt.RecordSelectionFormula = "{PIUTANG_B_Header_Q.Tgl_Bayar} IN #" & FormulaDate(PB_Angsuran_List.dtDari.Value.Date) & "# TO #" & FormulaDate(PB_Angsuran_List.dtSampai.Value.Date) & "#"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -565,7 +565,7 @@ Partial Public Class Reports_General
             Case "PB Angsuran Detail Kolektor"
                 cryRpt.Close()
                 cryRpt.Load(Application.StartupPath & "\Report\rptPB_Header_Kolektor.rpt")
-                cryRpt.RecordSelectionFormula = "{PIUTANG_B_Header_Q.Tgl_Bayar} IN #" & PB_Angsuran_List.dtDari.Value.Date & "# TO #" & PB_Angsuran_List.dtSampai.Value.Date & "#"
+                cryRpt.RecordSelectionFormula = "{PIUTANG_B_Header_Q.Tgl_Bayar} IN #" & FormulaDate(PB_Angsuran_List.dtDari.Value.Date) & "# TO #" & FormulaDate(PB_Angsuran_List.dtSampai.Value.Date) & "#"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -595,7 +595,7 @@ Partial Public Class Reports_General
                 cryRpt.Load(Application.StartupPath & "\Report\rptPB_Header Per User.rpt")
                 ' Both the user and the payment date range come from PB_Angsuran_Per_User, so that
                 ' screen must be filled in before this report opens.
-                cryRpt.RecordSelectionFormula = "{PIUTANG_B_Header_Q.User_ID} = '" & FormulaString(PB_Angsuran_Per_User.txtUserID.Text) & "' AND {PIUTANG_B_Header_Q.Tgl_Bayar} IN #" & PB_Angsuran_Per_User.dtDari.Value.Date & "# TO #" & PB_Angsuran_Per_User.dtSampai.Value.Date & "#"
+                cryRpt.RecordSelectionFormula = "{PIUTANG_B_Header_Q.User_ID} = '" & FormulaString(PB_Angsuran_Per_User.txtUserID.Text) & "' AND {PIUTANG_B_Header_Q.Tgl_Bayar} IN #" & FormulaDate(PB_Angsuran_Per_User.dtDari.Value.Date) & "# TO #" & FormulaDate(PB_Angsuran_Per_User.dtSampai.Value.Date) & "#"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -665,7 +665,7 @@ Partial Public Class Reports_General
                 cryRpt.Close()
                 cryRpt.Load(Application.StartupPath & "\Report\rptPB_TB_Header.rpt")
                 ' Unlike the other date-range cases, GET_DATE_PARAMETER is not called here.
-                cryRpt.RecordSelectionFormula = "{TB_Header_Q.Tgl_Transaksi} IN #" & TB_Header_List.dtDari.Value.Date & "# TO #" & TB_Header_List.dtSampai.Value.Date & "#"
+                cryRpt.RecordSelectionFormula = "{TB_Header_Q.Tgl_Transaksi} IN #" & FormulaDate(TB_Header_List.dtDari.Value.Date) & "# TO #" & FormulaDate(TB_Header_List.dtSampai.Value.Date) & "#"
                 GET_PARAMETER()
                 CrDBLogin()
                 CR.ReportSource = cryRpt
@@ -700,7 +700,7 @@ Partial Public Class Reports_General
             Case "PB Lunas"
                 cryRpt.Close()
                 cryRpt.Load(Application.StartupPath & "\Report\rptPB_Lunas.rpt")
-                cryRpt.RecordSelectionFormula = "{Piutang_B_Lunas.Last_Trx} IN #" & PB_Lunas.dtDari.Value.Date & "# TO #" & PB_Lunas.dtSampai.Value.Date & "#"
+                cryRpt.RecordSelectionFormula = "{Piutang_B_Lunas.Last_Trx} IN #" & FormulaDate(PB_Lunas.dtDari.Value.Date) & "# TO #" & FormulaDate(PB_Lunas.dtSampai.Value.Date) & "#"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -777,7 +777,7 @@ Partial Public Class Reports_General
                 ' one account. 'TBB Transaksi' and 'KRK Transaksi' use the same split.
                 If UserLevel = "Bag. Tabungan" Then
                     cryRpt.Load(Application.StartupPath & "\Report\rptTBS_Transaksi_List_WithUser.rpt")
-                    cryRpt.RecordSelectionFormula = "{TBS_Transaksi.Tgl_Trx} IN #" & TBS_Transaksi_List.dtDari.Value.Date & "# TO #" & TBS_Transaksi_List.dtSampai.Value.Date & "# AND {TBS_Transaksi.User_ID}='" & FormulaString(User_ID) & "' AND {TBS_Transaksi.Jurnal_ID}<>'00'"
+                    cryRpt.RecordSelectionFormula = "{TBS_Transaksi.Tgl_Trx} IN #" & FormulaDate(TBS_Transaksi_List.dtDari.Value.Date) & "# TO #" & FormulaDate(TBS_Transaksi_List.dtSampai.Value.Date) & "# AND {TBS_Transaksi.User_ID}='" & FormulaString(User_ID) & "' AND {TBS_Transaksi.Jurnal_ID}<>'00'"
                     GET_PARAMETER()
                     GET_DATE_PARAMETER()
                     CrDBLogin()
@@ -788,10 +788,10 @@ Partial Public Class Reports_General
                     ' and differ only in the formula.
                     If TBS_Transaksi_List.txtNo_Rek.Text = "" Then
                         cryRpt.Load(Application.StartupPath & "\Report\rptTBS_Transaksi_List.rpt")
-                        cryRpt.RecordSelectionFormula = "{TBS_Transaksi.Tgl_Trx} IN #" & TBS_Transaksi_List.dtDari.Value.Date & "# TO #" & TBS_Transaksi_List.dtSampai.Value.Date & "# AND {TBS_Transaksi.Jurnal_ID}<>'00'"
+                        cryRpt.RecordSelectionFormula = "{TBS_Transaksi.Tgl_Trx} IN #" & FormulaDate(TBS_Transaksi_List.dtDari.Value.Date) & "# TO #" & FormulaDate(TBS_Transaksi_List.dtSampai.Value.Date) & "# AND {TBS_Transaksi.Jurnal_ID}<>'00'"
                     Else
                         cryRpt.Load(Application.StartupPath & "\Report\rptTBS_Transaksi_List.rpt")
-                        cryRpt.RecordSelectionFormula = "{TBS_Transaksi.Tgl_Trx} IN #" & TBS_Transaksi_List.dtDari.Value.Date & "# TO #" & TBS_Transaksi_List.dtSampai.Value.Date & "# AND {TBS_Transaksi.No_Rek}='" & FormulaString(TBS_Transaksi_List.txtNo_Rek.Text) & "' AND {TBS_Transaksi.Jurnal_ID}<>'00'"
+                        cryRpt.RecordSelectionFormula = "{TBS_Transaksi.Tgl_Trx} IN #" & FormulaDate(TBS_Transaksi_List.dtDari.Value.Date) & "# TO #" & FormulaDate(TBS_Transaksi_List.dtSampai.Value.Date) & "# AND {TBS_Transaksi.No_Rek}='" & FormulaString(TBS_Transaksi_List.txtNo_Rek.Text) & "' AND {TBS_Transaksi.Jurnal_ID}<>'00'"
                     End If
                     GET_PARAMETER()
                     GET_DATE_PARAMETER()
@@ -801,7 +801,7 @@ Partial Public Class Reports_General
             Case "TBS Bunga"
                 cryRpt.Close()
                 cryRpt.Load(Application.StartupPath & "\Report\rptTBS_Bunga_List.rpt")
-                cryRpt.RecordSelectionFormula = "{TBS_Transaksi.Tgl_Trx} IN #" & TBS_Transaksi_List.dtDari.Value.Date & "# TO #" & TBS_Transaksi_List.dtSampai.Value.Date & "# AND ({TBS_Jenis_Trx.Kode}='4001' OR {TBS_Jenis_Trx.Kode}='4002')"
+                cryRpt.RecordSelectionFormula = "{TBS_Transaksi.Tgl_Trx} IN #" & FormulaDate(TBS_Transaksi_List.dtDari.Value.Date) & "# TO #" & FormulaDate(TBS_Transaksi_List.dtSampai.Value.Date) & "# AND ({TBS_Jenis_Trx.Kode}='4001' OR {TBS_Jenis_Trx.Kode}='4002')"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -809,7 +809,7 @@ Partial Public Class Reports_General
             Case "TBS Bunga Per Kolektor"
                 cryRpt.Close()
                 cryRpt.Load(Application.StartupPath & "\Report\rptTBS_Bunga_List_Kolektor.rpt")
-                cryRpt.RecordSelectionFormula = "{TBS_Transaksi.Tgl_Trx} IN #" & TBS_Transaksi_List.dtDari.Value.Date & "# TO #" & TBS_Transaksi_List.dtSampai.Value.Date & "# AND ({TBS_Jenis_Trx.Kode}='4001' OR {TBS_Jenis_Trx.Kode}='4002') AND {TBS_Nasabah_Q.Kolektor}='" & FormulaString(Kolektor) & "'"
+                cryRpt.RecordSelectionFormula = "{TBS_Transaksi.Tgl_Trx} IN #" & FormulaDate(TBS_Transaksi_List.dtDari.Value.Date) & "# TO #" & FormulaDate(TBS_Transaksi_List.dtSampai.Value.Date) & "# AND ({TBS_Jenis_Trx.Kode}='4001' OR {TBS_Jenis_Trx.Kode}='4002') AND {TBS_Nasabah_Q.Kolektor}='" & FormulaString(Kolektor) & "'"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -819,7 +819,7 @@ Partial Public Class Reports_General
                 cryRpt.Load(Application.StartupPath & "\Report\rptTBS_Transaksi_Per Nasabah.rpt")
                 ' Only a lower date bound is set, so every later transaction of the account is
                 ' listed. No GET_PARAMETER call is made for this case.
-                cryRpt.RecordSelectionFormula = "{TBS_Transaksi.Tgl_Trx} >= #" & TBS_Transaksi_Per_Nasabah.dtDari.Value.Date & "# AND {TBS_Nasabah_Q.No_Rek}='" & FormulaString(TBS_Transaksi_Per_Nasabah.txtNo_Rek.Text) & "' AND {TBS_Transaksi.Jurnal_ID}<>'00'"
+                cryRpt.RecordSelectionFormula = "{TBS_Transaksi.Tgl_Trx} >= #" & FormulaDate(TBS_Transaksi_Per_Nasabah.dtDari.Value.Date) & "# AND {TBS_Nasabah_Q.No_Rek}='" & FormulaString(TBS_Transaksi_Per_Nasabah.txtNo_Rek.Text) & "' AND {TBS_Transaksi.Jurnal_ID}<>'00'"
                 cryRpt.Refresh()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -827,7 +827,7 @@ Partial Public Class Reports_General
             Case "TBS Transaksi Per User"
                 cryRpt.Close()
                 cryRpt.Load(Application.StartupPath & "\Report\rptTBS_Transaksi_List_WithUser.rpt")
-                cryRpt.RecordSelectionFormula = "{TBS_Transaksi.Tgl_Trx} IN #" & TBS_Transaksi_Per_User.dtDari.Value.Date & "# TO #" & TBS_Transaksi_Per_User.dtSampai.Value.Date & "# AND {TBS_Transaksi.User_ID}='" & FormulaString(TBS_Transaksi_Per_User.txtUserID.Text) & "' AND {TBS_Transaksi.Jurnal_ID}<>'00'"
+                cryRpt.RecordSelectionFormula = "{TBS_Transaksi.Tgl_Trx} IN #" & FormulaDate(TBS_Transaksi_Per_User.dtDari.Value.Date) & "# TO #" & FormulaDate(TBS_Transaksi_Per_User.dtSampai.Value.Date) & "# AND {TBS_Transaksi.User_ID}='" & FormulaString(TBS_Transaksi_Per_User.txtUserID.Text) & "' AND {TBS_Transaksi.Jurnal_ID}<>'00'"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -835,7 +835,7 @@ Partial Public Class Reports_General
             Case "TBS Transaksi Per Kolektor"
                 cryRpt.Close()
                 cryRpt.Load(Application.StartupPath & "\Report\rptTBS_Transaksi_List_Kolektor.rpt")
-                cryRpt.RecordSelectionFormula = "{TBS_Transaksi.Tgl_Trx} IN #" & TBS_Transaksi_Per_Kolektor.dtDari.Value.Date & "# TO #" & TBS_Transaksi_Per_Kolektor.dtSampai.Value.Date & "# AND {TBS_Nasabah_Q.Kolektor}='" & FormulaString(TBS_Transaksi_Per_Kolektor.txtKolektor.Text) & "' AND {TBS_Transaksi.Jurnal_ID}<>'00'"
+                cryRpt.RecordSelectionFormula = "{TBS_Transaksi.Tgl_Trx} IN #" & FormulaDate(TBS_Transaksi_Per_Kolektor.dtDari.Value.Date) & "# TO #" & FormulaDate(TBS_Transaksi_Per_Kolektor.dtSampai.Value.Date) & "# AND {TBS_Nasabah_Q.Kolektor}='" & FormulaString(TBS_Transaksi_Per_Kolektor.txtKolektor.Text) & "' AND {TBS_Transaksi.Jurnal_ID}<>'00'"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -846,7 +846,7 @@ Partial Public Class Reports_General
                 ' This case reads the collector from the shared Kolektor value and the dates from
                 ' TBS_Transaksi_List. The case above reads both from TBS_Transaksi_Per_Kolektor
                 ' instead.
-                cryRpt.RecordSelectionFormula = "{TBS_Transaksi.Tgl_Trx} IN #" & TBS_Transaksi_List.dtDari.Value.Date & "# TO #" & TBS_Transaksi_List.dtSampai.Value.Date & "# AND {TBS_Nasabah_Q.Kolektor}='" & FormulaString(Kolektor) & "' AND {TBS_Transaksi.Jurnal_ID}<>'00'"
+                cryRpt.RecordSelectionFormula = "{TBS_Transaksi.Tgl_Trx} IN #" & FormulaDate(TBS_Transaksi_List.dtDari.Value.Date) & "# TO #" & FormulaDate(TBS_Transaksi_List.dtSampai.Value.Date) & "# AND {TBS_Nasabah_Q.Kolektor}='" & FormulaString(Kolektor) & "' AND {TBS_Transaksi.Jurnal_ID}<>'00'"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -863,7 +863,7 @@ Partial Public Class Reports_General
                 cryRpt.Load(Application.StartupPath & "\Report\rptTBS_Baru.rpt")
                 ' New accounts are found by the exact Keterangan text 'Saldo Awal'. A row with any
                 ' other wording is not counted.
-                cryRpt.RecordSelectionFormula = "{TBS_Transaksi.Keterangan} = 'Saldo Awal' AND {TBS_Transaksi.Tgl_Trx} IN #" & TBS_Baru.dtDari.Value.Date & "# TO #" & TBS_Baru.dtSampai.Value.Date & "#"
+                cryRpt.RecordSelectionFormula = "{TBS_Transaksi.Keterangan} = 'Saldo Awal' AND {TBS_Transaksi.Tgl_Trx} IN #" & FormulaDate(TBS_Baru.dtDari.Value.Date) & "# TO #" & FormulaDate(TBS_Baru.dtSampai.Value.Date) & "#"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -891,7 +891,7 @@ Partial Public Class Reports_General
             Case "TBJ Beban Bunga"
                 cryRpt.Close()
                 cryRpt.Load(Application.StartupPath & "\Report\rptTBJ_Bunga.rpt")
-                cryRpt.RecordSelectionFormula = "{TBJ_Bunga_Auto.Tgl_Trx} IN #" & TBJ_Auto_Bunga_List.dtDari.Value.Date & "# TO #" & TBJ_Auto_Bunga_List.dtSampai.Value.Date & "#"
+                cryRpt.RecordSelectionFormula = "{TBJ_Bunga_Auto.Tgl_Trx} IN #" & FormulaDate(TBJ_Auto_Bunga_List.dtDari.Value.Date) & "# TO #" & FormulaDate(TBJ_Auto_Bunga_List.dtSampai.Value.Date) & "#"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -989,7 +989,7 @@ Partial Public Class Reports_General
                         ' When chkAktif is checked, no formula is set, so this due-date cut-off
                         ' applies only while it is unchecked. The cut-off is the value
                         ' GetLastDayOfMonth returns for today's date.
-                        cryRpt.RecordSelectionFormula = "{TBB_Nasabah_Q.Aktif} = True AND {TBB_Nasabah_Q.JT}<= #" & GetLastDayOfMonth(Date.Today.Date) & "#"
+                        cryRpt.RecordSelectionFormula = "{TBB_Nasabah_Q.Aktif} = True AND {TBB_Nasabah_Q.JT}<= #" & FormulaDate(GetLastDayOfMonth(Date.Today.Date)) & "#"
                     End If
                 End With
                 GET_PARAMETER()
@@ -1012,7 +1012,7 @@ Partial Public Class Reports_General
                 cryRpt.Close()
                 If UserLevel = "Bag. Tabungan" Then
                     cryRpt.Load(Application.StartupPath & "\Report\TBB\rptTBB_Transaksi_List_WithUser.rpt")
-                    cryRpt.RecordSelectionFormula = "{TBB_Transaksi.Tgl_Trx} IN #" & TBB_Transaksi_List.dtDari.Value.Date & "# TO #" & TBB_Transaksi_List.dtSampai.Value.Date & "# AND {TBB_Transaksi.User_ID}='" & FormulaString(User_ID) & "' AND {TBB_Transaksi.Jurnal_ID}<>'00'"
+                    cryRpt.RecordSelectionFormula = "{TBB_Transaksi.Tgl_Trx} IN #" & FormulaDate(TBB_Transaksi_List.dtDari.Value.Date) & "# TO #" & FormulaDate(TBB_Transaksi_List.dtSampai.Value.Date) & "# AND {TBB_Transaksi.User_ID}='" & FormulaString(User_ID) & "' AND {TBB_Transaksi.Jurnal_ID}<>'00'"
                     GET_PARAMETER()
                     GET_DATE_PARAMETER()
                     CrDBLogin()
@@ -1020,10 +1020,10 @@ Partial Public Class Reports_General
                 Else
                     If TBB_Transaksi_List.txtNo_Rek.Text = "" Then
                         cryRpt.Load(Application.StartupPath & "\Report\TBB\rptTBB_Transaksi_List.rpt")
-                        cryRpt.RecordSelectionFormula = "{TBB_Transaksi.Tgl_Trx} IN #" & TBB_Transaksi_List.dtDari.Value.Date & "# TO #" & TBB_Transaksi_List.dtSampai.Value.Date & "# AND {TBB_Transaksi.Jurnal_ID}<>'00'"
+                        cryRpt.RecordSelectionFormula = "{TBB_Transaksi.Tgl_Trx} IN #" & FormulaDate(TBB_Transaksi_List.dtDari.Value.Date) & "# TO #" & FormulaDate(TBB_Transaksi_List.dtSampai.Value.Date) & "# AND {TBB_Transaksi.Jurnal_ID}<>'00'"
                     Else
                         cryRpt.Load(Application.StartupPath & "\Report\TBB\rptTBB_Transaksi_List.rpt")
-                        cryRpt.RecordSelectionFormula = "{TBB_Transaksi.Tgl_Trx} IN #" & TBB_Transaksi_List.dtDari.Value.Date & "# TO #" & TBB_Transaksi_List.dtSampai.Value.Date & "# AND {TBB_Transaksi.No_Rek}='" & FormulaString(TBB_Transaksi_List.txtNo_Rek.Text) & "' AND {TBB_Transaksi.Jurnal_ID}<>'00'"
+                        cryRpt.RecordSelectionFormula = "{TBB_Transaksi.Tgl_Trx} IN #" & FormulaDate(TBB_Transaksi_List.dtDari.Value.Date) & "# TO #" & FormulaDate(TBB_Transaksi_List.dtSampai.Value.Date) & "# AND {TBB_Transaksi.No_Rek}='" & FormulaString(TBB_Transaksi_List.txtNo_Rek.Text) & "' AND {TBB_Transaksi.Jurnal_ID}<>'00'"
                     End If
                     GET_PARAMETER()
                     GET_DATE_PARAMETER()
@@ -1033,7 +1033,7 @@ Partial Public Class Reports_General
             Case "TBB Tagihan"
                 cryRpt.Close()
                 cryRpt.Load(Application.StartupPath & "\Report\TBB\rptTBB_Tagihan_List.rpt")
-                cryRpt.RecordSelectionFormula = "{TBB_Transaksi.Tgl_Trx} IN #" & TBB_Transaksi_List.dtDari.Value.Date & "# TO #" & TBB_Transaksi_List.dtSampai.Value.Date & "# AND {TBB_Transaksi.Jurnal_ID}<>'00'"
+                cryRpt.RecordSelectionFormula = "{TBB_Transaksi.Tgl_Trx} IN #" & FormulaDate(TBB_Transaksi_List.dtDari.Value.Date) & "# TO #" & FormulaDate(TBB_Transaksi_List.dtSampai.Value.Date) & "# AND {TBB_Transaksi.Jurnal_ID}<>'00'"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -1041,7 +1041,7 @@ Partial Public Class Reports_General
             Case "TBB Bunga"
                 cryRpt.Close()
                 cryRpt.Load(Application.StartupPath & "\Report\TBB\rptTBB_Bunga_List.rpt")
-                cryRpt.RecordSelectionFormula = "{TBB_Transaksi.Tgl_Trx} IN #" & TBB_Transaksi_List.dtDari.Value.Date & "# TO #" & TBB_Transaksi_List.dtSampai.Value.Date & "# AND {TBB_Jenis_Trx.Jenis}='Bunga'"
+                cryRpt.RecordSelectionFormula = "{TBB_Transaksi.Tgl_Trx} IN #" & FormulaDate(TBB_Transaksi_List.dtDari.Value.Date) & "# TO #" & FormulaDate(TBB_Transaksi_List.dtSampai.Value.Date) & "# AND {TBB_Jenis_Trx.Jenis}='Bunga'"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -1050,7 +1050,7 @@ Partial Public Class Reports_General
                 cryRpt.Close()
                 cryRpt.Load(Application.StartupPath & "\Report\TBB\rptTBB_Bunga_List.rpt")
                 ' This uses the same .rpt as 'TBB Bunga'; only the Kolektor condition is added.
-                cryRpt.RecordSelectionFormula = "{TBB_Transaksi.Tgl_Trx} IN #" & TBB_Transaksi_List.dtDari.Value.Date & "# TO #" & TBB_Transaksi_List.dtSampai.Value.Date & "# AND {TBB_Jenis_Trx.Jenis}='Bunga' AND {TBB_Nasabah_Q.Kolektor}='" & FormulaString(Kolektor) & "'"
+                cryRpt.RecordSelectionFormula = "{TBB_Transaksi.Tgl_Trx} IN #" & FormulaDate(TBB_Transaksi_List.dtDari.Value.Date) & "# TO #" & FormulaDate(TBB_Transaksi_List.dtSampai.Value.Date) & "# AND {TBB_Jenis_Trx.Jenis}='Bunga' AND {TBB_Nasabah_Q.Kolektor}='" & FormulaString(Kolektor) & "'"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -1060,7 +1060,7 @@ Partial Public Class Reports_General
                 cryRpt.Load(Application.StartupPath & "\Report\TBB\rptTBB_Transaksi_Per Nasabah.rpt")
                 ' As in the TBS version, only a lower date bound is set, and Refresh comes before
                 ' the remaining calls.
-                cryRpt.RecordSelectionFormula = "{TBB_Transaksi.Tgl_Trx} >= #" & TBB_Transaksi_Per_Nasabah.dtDari.Value.Date & "# AND {TBB_Nasabah_Q.No_Rek}='" & FormulaString(TBB_Transaksi_Per_Nasabah.txtNo_Rek.Text) & "' AND {TBB_Transaksi.Jurnal_ID}<>'00'"
+                cryRpt.RecordSelectionFormula = "{TBB_Transaksi.Tgl_Trx} >= #" & FormulaDate(TBB_Transaksi_Per_Nasabah.dtDari.Value.Date) & "# AND {TBB_Nasabah_Q.No_Rek}='" & FormulaString(TBB_Transaksi_Per_Nasabah.txtNo_Rek.Text) & "' AND {TBB_Transaksi.Jurnal_ID}<>'00'"
                 cryRpt.Refresh()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -1068,7 +1068,7 @@ Partial Public Class Reports_General
             Case "TBB Transaksi Per User"
                 cryRpt.Close()
                 cryRpt.Load(Application.StartupPath & "\Report\TBB\rptTBB_Transaksi_List_WithUser.rpt")
-                cryRpt.RecordSelectionFormula = "{TBB_Transaksi.Tgl_Trx} IN #" & TBB_Transaksi_Per_User.dtDari.Value.Date & "# TO #" & TBB_Transaksi_Per_User.dtSampai.Value.Date & "# AND {TBB_Transaksi.User_ID}='" & FormulaString(TBB_Transaksi_Per_User.txtUserID.Text) & "' AND {TBB_Transaksi.Jurnal_ID}<>'00'"
+                cryRpt.RecordSelectionFormula = "{TBB_Transaksi.Tgl_Trx} IN #" & FormulaDate(TBB_Transaksi_Per_User.dtDari.Value.Date) & "# TO #" & FormulaDate(TBB_Transaksi_Per_User.dtSampai.Value.Date) & "# AND {TBB_Transaksi.User_ID}='" & FormulaString(TBB_Transaksi_Per_User.txtUserID.Text) & "' AND {TBB_Transaksi.Jurnal_ID}<>'00'"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -1076,7 +1076,7 @@ Partial Public Class Reports_General
             Case "TBB Transaksi Per Kolektor"
                 cryRpt.Close()
                 cryRpt.Load(Application.StartupPath & "\Report\TBB\rptTBB_Transaksi_List_Kolektor.rpt")
-                cryRpt.RecordSelectionFormula = "{TBB_Transaksi.Tgl_Trx} IN #" & TBB_Transaksi_Per_Kolektor.dtDari.Value.Date & "# TO #" & TBB_Transaksi_Per_Kolektor.dtSampai.Value.Date & "# AND {TBB_Nasabah_Q.Kolektor}='" & FormulaString(TBB_Transaksi_Per_Kolektor.txtKolektor.Text) & "' AND {TBB_Transaksi.Jurnal_ID}<>'00'"
+                cryRpt.RecordSelectionFormula = "{TBB_Transaksi.Tgl_Trx} IN #" & FormulaDate(TBB_Transaksi_Per_Kolektor.dtDari.Value.Date) & "# TO #" & FormulaDate(TBB_Transaksi_Per_Kolektor.dtSampai.Value.Date) & "# AND {TBB_Nasabah_Q.Kolektor}='" & FormulaString(TBB_Transaksi_Per_Kolektor.txtKolektor.Text) & "' AND {TBB_Transaksi.Jurnal_ID}<>'00'"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -1084,7 +1084,7 @@ Partial Public Class Reports_General
             Case "TBB Transaksi Per Kolektor2"
                 cryRpt.Close()
                 cryRpt.Load(Application.StartupPath & "\Report\TBB\rptTBB_Transaksi_List_Kolektor.rpt")
-                cryRpt.RecordSelectionFormula = "{TBB_Transaksi.Tgl_Trx} IN #" & TBB_Transaksi_List.dtDari.Value.Date & "# TO #" & TBB_Transaksi_List.dtSampai.Value.Date & "# AND {TBB_Nasabah_Q.Kolektor}='" & FormulaString(Kolektor) & "' AND {TBB_Transaksi.Jurnal_ID}<>'00'"
+                cryRpt.RecordSelectionFormula = "{TBB_Transaksi.Tgl_Trx} IN #" & FormulaDate(TBB_Transaksi_List.dtDari.Value.Date) & "# TO #" & FormulaDate(TBB_Transaksi_List.dtSampai.Value.Date) & "# AND {TBB_Nasabah_Q.Kolektor}='" & FormulaString(Kolektor) & "' AND {TBB_Transaksi.Jurnal_ID}<>'00'"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -1125,7 +1125,7 @@ Partial Public Class Reports_General
                 cryRpt.Load(Application.StartupPath & "\Report\KRK\rptKRK_Nasabah_JT.rpt")
                 With KRK_Nasabah_List
                     If .chkAktif.CheckState = CheckState.Unchecked Then
-                        cryRpt.RecordSelectionFormula = "{KRK_Nasabah_Q.Aktif} = True AND {KRK_Nasabah_Q.JT}<=#" & GetLastDayOfMonth(Date.Today.Date) & "#"
+                        cryRpt.RecordSelectionFormula = "{KRK_Nasabah_Q.Aktif} = True AND {KRK_Nasabah_Q.JT}<=#" & FormulaDate(GetLastDayOfMonth(Date.Today.Date)) & "#"
                     End If
                 End With
                 GET_PARAMETER()
@@ -1148,7 +1148,7 @@ Partial Public Class Reports_General
                 cryRpt.Close()
                 If UserLevel = "Bag. Tabungan" Then
                     cryRpt.Load(Application.StartupPath & "\Report\KRK\rptKRK_Transaksi_List_WithUser.rpt")
-                    cryRpt.RecordSelectionFormula = "{KRK_Transaksi.Tgl_Trx} IN #" & KRK_Transaksi_List.dtDari.Value.Date & "# TO #" & KRK_Transaksi_List.dtSampai.Value.Date & "# AND {KRK_Transaksi.User_ID}='" & FormulaString(User_ID) & "' AND {KRK_Transaksi.Jurnal_ID}<>'00'"
+                    cryRpt.RecordSelectionFormula = "{KRK_Transaksi.Tgl_Trx} IN #" & FormulaDate(KRK_Transaksi_List.dtDari.Value.Date) & "# TO #" & FormulaDate(KRK_Transaksi_List.dtSampai.Value.Date) & "# AND {KRK_Transaksi.User_ID}='" & FormulaString(User_ID) & "' AND {KRK_Transaksi.Jurnal_ID}<>'00'"
                     GET_PARAMETER()
                     GET_DATE_PARAMETER()
                     CrDBLogin()
@@ -1156,10 +1156,10 @@ Partial Public Class Reports_General
                 Else
                     If KRK_Transaksi_List.txtNo_Rek.Text = "" Then
                         cryRpt.Load(Application.StartupPath & "\Report\KRK\rptKRK_Transaksi_List.rpt")
-                        cryRpt.RecordSelectionFormula = "{KRK_Transaksi.Tgl_Trx} IN #" & KRK_Transaksi_List.dtDari.Value.Date & "# TO #" & KRK_Transaksi_List.dtSampai.Value.Date & "# AND {KRK_Transaksi.Jurnal_ID}<>'00'"
+                        cryRpt.RecordSelectionFormula = "{KRK_Transaksi.Tgl_Trx} IN #" & FormulaDate(KRK_Transaksi_List.dtDari.Value.Date) & "# TO #" & FormulaDate(KRK_Transaksi_List.dtSampai.Value.Date) & "# AND {KRK_Transaksi.Jurnal_ID}<>'00'"
                     Else
                         cryRpt.Load(Application.StartupPath & "\Report\KRK\rptKRK_Transaksi_List.rpt")
-                        cryRpt.RecordSelectionFormula = "{KRK_Transaksi.Tgl_Trx} IN #" & KRK_Transaksi_List.dtDari.Value.Date & "# TO #" & KRK_Transaksi_List.dtSampai.Value.Date & "# AND {KRK_Transaksi.No_Rek}='" & FormulaString(KRK_Transaksi_List.txtNo_Rek.Text) & "' AND {KRK_Transaksi.Jurnal_ID}<>'00'"
+                        cryRpt.RecordSelectionFormula = "{KRK_Transaksi.Tgl_Trx} IN #" & FormulaDate(KRK_Transaksi_List.dtDari.Value.Date) & "# TO #" & FormulaDate(KRK_Transaksi_List.dtSampai.Value.Date) & "# AND {KRK_Transaksi.No_Rek}='" & FormulaString(KRK_Transaksi_List.txtNo_Rek.Text) & "' AND {KRK_Transaksi.Jurnal_ID}<>'00'"
                     End If
                     GET_PARAMETER()
                     GET_DATE_PARAMETER()
@@ -1171,7 +1171,7 @@ Partial Public Class Reports_General
                 cryRpt.Load(Application.StartupPath & "\Report\KRK\rptKRK_Bunga_List.rpt")
                 ' Keep this list of four Kode values identical to the one in 'KRK Transaksi Bunga
                 ' Wilayah'.
-                cryRpt.RecordSelectionFormula = "{KRK_Transaksi.Tgl_Trx} IN #" & KRK_Transaksi_List.dtDari.Value.Date & "# TO #" & KRK_Transaksi_List.dtSampai.Value.Date & "# AND ({KRK_Jenis_Trx.Kode}='4001' OR {KRK_Jenis_Trx.Kode}='4002' OR {KRK_Jenis_Trx.Kode}='5001' OR {KRK_Jenis_Trx.Kode}='5002')"
+                cryRpt.RecordSelectionFormula = "{KRK_Transaksi.Tgl_Trx} IN #" & FormulaDate(KRK_Transaksi_List.dtDari.Value.Date) & "# TO #" & FormulaDate(KRK_Transaksi_List.dtSampai.Value.Date) & "# AND ({KRK_Jenis_Trx.Kode}='4001' OR {KRK_Jenis_Trx.Kode}='4002' OR {KRK_Jenis_Trx.Kode}='5001' OR {KRK_Jenis_Trx.Kode}='5002')"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -1181,7 +1181,7 @@ Partial Public Class Reports_General
                 cryRpt.Load(Application.StartupPath & "\Report\KRK\rptKRK_Transaksi_Per Nasabah.rpt")
                 ' Unlike the TBS and TBB per-account reports, KRK uses a closed date range and
                 ' calls GET_PARAMETER after Refresh.
-                cryRpt.RecordSelectionFormula = "{KRK_Transaksi.Tgl_Trx} IN #" & KRK_Transaksi_Per_Nasabah.dtDari.Value.Date & "# TO #" & KRK_Transaksi_Per_Nasabah.dtSampai.Value.Date & "# AND {KRK_Nasabah_Q.No_Rek}='" & FormulaString(KRK_Transaksi_Per_Nasabah.txtNo_Rek.Text) & "'"
+                cryRpt.RecordSelectionFormula = "{KRK_Transaksi.Tgl_Trx} IN #" & FormulaDate(KRK_Transaksi_Per_Nasabah.dtDari.Value.Date) & "# TO #" & FormulaDate(KRK_Transaksi_Per_Nasabah.dtSampai.Value.Date) & "# AND {KRK_Nasabah_Q.No_Rek}='" & FormulaString(KRK_Transaksi_Per_Nasabah.txtNo_Rek.Text) & "'"
                 cryRpt.Refresh()
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
@@ -1192,7 +1192,7 @@ Partial Public Class Reports_General
                 ' 'KRK Rekening Koran' loads the same file as 'KRK Transaksi Per Nasabah' but
                 ' takes the account and dates from KRK_Rekening_Koran.
                 cryRpt.Load(Application.StartupPath & "\Report\KRK\rptKRK_Transaksi_Per Nasabah.rpt")
-                cryRpt.RecordSelectionFormula = "{KRK_Transaksi.Tgl_Trx} IN #" & KRK_Rekening_Koran.dtDari.Value.Date & "# TO #" & KRK_Rekening_Koran.dtSampai.Value.Date & "# AND {KRK_Nasabah_Q.No_Rek}='" & FormulaString(KRK_Rekening_Koran.txtNo_Rek.Text) & "'"
+                cryRpt.RecordSelectionFormula = "{KRK_Transaksi.Tgl_Trx} IN #" & FormulaDate(KRK_Rekening_Koran.dtDari.Value.Date) & "# TO #" & FormulaDate(KRK_Rekening_Koran.dtSampai.Value.Date) & "# AND {KRK_Nasabah_Q.No_Rek}='" & FormulaString(KRK_Rekening_Koran.txtNo_Rek.Text) & "'"
                 cryRpt.Refresh()
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
@@ -1201,7 +1201,7 @@ Partial Public Class Reports_General
             Case "KRK Transaksi Per User"
                 cryRpt.Close()
                 cryRpt.Load(Application.StartupPath & "\Report\KRK\rptKRK_Transaksi_List_WithUser.rpt")
-                cryRpt.RecordSelectionFormula = "{KRK_Transaksi.Tgl_Trx} IN #" & KRK_Transaksi_Per_User.dtDari.Value.Date & "# TO #" & KRK_Transaksi_Per_User.dtSampai.Value.Date & "# AND {KRK_Transaksi.User_ID}='" & FormulaString(KRK_Transaksi_Per_User.txtUserID.Text) & "' AND {KRK_Transaksi.Jurnal_ID}<>'00'"
+                cryRpt.RecordSelectionFormula = "{KRK_Transaksi.Tgl_Trx} IN #" & FormulaDate(KRK_Transaksi_Per_User.dtDari.Value.Date) & "# TO #" & FormulaDate(KRK_Transaksi_Per_User.dtSampai.Value.Date) & "# AND {KRK_Transaksi.User_ID}='" & FormulaString(KRK_Transaksi_Per_User.txtUserID.Text) & "' AND {KRK_Transaksi.Jurnal_ID}<>'00'"
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
                 CrDBLogin()
@@ -1230,7 +1230,7 @@ Partial Public Class Reports_General
                 crParameterFieldLocation.ApplyCurrentValues(crParameterValues)
                 ' Rows with NoAnggota 0 are left out, the same split the 'Non Anggota' choice uses
                 ' above.
-                cryRpt.RecordSelectionFormula = "{Anggota_Daftar_Q.TglRegistrasi} <= #" & Periodic_Daftar_Nasabah.dtSampai.Value.Date & "# AND {Anggota_Daftar_Q.NoAnggota}<>0"
+                cryRpt.RecordSelectionFormula = "{Anggota_Daftar_Q.TglRegistrasi} <= #" & FormulaDate(Periodic_Daftar_Nasabah.dtSampai.Value.Date) & "# AND {Anggota_Daftar_Q.NoAnggota}<>0"
                 GET_PARAMETER()
                 CrDBLogin()
                 CR.ReportSource = cryRpt
@@ -1248,7 +1248,7 @@ Partial Public Class Reports_General
                 crParameterFieldLocation.ApplyCurrentValues(crParameterValues)
                 ' The KRK periodic list keeps accounts opened on or before the cut-off with Saldo
                 ' above 0.
-                cryRpt.RecordSelectionFormula = "{KRK_Nasabah_Q.Tgl_Buka} <= #" & Periodic_Daftar_Nasabah.dtSampai.Value.Date & "# AND {KRK_Nasabah_Q.Saldo}>0"
+                cryRpt.RecordSelectionFormula = "{KRK_Nasabah_Q.Tgl_Buka} <= #" & FormulaDate(Periodic_Daftar_Nasabah.dtSampai.Value.Date) & "# AND {KRK_Nasabah_Q.Saldo}>0"
                 GET_PARAMETER()
                 CrDBLogin()
                 CR.ReportSource = cryRpt
@@ -1267,7 +1267,7 @@ Partial Public Class Reports_General
                 ' KRK Nominatif keeps any nonzero Saldo, negatives included, whereas the KRK
                 ' periodic list keeps only Saldo above 0. Transactions are also limited to Dari
                 ' through Sampai, both ends included.
-                cryRpt.RecordSelectionFormula = "{KRK_Nasabah_Q.Tgl_Buka} <= #" & Periodic_Daftar_Nasabah.dtSampai.Value.Date & "# AND {KRK_Nasabah_Q.Saldo}<>0 AND {KRK_Transaksi_Periodic.Tgl_Trx} IN #" & Periodic_Daftar_Nasabah.dtDari.Value.Date & "# TO #" & Periodic_Daftar_Nasabah.dtSampai.Value.Date & "#"
+                cryRpt.RecordSelectionFormula = "{KRK_Nasabah_Q.Tgl_Buka} <= #" & FormulaDate(Periodic_Daftar_Nasabah.dtSampai.Value.Date) & "# AND {KRK_Nasabah_Q.Saldo}<>0 AND {KRK_Transaksi_Periodic.Tgl_Trx} IN #" & FormulaDate(Periodic_Daftar_Nasabah.dtDari.Value.Date) & "# TO #" & FormulaDate(Periodic_Daftar_Nasabah.dtSampai.Value.Date) & "#"
                 GET_PARAMETER()
                 CrDBLogin()
                 CR.ReportSource = cryRpt
@@ -1285,7 +1285,7 @@ Partial Public Class Reports_General
                 crParameterFieldLocation.ApplyCurrentValues(crParameterValues)
                 ' Loans realised on or before the cut-off with Sisa above 0 are kept. The periodic
                 ' PB cases below use this same formula and differ only in the .rpt file.
-                cryRpt.RecordSelectionFormula = "{Piutang_B_Nasabah_Q.Realisasi} <= #" & Periodic_Daftar_Nasabah.dtSampai.Value.Date & "# AND {Piutang_B_Nasabah_Q.Sisa}>0"
+                cryRpt.RecordSelectionFormula = "{Piutang_B_Nasabah_Q.Realisasi} <= #" & FormulaDate(Periodic_Daftar_Nasabah.dtSampai.Value.Date) & "# AND {Piutang_B_Nasabah_Q.Sisa}>0"
                 GET_PARAMETER()
                 CrDBLogin()
                 CR.ReportSource = cryRpt
@@ -1301,7 +1301,7 @@ Partial Public Class Reports_General
                 End With
                 crParameterValues.Add(crParameterDiscreteValue)
                 crParameterFieldLocation.ApplyCurrentValues(crParameterValues)
-                cryRpt.RecordSelectionFormula = "{Piutang_B_Nasabah_Q.Realisasi} <= #" & Periodic_Daftar_Nasabah.dtSampai.Value.Date & "# AND {Piutang_B_Nasabah_Q.Sisa}>0"
+                cryRpt.RecordSelectionFormula = "{Piutang_B_Nasabah_Q.Realisasi} <= #" & FormulaDate(Periodic_Daftar_Nasabah.dtSampai.Value.Date) & "# AND {Piutang_B_Nasabah_Q.Sisa}>0"
                 GET_PARAMETER()
                 CrDBLogin()
                 CR.ReportSource = cryRpt
@@ -1317,7 +1317,7 @@ Partial Public Class Reports_General
                 End With
                 crParameterValues.Add(crParameterDiscreteValue)
                 crParameterFieldLocation.ApplyCurrentValues(crParameterValues)
-                cryRpt.RecordSelectionFormula = "{Piutang_B_Nasabah_Q.Realisasi} <= #" & Periodic_Daftar_Nasabah.dtSampai.Value.Date & "# AND {Piutang_B_Nasabah_Q.Sisa}>0"
+                cryRpt.RecordSelectionFormula = "{Piutang_B_Nasabah_Q.Realisasi} <= #" & FormulaDate(Periodic_Daftar_Nasabah.dtSampai.Value.Date) & "# AND {Piutang_B_Nasabah_Q.Sisa}>0"
                 GET_PARAMETER()
                 CrDBLogin()
                 CR.ReportSource = cryRpt
@@ -1333,7 +1333,7 @@ Partial Public Class Reports_General
                 End With
                 crParameterValues.Add(crParameterDiscreteValue)
                 crParameterFieldLocation.ApplyCurrentValues(crParameterValues)
-                cryRpt.RecordSelectionFormula = "{Piutang_B_Nasabah_Q.Realisasi} <= #" & Periodic_Daftar_Nasabah.dtSampai.Value.Date & "# AND {Piutang_B_Nasabah_Q.Sisa}>0"
+                cryRpt.RecordSelectionFormula = "{Piutang_B_Nasabah_Q.Realisasi} <= #" & FormulaDate(Periodic_Daftar_Nasabah.dtSampai.Value.Date) & "# AND {Piutang_B_Nasabah_Q.Sisa}>0"
                 GET_PARAMETER()
                 CrDBLogin()
                 CR.ReportSource = cryRpt
@@ -1349,7 +1349,7 @@ Partial Public Class Reports_General
                 End With
                 crParameterValues.Add(crParameterDiscreteValue)
                 crParameterFieldLocation.ApplyCurrentValues(crParameterValues)
-                cryRpt.RecordSelectionFormula = "{Piutang_B_Nasabah_Q.Realisasi} <= #" & Periodic_Daftar_Nasabah.dtSampai.Value.Date & "# AND {Piutang_B_Nasabah_Q.Sisa}>0"
+                cryRpt.RecordSelectionFormula = "{Piutang_B_Nasabah_Q.Realisasi} <= #" & FormulaDate(Periodic_Daftar_Nasabah.dtSampai.Value.Date) & "# AND {Piutang_B_Nasabah_Q.Sisa}>0"
                 GET_PARAMETER()
                 CrDBLogin()
                 CR.ReportSource = cryRpt
@@ -1365,7 +1365,7 @@ Partial Public Class Reports_General
                 End With
                 crParameterValues.Add(crParameterDiscreteValue)
                 crParameterFieldLocation.ApplyCurrentValues(crParameterValues)
-                cryRpt.RecordSelectionFormula = "{Piutang_B_Nasabah_Q.Realisasi} <= #" & Periodic_Daftar_Nasabah.dtSampai.Value.Date & "# AND {Piutang_B_Nasabah_Q.Sisa}>0"
+                cryRpt.RecordSelectionFormula = "{Piutang_B_Nasabah_Q.Realisasi} <= #" & FormulaDate(Periodic_Daftar_Nasabah.dtSampai.Value.Date) & "# AND {Piutang_B_Nasabah_Q.Sisa}>0"
                 GET_PARAMETER()
                 CrDBLogin()
                 CR.ReportSource = cryRpt
@@ -1381,7 +1381,7 @@ Partial Public Class Reports_General
                 End With
                 crParameterValues.Add(crParameterDiscreteValue)
                 crParameterFieldLocation.ApplyCurrentValues(crParameterValues)
-                cryRpt.RecordSelectionFormula = "{Piutang_B_Nasabah_Q.Realisasi} <= #" & Periodic_Daftar_Nasabah.dtSampai.Value.Date & "# AND {Piutang_B_Nasabah_Q.Sisa}>0"
+                cryRpt.RecordSelectionFormula = "{Piutang_B_Nasabah_Q.Realisasi} <= #" & FormulaDate(Periodic_Daftar_Nasabah.dtSampai.Value.Date) & "# AND {Piutang_B_Nasabah_Q.Sisa}>0"
                 GET_PARAMETER()
                 CrDBLogin()
                 CR.ReportSource = cryRpt
@@ -1397,7 +1397,7 @@ Partial Public Class Reports_General
                 End With
                 crParameterValues.Add(crParameterDiscreteValue)
                 crParameterFieldLocation.ApplyCurrentValues(crParameterValues)
-                cryRpt.RecordSelectionFormula = "{Piutang_B_Nasabah_Q.Realisasi} <= #" & Periodic_Daftar_Nasabah.dtSampai.Value.Date & "# AND {Piutang_B_Nasabah_Q.Sisa}>0"
+                cryRpt.RecordSelectionFormula = "{Piutang_B_Nasabah_Q.Realisasi} <= #" & FormulaDate(Periodic_Daftar_Nasabah.dtSampai.Value.Date) & "# AND {Piutang_B_Nasabah_Q.Sisa}>0"
                 GET_PARAMETER()
                 CrDBLogin()
                 CR.ReportSource = cryRpt
@@ -1413,7 +1413,7 @@ Partial Public Class Reports_General
                 End With
                 crParameterValues.Add(crParameterDiscreteValue)
                 crParameterFieldLocation.ApplyCurrentValues(crParameterValues)
-                cryRpt.RecordSelectionFormula = "{TBB_Nasabah_Q.Tgl_Buka} <= #" & Periodic_Daftar_Nasabah.dtSampai.Value.Date & "# AND {TBB_Nasabah_Q.Saldo}>0"
+                cryRpt.RecordSelectionFormula = "{TBB_Nasabah_Q.Tgl_Buka} <= #" & FormulaDate(Periodic_Daftar_Nasabah.dtSampai.Value.Date) & "# AND {TBB_Nasabah_Q.Saldo}>0"
                 GET_PARAMETER()
                 CrDBLogin()
                 CR.ReportSource = cryRpt
@@ -1429,7 +1429,7 @@ Partial Public Class Reports_General
                 End With
                 crParameterValues.Add(crParameterDiscreteValue)
                 crParameterFieldLocation.ApplyCurrentValues(crParameterValues)
-                cryRpt.RecordSelectionFormula = "{TBJ_Nasabah_Q.Tgl_Simpan} <= #" & Periodic_Daftar_Nasabah.dtSampai.Value.Date & "# AND {TBJ_Nasabah_Q.Sisa}>0"
+                cryRpt.RecordSelectionFormula = "{TBJ_Nasabah_Q.Tgl_Simpan} <= #" & FormulaDate(Periodic_Daftar_Nasabah.dtSampai.Value.Date) & "# AND {TBJ_Nasabah_Q.Sisa}>0"
                 GET_PARAMETER()
                 CrDBLogin()
                 CR.ReportSource = cryRpt
@@ -1609,7 +1609,7 @@ Partial Public Class Reports_General
                 End With
                 crParameterValues.Add(crParameterDiscreteValue)
                 crParameterFieldLocation.ApplyCurrentValues(crParameterValues)
-                cryRpt.RecordSelectionFormula = "{Aktiva_Penyusutan.Tanggal} IN #" & AktivaPenyusutan_List.dtDari.Value.Date & "# TO #" & AktivaPenyusutan_List.dtSampai.Value.Date & "#"
+                cryRpt.RecordSelectionFormula = "{Aktiva_Penyusutan.Tanggal} IN #" & FormulaDate(AktivaPenyusutan_List.dtDari.Value.Date) & "# TO #" & FormulaDate(AktivaPenyusutan_List.dtSampai.Value.Date) & "#"
                 GET_PARAMETER()
                 CrDBLogin()
                 CR.ReportSource = cryRpt
@@ -1653,6 +1653,13 @@ Partial Public Class Reports_General
         ' ab'c. This only suits values placed between single quotes, never bare numbers or field
         ' names.
         Return If(value, String.Empty).Replace("'", "''")
+    End Function
+
+    ''' <summary>
+    ''' Writes a date for a #...# date literal of a formula, year first, whatever the machine's culture.
+    ''' </summary>
+    Private Shared Function FormulaDate(ByVal value As Date) As String
+        Return value.ToString("yyyy/MM/dd", CultureInfo.InvariantCulture)
     End Function
 
     ''' <summary>

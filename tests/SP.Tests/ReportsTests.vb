@@ -38,7 +38,7 @@ Public Class ReportsTests
         Assert.Contains("rptPB_Header.rpt", Shown)
         Assert.Contains("Dari = " & Dari.ToString, Shown)
         Assert.Contains("Sampai = " & Sampai.ToString, Shown)
-        Assert.Contains("{PIUTANG_B_Header_Q.Tgl_Bayar} IN #" & Dari & "# TO #" & Sampai & "#", Shown)
+        Assert.Contains("{PIUTANG_B_Header_Q.Tgl_Bayar} IN #2026/01/01# TO #2026/01/31#", Shown)
     End Sub
 
     <Fact>
