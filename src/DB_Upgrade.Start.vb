@@ -69,6 +69,9 @@ Partial Public Class DB_Upgrade
                     .CommandText = "DROP VIEW [dbo].[" & Nama & "]"
                     .ExecuteNonQuery()
                 Catch ex As Exception
+                    If TypeOf ex Is SqlException AndAlso DirectCast(ex, SqlException).Number <> 3701 Then
+                        File.AppendAllText(FileName, Environment.NewLine & "  -" & ex.Message)
+                    End If
                 End Try
                 Try
                     .Connection = CONN.Open
