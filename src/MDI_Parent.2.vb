@@ -317,10 +317,8 @@ Partial Public Class MDI_Parent
             .Connection = CONN.Open
             .CommandText = "SELECT (NamaPerusahaan),(Unit),(Alamat),(Tlp),(Promo) FROM System"
         End With
-        ' The query runs outside the Try, so a failing query goes to the caller without the "-"
-        ' fallback.
-        Reader = cmdSystem.ExecuteReader
         Try
+            Reader = cmdSystem.ExecuteReader
             Do While Reader.Read
                 Naper = Reader.GetValue(0)
                 BH = Reader.GetValue(1)
@@ -340,8 +338,8 @@ Partial Public Class MDI_Parent
     End Sub
 
     ''' <summary>
-    ''' Loads board officer names. It has the same rules as GET_System: the last row wins, no rows
-    ''' leaves the earlier values, and a failing query goes to the caller.
+    ''' Loads board officer names. It has the same rules as GET_System: the last row wins, and no
+    ''' rows leaves the earlier values.
     ''' </summary>
     Public Sub GET_Pengurus()
         cmdSystem = New SqlCommand
@@ -349,8 +347,8 @@ Partial Public Class MDI_Parent
             .Connection = CONN.Open
             .CommandText = "SELECT * FROM TBL_Pengurus"
         End With
-        Reader = cmdSystem.ExecuteReader
         Try
+            Reader = cmdSystem.ExecuteReader
             Do While Reader.Read
                 Lokasi = Reader("Lokasi")
                 Ketua = Reader("Ketua")
