@@ -151,8 +151,8 @@ Public Class Report_Adm
             .Connection = CONN.Open
             .CommandText = "SELECT (NamaPerusahaan),(Unit),(Alamat),(Tlp),(Promo) FROM System"
         End With
-        Reader = cmdSystem.ExecuteReader
         Try
+            Reader = cmdSystem.ExecuteReader
             Do While Reader.Read = True
                 Naper = Reader.GetValue(0)
                 BH = Reader.GetValue(1)
@@ -469,7 +469,7 @@ Public Class Report_Adm
             Try
                 cryRpt.SetDatabaseLogon(My.Settings.UserID.ToString, My.Settings.Password.ToString)
             Catch ex As Exception
-                MsgBox("Set Manualy User ID = " & My.Settings.UserID.ToString & ", Password = " & My.Settings.Password.ToString & "", MsgBoxStyle.Exclamation)
+                MsgBox("Set Manualy User ID = " & My.Settings.UserID.ToString & "", MsgBoxStyle.Exclamation)
             End Try
         End If
     End Sub
