@@ -288,8 +288,8 @@ Public Class PB_Perpanjang
                 dLalu += 0
             End Try
 
-            ' Each assignment here fires TextChanged, so HITUNG_MANUAL_TUNGGAKAN and its LOG call
-            ' run once per field before the totals below are set.
+            ' Each assignment here fires TextChanged, so HITUNG_MANUAL_TUNGGAKAN runs once per
+            ' field before the totals below are set.
             txtTunggakanBunga.Text = Format(CDec(dBunga), "###,##0")
             txtTunggakanDenda.Text = Format(CDec(dDenda), "###,##0")
 
@@ -845,7 +845,7 @@ Public Class PB_Perpanjang
         INSERT_Perpanjang()
         If Perpanjang_Gagal Then Exit Sub
         INSERT_PB_Header()
-        LOG("Insert", "Perpanjangan Kredit", txtNo_Trx.Text, txtPiutang.Text, txtNo_Rek.Text & "Tambah JW:" & txtJW2.Text)
+        LOG("Insert", "Perpanjangan Kredit", txtNo_Trx.Text, txtPiutang.Text, txtNo_Rek.Text & "Tambah JW:" & txtJW.Text)
         CLEAR_Text()
 
         btnSimpan.Enabled = False
@@ -958,9 +958,11 @@ Public Class PB_Perpanjang
         ' be pressed in txtAdm again to add it back.
         txtTagihan.Text = Format(CDec(TOT), "###,##0")
 
-        ' Runs on every change to any of the three arrears fields, including changes made by code,
-        ' so each one writes a log entry.
-        LOG("Edit", "Perpanjangan Kredit", txtNo_Rek.Text, 0, "Tunggakan sebelumnya dirubah")
+        ' Runs on every change to any of the three arrears fields, including changes made by code;
+        ' only a change typed by hand, in the field that has focus, writes a log entry.
+        If txtTunggakanBunga.Focused OrElse txtTunggakanDenda.Focused OrElse txtTunggakanLalu.Focused Then
+            LOG("Edit", "Perpanjangan Kredit", txtNo_Rek.Text, 0, "Tunggakan sebelumnya dirubah")
+        End If
     End Sub
 
     Private Sub txtTunggakanBunga_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTunggakanBunga.TextChanged
