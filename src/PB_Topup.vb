@@ -144,7 +144,7 @@ Public Class PB_Topup
     End Sub
     ''' <summary>
     ''' Reads the borrower by txtNo_ID, which CEK_Rekening fills. Any error, such as a null column,
-    ''' is swallowed and leaves the remaining fields as they were.
+    ''' is shown and leaves the remaining fields as they were.
     ''' </summary>
     Public Sub CEK_Nasabah()
         Dim CekRekCon As New SqlClient.SqlCommand
@@ -167,6 +167,7 @@ Public Class PB_Topup
                     txtSex.Text = Reader.Item("Sex")
                 End If
             Catch ex As Exception
+                MsgBox(MethodBase.GetCurrentMethod.Name & " " & ex.Message, MsgBoxStyle.Critical)
             End Try
         End With
 
@@ -246,7 +247,9 @@ Public Class PB_Topup
                     nBunga += 0
                     nDenda += 0
                 End If
+                Reader.Close()
             Catch ex As Exception
+                MsgBox(MethodBase.GetCurrentMethod.Name & " " & ex.Message, MsgBoxStyle.Critical)
                 nBunga += 0
                 nDenda += 0
             End Try
@@ -261,7 +264,9 @@ Public Class PB_Topup
                 Else
                     nAdm += 0
                 End If
+                Reader.Close()
             Catch ex As Exception
+                MsgBox(MethodBase.GetCurrentMethod.Name & " " & ex.Message, MsgBoxStyle.Critical)
                 nAdm += 0
             End Try
 
