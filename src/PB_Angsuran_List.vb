@@ -22,8 +22,8 @@ Public Class PB_Angsuran_List
       .CommandType = CommandType.Text
       .CommandText = strSQLPB_Head
       .Parameters.AddWithValue("@Prefix", PrefixTrx)
-      .Parameters.AddWithValue("@Dari", dtDari.Text)
-      .Parameters.AddWithValue("@Sampai", dtSampai.Text)
+      .Parameters.AddWithValue("@Dari", dtDari.Value.Date)
+      .Parameters.AddWithValue("@Sampai", dtSampai.Value.Date)
     End With
     Try
       daPB_Head = New SqlDataAdapter(cmdPB_Head)
@@ -114,8 +114,8 @@ Public Class PB_Angsuran_List
                        "From PIUTANG_B_Header_Q Where Tgl_Bayar Between @Dari AND @Sampai " & _
                        "AND Jurnal_ID<>'Data Lama'"
       End If
-      .Parameters.AddWithValue("@Dari", dtDari.Text)
-      .Parameters.AddWithValue("@Sampai", dtSampai.Text)
+      .Parameters.AddWithValue("@Dari", dtDari.Value.Date)
+      .Parameters.AddWithValue("@Sampai", dtSampai.Value.Date)
     End With
     ' This runs outside the Try, so an error from the query itself is not caught here. Only
     ' reading the sums is guarded.

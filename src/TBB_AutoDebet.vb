@@ -50,9 +50,9 @@ Public Class TBB_AutoDebet
             cmdTBB_AutoDebet.CommandText = strSQLTBB_AutoDebet
             ' Substring match on the name; an empty box matches every member.
             cmdTBB_AutoDebet.Parameters.AddWithValue("@Nama", "%" & txtCariNama.Text & "%")
-            ' The picker text is sent as the date bound; BETWEEN includes both ends.
-            cmdTBB_AutoDebet.Parameters.AddWithValue("@Dari", dtDari.Text)
-            cmdTBB_AutoDebet.Parameters.AddWithValue("@Sampai", dtSampai.Text)
+            ' The picker date is sent as the bound; BETWEEN includes both ends.
+            cmdTBB_AutoDebet.Parameters.AddWithValue("@Dari", dtDari.Value.Date)
+            cmdTBB_AutoDebet.Parameters.AddWithValue("@Sampai", dtSampai.Value.Date)
             daTBB_AutoDebet = New SqlDataAdapter(cmdTBB_AutoDebet)
             ' Clearing before Fill keeps repeated refreshes from stacking rows.
             dsTBB_AutoDebet.Clear()
@@ -104,8 +104,8 @@ Public Class TBB_AutoDebet
 
             cmdTBB_AutoDebet_Sukses.CommandText = strSQLTBB_AutoDebet_Sukses
             cmdTBB_AutoDebet_Sukses.Parameters.AddWithValue("@Nama", "%" & txtCariNama.Text & "%")
-            cmdTBB_AutoDebet_Sukses.Parameters.AddWithValue("@Dari", dtDari.Text)
-            cmdTBB_AutoDebet_Sukses.Parameters.AddWithValue("@Sampai", dtSampai.Text)
+            cmdTBB_AutoDebet_Sukses.Parameters.AddWithValue("@Dari", dtDari.Value.Date)
+            cmdTBB_AutoDebet_Sukses.Parameters.AddWithValue("@Sampai", dtSampai.Value.Date)
             daTBB_AutoDebet_Sukses = New SqlDataAdapter(cmdTBB_AutoDebet_Sukses)
             dsTBB_AutoDebet_Sukses.Clear()
 
