@@ -331,9 +331,8 @@ Public Class Anggota_Penarikan
             .Connection = CONN.Open
             .CommandText = "SELECT (NamaPerusahaan),(Alamat),(Tlp),(Promo) FROM System"
         End With
-        Reader = cmdSystem.ExecuteReader
-
         Try
+            Reader = cmdSystem.ExecuteReader
             ' If several System rows exist, the last one read wins.
             While Reader.Read
                 Naper = Reader.GetValue(0)

@@ -300,8 +300,8 @@ Public Class Anggota_Simpanan
             .Connection = CONN.Open
             .CommandText = "SELECT (NamaPerusahaan),(Alamat),(Tlp),(Promo) FROM System"
         End With
-        Reader = cmdSystem.ExecuteReader
         Try
+            Reader = cmdSystem.ExecuteReader
             ' If System holds several rows, the last row read wins. If reading fails, all three
             ' values become "-".
             Do While Reader.Read

@@ -502,8 +502,8 @@ Public Class KRK_Nasabah
             .CommandText = "SELECT (NamaPerusahaan),(Alamat),(Tlp),(Promo) FROM System"
         End With
 
-        Reader = cmdSystem.ExecuteReader()
         Try
+            Reader = cmdSystem.ExecuteReader()
             While (Reader.Read())
                 Naper = Reader.GetValue(0)
                 Alamat = Reader.GetValue(1)

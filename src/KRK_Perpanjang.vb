@@ -484,9 +484,8 @@ Public Class KRK_Perpanjang
             .Connection = CONN.Open
             .CommandText = "SELECT (NamaPerusahaan),(Alamat),(Tlp),(Promo) FROM System"
         End With
-        Reader = cmdSystem.ExecuteReader
-
         Try
+            Reader = cmdSystem.ExecuteReader
             ' With several System rows the last one wins. A read error leaves "-" in all three
             ' values.
             While Reader.Read

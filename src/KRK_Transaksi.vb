@@ -935,9 +935,8 @@ Public Class KRK_Transaksi
             .CommandText = "SELECT (NamaPerusahaan),(Alamat),(Tlp),(Promo)" & " " & "FROM System"
         End With
 
-        Reader = cmdSystem.ExecuteReader
-
         Try
+            Reader = cmdSystem.ExecuteReader
             ' With several System rows, the values from the last one win.
             Do While Reader.Read
                 Naper = Reader.GetValue(0)

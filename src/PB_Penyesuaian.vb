@@ -650,8 +650,8 @@ Partial Public Class PB_Penyesuaian
             .Connection = CONN.Open
             .CommandText = "SELECT (NamaPerusahaan),(Alamat),(Tlp),(Promo) FROM System"
         End With
-        Reader = cmdSystem.ExecuteReader
         Try
+            Reader = cmdSystem.ExecuteReader
             ' Every row is read, so with more than one row the last one wins.
             Do While Reader.Read
                 Naper = Reader.GetValue(0)

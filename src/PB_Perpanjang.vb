@@ -752,8 +752,8 @@ Public Class PB_Perpanjang
             .CommandText = "SELECT (NamaPerusahaan),(Alamat),(Tlp),(Promo) FROM System"
         End With
 
-        Reader = cmdSystem.ExecuteReader
         Try
+            Reader = cmdSystem.ExecuteReader
             ' If System holds several rows, the last one read wins.
             While Reader.Read
                 Naper = Reader.GetValue(0)

@@ -853,8 +853,8 @@ Public Class PB_Topup
             .Connection = CONN.Open
             .CommandText = "SELECT (NamaPerusahaan),(Alamat),(Tlp),(Promo) FROM System"
         End With
-        Reader = cmdSystem.ExecuteReader
         Try
+            Reader = cmdSystem.ExecuteReader
             Do While Reader.Read
                 Naper = Reader.GetValue(0)
                 Alamat = Reader.GetValue(1)

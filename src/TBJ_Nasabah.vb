@@ -363,8 +363,8 @@ Public Class TBJ_Nasabah
             .Connection = CONN.Open 'CONN sebagai koneksi ke database
             .CommandText = "SELECT (NamaPerusahaan),(Alamat),(Tlp),(Promo) FROM System"
         End With
-        Reader = cmdSystem.ExecuteReader()
         Try 'Handle exception that happend while reader is busy
+            Reader = cmdSystem.ExecuteReader()
             ' If System has several rows, the last row's values win; an empty table leaves the
             ' previous values.
             Do While Reader.Read() 'Selama masih ada data

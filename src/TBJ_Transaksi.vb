@@ -387,8 +387,8 @@ Public Class TBJ_Transaksi
             .Connection = CONN.Open
             .CommandText = "SELECT (NamaPerusahaan),(Alamat),(Tlp),(Promo) FROM System"
         End With
-        Reader = cmdSystem.ExecuteReader
         Try
+            Reader = cmdSystem.ExecuteReader
             ' Only the last row of System is kept.
             While Reader.Read
                 Naper = Reader.GetValue(0) 'Nama_Perusahaan

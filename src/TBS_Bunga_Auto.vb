@@ -756,8 +756,8 @@ Public Class TBS_Bunga_Auto
             .Connection = CONN.Open
             .CommandText = "SELECT (NamaPerusahaan),(Alamat),(Tlp),(Promo) FROM System"
         End With
-        Reader = cmdSystem.ExecuteReader
         Try
+            Reader = cmdSystem.ExecuteReader
             ' If reading fails, all three fields fall back to "-".
             Do While Reader.Read
                 Naper = Reader.GetValue(0)

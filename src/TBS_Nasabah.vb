@@ -647,8 +647,8 @@ Public Class TBS_Nasabah
             .Connection = CONN.Open
             .CommandText = "SELECT (NamaPerusahaan),(Alamat),(Tlp),(Promo) FROM System"
         End With
-        Reader = cmdSystem.ExecuteReader
         Try
+            Reader = cmdSystem.ExecuteReader
             ' With several System rows, the last one read supplies the name, address and phone. A
             ' read error sets all three to "-".
             While Reader.Read

@@ -515,8 +515,8 @@ Public Class TBS_Penutupan
             .Connection = CONN.Open
             .CommandText = "SELECT (NamaPerusahaan),(Alamat),(Tlp),(Promo) FROM System"
         End With
-        Reader = cmdSystem.ExecuteReader
         Try
+            Reader = cmdSystem.ExecuteReader
             While Reader.Read
                 ' Only the last row read is kept. On a read error, all three fall back to "-".
                 Naper = (Reader.GetValue(0))

@@ -676,8 +676,8 @@ Public Class TBS_Transaksi
             .Connection = CONN.Open
             .CommandText = "SELECT (NamaPerusahaan),(Alamat),(Tlp),(Promo) FROM System"
         End With
-        Reader = cmdSystem.ExecuteReader
         Try
+            Reader = cmdSystem.ExecuteReader
             ' If System holds several rows, the last row's values win.
             While (Reader.Read())
                 Naper = Reader.GetValue(0)

@@ -960,8 +960,8 @@ Public Class TBS_Transaksi_Kolektif
             .CommandText = "SELECT (NamaPerusahaan),(Alamat),(Tlp),(Promo) FROM System"
         End With
 
-        Reader = cmdSystem.ExecuteReader
         Try
+            Reader = cmdSystem.ExecuteReader
             ' If there is no System row, the previous values stay.
             While Reader.Read
                 Naper = Reader.GetValue(0)

@@ -464,8 +464,8 @@ JUMP:   theId = Format(dtTanggal.Value, "yyMMdd") & theMax.ToString()
             .Connection = CONN.Open
             .CommandText = "SELECT (NamaPerusahaan),(Alamat),(Tlp),(Promo) FROM System"
         End With
-        Reader = cmdSystem.ExecuteReader
         Try
+            Reader = cmdSystem.ExecuteReader
             While Reader.Read
                 Naper = Reader.GetValue(0)
                 Alamat = Reader.GetValue(1)
