@@ -138,7 +138,7 @@ Public Class KRK_Perpanjang
             Try
                 Reader = cmdReader.ExecuteReader
                 ' With no matching customer, the fields are left as they were. Any exception, such
-                ' as a DBNull column, stops the fill part-way without a message.
+                ' as a DBNull column, stops the fill part-way and is shown.
                 If Reader.Read Then
                     txtNo_Identitas.Text = Reader("No_Identitas")
                     txtNama.Text = Reader("Nama_Nasabah")
@@ -154,7 +154,8 @@ Public Class KRK_Perpanjang
                 End If
 
                 CONN.Close()
-            Catch
+            Catch ex As Exception
+                MsgBox(Reflection.MethodBase.GetCurrentMethod.Name + " " + ex.Message, MsgBoxStyle.Critical)
                 CONN.Close()
             End Try
         End With

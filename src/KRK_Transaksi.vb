@@ -241,8 +241,8 @@ Public Class KRK_Transaksi
             .Parameters.AddWithValue("@No_ID", txtNo_ID.Text)
             Try
                 Reader = CMD.ExecuteReader
-                ' The outer Catch only closes the connection, so an error part-way through leaves
-                ' the boxes filled up to that field.
+                ' The outer Catch shows the error and closes the connection; an error part-way
+                ' through leaves the boxes filled up to that field.
                 If Reader.Read Then
                     txtNo_Identitas.Text = Reader.Item("No_Identitas")
                     txtNama.Text = Reader.Item("Nama_Nasabah")
@@ -264,7 +264,8 @@ Public Class KRK_Transaksi
                     End Try
                 End If
                 CONN.Close()
-            Catch
+            Catch ex As Exception
+                MsgBox(Reflection.MethodBase.GetCurrentMethod.Name + " " + ex.Message, MsgBoxStyle.Critical)
                 CONN.Close()
             End Try
         End With

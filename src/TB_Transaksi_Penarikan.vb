@@ -101,7 +101,8 @@ Public Class TB_Transaksi_Penarikan
                     txtSex.Text = Reader.Item("Sex")
                 End If
                 CONN.Close()
-            Catch
+            Catch ex As Exception
+                MsgBox(Reflection.MethodBase.GetCurrentMethod.Name + " " + ex.Message, MsgBoxStyle.Critical)
                 CONN.Close()
             End Try
         End With
