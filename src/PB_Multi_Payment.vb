@@ -223,6 +223,7 @@ Public Class PB_Multi_Payment
     Private Sub DG_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DG.CellClick
         ' The clicked row's Jumlah is kept so btnCount can count rows in the period with the same
         ' amount.
+        If DG.CurrentRow Is Nothing Then Exit Sub
         FilterJumlah = DG.Rows(DG.CurrentRow.Index).Cells("Jumlah").Value
     End Sub
 

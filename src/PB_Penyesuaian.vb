@@ -800,6 +800,7 @@ Partial Public Class PB_Penyesuaian
         dtTanggal.Select()
     End Sub
     Private Sub DG_CellDoubleClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DG.CellDoubleClick
+        If DG.CurrentRow Is Nothing Then Exit Sub
         If Posted = True Then
             MsgBox("Transaksi Sudah Ditutup. Perubahan tidak dapat dilakukan.", MsgBoxStyle.Information)
         Else

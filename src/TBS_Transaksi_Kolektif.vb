@@ -1286,6 +1286,7 @@ Public Class TBS_Transaksi_Kolektif
     ''' These rows cannot be edited here: Jurnal_ID "Auto_Dep", and codes 2003, 4001 and 2002.
     ''' </summary>
     Private Sub DG_CellDoubleClick(sender As Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DG.CellDoubleClick
+        If DG.CurrentRow Is Nothing Then Exit Sub
         If DG(8, DG.CurrentRow.Index).Value = "Auto_Dep" Then
             MsgBox("Ini Adalah Transaksi Bunga Deposito Otomatis. Untuk Melakukan Perubahan Terhadap Data Ini, Harus Dilakukan Pada Transaksi 'Daftar Penarikan Deposito Otomatis'", MsgBoxStyle.Critical)
             Exit Sub
