@@ -962,7 +962,7 @@ Public Class KRK_Transaksi
                 If My.Settings.AutoNum = True Then
                     ' With AutoNum, a short account number is zero-padded to 8 characters: "123"
                     ' becomes "00000123".
-                    txtNo_Rek.Text = txtNo_Rek.Text.ToString().PadLeft(8, "0"c)
+                    txtNo_Rek.Text = txtNo_Rek.Text.PadLeft(8, "0"c)
                 End If
                 CEK_Rekening()
             End If

@@ -501,7 +501,7 @@ Partial Public Class MoPul
             Else
                 ' With AutoNum on, the account number is padded to 8 digits, so "123" becomes
                 ' "00000123".
-                If My.Settings.AutoNum Then txtNo_Rek.Text = txtNo_Rek.Text.ToString.PadLeft(8, "0")
+                If My.Settings.AutoNum Then txtNo_Rek.Text = txtNo_Rek.Text.PadLeft(8, "0")
                 ' CEK_Rekening fills txtNo_ID, which CEK_Nasabah needs, and Pengendapan.
                 ' CEK_Jaminan then sets Locked_Saldo for HITUNG_Saldo.
                 CEK_Rekening()

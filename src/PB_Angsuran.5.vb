@@ -98,7 +98,7 @@ Partial Public Class PB_Angsuran
                 btnCari.PerformClick()
             Else
                 If My.Settings.AutoNum = True Then
-                    txtNo_Rek.Text = txtNo_Rek.Text.ToString.PadLeft(8, "0"c)
+                    txtNo_Rek.Text = txtNo_Rek.Text.PadLeft(8, "0"c)
                 End If
                 CEK_Rekening()
             End If

@@ -467,7 +467,7 @@ Public Class PB_Angsuran_List
       If My.Settings.AutoNum = True Then
         ' With AutoNum, the account is left-padded to 8 digits. For example, "123" becomes
         ' "00000123".
-        Me.txtNo_Rek.Text = Me.txtNo_Rek.Text.ToString.PadLeft(8, "0"c)
+        Me.txtNo_Rek.Text = Me.txtNo_Rek.Text.PadLeft(8, "0"c)
       End If
       CEK_Nasabah()
     End If

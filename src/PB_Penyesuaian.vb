@@ -676,7 +676,7 @@ Partial Public Class PB_Penyesuaian
                 If My.Settings.AutoNum = True Then
                     ' With AutoNum on, account numbers are zero-padded to eight characters, so
                     ' "123" becomes "00000123".
-                    txtNo_Rek.Text = txtNo_Rek.Text.ToString.PadLeft(8, "0"c)
+                    txtNo_Rek.Text = txtNo_Rek.Text.PadLeft(8, "0"c)
                 End If
                 CEK_Nasabah()
                 If txtNama.Text <> "" Then

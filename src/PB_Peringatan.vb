@@ -88,7 +88,7 @@ Public Class PB_Peringatan
                 If My.Settings.AutoNum = True Then
                     ' Padding comes before both lookups so they query the same key, e.g. "123"
                     ' becomes "00000123".
-                    txtNo_Rek.Text = txtNo_Rek.Text.ToString.PadLeft(8, "0"c)
+                    txtNo_Rek.Text = txtNo_Rek.Text.PadLeft(8, "0"c)
                 End If
                 ' The lookups run one after the other; each opens CONN and closes it in both the
                 ' success and error paths before the next one opens it.

@@ -777,7 +777,7 @@ Public Class PB_Perpanjang
             Else
                 If My.Settings.AutoNum = True Then
                     ' Example: with AutoNum on, 123 becomes 00000123.
-                    txtNo_Rek.Text = txtNo_Rek.Text.ToString.PadLeft(8, "0"c)
+                    txtNo_Rek.Text = txtNo_Rek.Text.PadLeft(8, "0"c)
                 End If
 
                 ' CEK_Rekening must run first because it fills txtNo_ID, Jenis and dtRealisasi,

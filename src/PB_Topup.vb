@@ -879,7 +879,7 @@ Public Class PB_Topup
                 If My.Settings.AutoNum = True Then
                     ' With AutoNum on, account numbers are zero-padded to eight characters, so 123
                     ' becomes 00000123.
-                    Me.txtNo_Rek.Text = Me.txtNo_Rek.Text.ToString.PadLeft(8, "0"c)
+                    Me.txtNo_Rek.Text = Me.txtNo_Rek.Text.PadLeft(8, "0"c)
                 End If
                 ' CEK_Rekening must run first. It fills txtNo_ID, Jenis and dtRealisasi, which
                 ' CEK_Nasabah and the instalment calculation read.

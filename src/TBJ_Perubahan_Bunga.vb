@@ -44,7 +44,7 @@ Public Class TBJ_Perubahan_Bunga
 
     Private Sub txtNo_Rek_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtNo_Rek.KeyDown
         If e.KeyCode = Keys.Enter Then
-            If My.Settings.AutoNum = True Then txtNo_Rek.Text = txtNo_Rek.Text.PadLeft(8, CChar("0"))
+            If My.Settings.AutoNum = True Then txtNo_Rek.Text = txtNo_Rek.Text.PadLeft(8, "0"c)
             CEK_Rekening()
         End If
     End Sub

@@ -413,7 +413,7 @@ Public Class TBJ_Transaksi
                 If My.Settings.AutoNum = True Then
                     ' With AutoNum on, account numbers are zero-padded to 8 digits; for example
                     ' "123" becomes "00000123".
-                    txtNo_Rek.Text = txtNo_Rek.Text.ToString.PadLeft(8, "0")
+                    txtNo_Rek.Text = txtNo_Rek.Text.PadLeft(8, "0")
                 End If
                 ' CEK_Rekening must run first, because it fills txtNo_ID, which CEK_Nasabah looks
                 ' up.

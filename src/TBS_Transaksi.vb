@@ -699,7 +699,7 @@ Public Class TBS_Transaksi
             Else
                 ' With AutoNum on, the number is left-padded to eight digits; for example, "123"
                 ' becomes "00000123".
-                If My.Settings.AutoNum = True Then txtNo_Rek.Text = txtNo_Rek.Text.ToString.PadLeft(8, CChar("0"))
+                If My.Settings.AutoNum = True Then txtNo_Rek.Text = txtNo_Rek.Text.PadLeft(8, "0"c)
                 ' CEK_Rekening must run before CEK_Nasabah, because it fills txtNo_ID, which
                 ' CEK_Nasabah looks up. CEK_Jaminan sets Locked_Saldo for HITUNG_Saldo.
                 CEK_Rekening()
@@ -965,7 +965,7 @@ Public Class TBS_Transaksi
             If txtNo_Rek_Tf.Text = "" Then
                 btnCari_Tf.PerformClick()
             Else
-                If My.Settings.AutoNum = True Then txtNo_Rek_Tf.Text = txtNo_Rek_Tf.Text.ToString.PadLeft(8, CChar("0"))
+                If My.Settings.AutoNum = True Then txtNo_Rek_Tf.Text = txtNo_Rek_Tf.Text.PadLeft(8, "0"c)
                 CEK_Rekening_Tf()
             End If
         ElseIf e.KeyCode = Keys.F5 Then

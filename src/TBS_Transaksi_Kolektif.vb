@@ -984,7 +984,7 @@ Public Class TBS_Transaksi_Kolektif
             Else
                 If My.Settings.AutoNum Then
                     ' With AutoNum on, "123" becomes "00000123".
-                    txtNo_Rek.Text = txtNo_Rek.Text.ToString.PadLeft(8, "0")
+                    txtNo_Rek.Text = txtNo_Rek.Text.PadLeft(8, "0")
                 End If
                 Cek_Double_Trx()
                 If txtNo_Rek.Text <> "" Then
@@ -1419,7 +1419,7 @@ Public Class TBS_Transaksi_Kolektif
                 btnCari_Tf.PerformClick()
             Else
                 If My.Settings.AutoNum Then
-                    txtNo_Rek_Tf.Text = txtNo_Rek_Tf.Text.ToString.PadLeft(8, "0")
+                    txtNo_Rek_Tf.Text = txtNo_Rek_Tf.Text.PadLeft(8, "0")
                 End If
                 CEK_Rekening_Tf()
             End If

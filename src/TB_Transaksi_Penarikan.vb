@@ -492,7 +492,7 @@ JUMP:   theId = Format(dtTanggal.Value, "yyMMdd") & theMax.ToString()
                 Exit Sub
             End If
             If My.Settings.AutoNum = True Then
-                txtNo_Rek.Text = txtNo_Rek.Text.ToString.PadLeft(8, "0")
+                txtNo_Rek.Text = txtNo_Rek.Text.PadLeft(8, "0")
             End If
             CEK_Rekening()
             CEK_Nasabah()
