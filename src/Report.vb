@@ -80,7 +80,7 @@ Public Class Report
         SET_PARAMETER("Debet", Debet)
         SET_PARAMETER("Kredit", Kredit)
         SET_PARAMETER("Saldo", Saldo)
-        cryRpt.RecordSelectionFormula = "{QJurnal_Detail.KodeAkun} = '" & KodeAkun.Replace("'", "''") & "' AND {QJurnal_Detail.Tanggal} IN #" & Dari.ToString("yyyy/MM/dd", CultureInfo.InvariantCulture) & "# TO #" & Sampai.ToString("yyyy/MM/dd", CultureInfo.InvariantCulture) & "#"
+        cryRpt.RecordSelectionFormula = "{QJurnal_Detail.KodeAkun} = '" & KodeAkun.Replace("'", "''") & "' AND {QJurnal_Detail.Tanggal} IN #" & Reports_General.FormulaDate(Dari) & "# TO #" & Reports_General.FormulaDate(Sampai) & "#"
     End Sub
 
     ''' <summary>The journal lines of a period with their totals.</summary>
@@ -89,7 +89,7 @@ Public Class Report
         SET_PARAMETER("Sampai", Sampai)
         SET_PARAMETER("Debet", Debet)
         SET_PARAMETER("Kredit", Kredit)
-        cryRpt.RecordSelectionFormula = "{QJurnal_Detail.Tanggal} IN #" & Dari.ToString("yyyy/MM/dd", CultureInfo.InvariantCulture) & "# TO #" & Sampai.ToString("yyyy/MM/dd", CultureInfo.InvariantCulture) & "#"
+        cryRpt.RecordSelectionFormula = "{QJurnal_Detail.Tanggal} IN #" & Reports_General.FormulaDate(Dari) & "# TO #" & Reports_General.FormulaDate(Sampai) & "#"
     End Sub
 
     Private Sub SET_PARAMETER(ByVal Name As String, ByVal Value As Object)

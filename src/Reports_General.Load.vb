@@ -1658,7 +1658,7 @@ Partial Public Class Reports_General
     ''' <summary>
     ''' Writes a date for a #...# date literal of a formula, year first, whatever the machine's culture.
     ''' </summary>
-    Private Shared Function FormulaDate(ByVal value As Date) As String
+    Friend Shared Function FormulaDate(ByVal value As Date) As String
         Return value.ToString("yyyy/MM/dd", CultureInfo.InvariantCulture)
     End Function
 

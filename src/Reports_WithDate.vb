@@ -134,7 +134,7 @@ Partial Public Class Reports_WithDate
                 'Laporan Jatuh Tempo
                 cryRpt.Load(Application.StartupPath & "\Report\rptTBJ_Nasabah_JT.rpt")
                 ' IN # # TO # # is a Crystal date range that includes both end dates.
-                cryRpt.RecordSelectionFormula = "{TBJ_Nasabah_Q.JT} IN #" & dtDari.Value.Date.ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture) & "# TO #" & dtSampai.Value.Date.ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture) & "#"
+                cryRpt.RecordSelectionFormula = "{TBJ_Nasabah_Q.JT} IN #" & Reports_General.FormulaDate(dtDari.Value.Date) & "# TO #" & Reports_General.FormulaDate(dtSampai.Value.Date) & "#"
                 'call function to send parameter
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
@@ -145,7 +145,7 @@ Partial Public Class Reports_WithDate
                 cryRpt.Close()
                 'Laporan Jatuh Tempo
                 cryRpt.Load(Application.StartupPath & "\Report\rptAnggota_Simpanan.rpt")
-                cryRpt.RecordSelectionFormula = "{Anggota_Simpanan.TglTrx} IN #" & dtDari.Value.Date.ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture) & "# TO #" & dtSampai.Value.Date.ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture) & "#"
+                cryRpt.RecordSelectionFormula = "{Anggota_Simpanan.TglTrx} IN #" & Reports_General.FormulaDate(dtDari.Value.Date) & "# TO #" & Reports_General.FormulaDate(dtSampai.Value.Date) & "#"
                 'call function to send parameter
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
@@ -158,7 +158,7 @@ Partial Public Class Reports_WithDate
                 cryRpt.Load(Application.StartupPath & "\Report\rptAnggota_Simpanan_Individual.rpt")
                 ' The member number comes from the text box on Anggota_Simpanan_Per_Anggota, so
                 ' that form must hold a number when Preview is pressed.
-                cryRpt.RecordSelectionFormula = "{Anggota_Simpanan.TglTrx} IN #" & dtDari.Value.Date.ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture) & "# TO #" & dtSampai.Value.Date.ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture) & "# AND {Anggota_Simpanan.NoAnggota}=" & Anggota_Simpanan_Per_Anggota.txtNo_Anggota.Text & ""
+                cryRpt.RecordSelectionFormula = "{Anggota_Simpanan.TglTrx} IN #" & Reports_General.FormulaDate(dtDari.Value.Date) & "# TO #" & Reports_General.FormulaDate(dtSampai.Value.Date) & "# AND {Anggota_Simpanan.NoAnggota}=" & Anggota_Simpanan_Per_Anggota.txtNo_Anggota.Text & ""
                 'call function to send parameter
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
@@ -169,7 +169,7 @@ Partial Public Class Reports_WithDate
                 cryRpt.Close()
                 'Laporan Jatuh Tempo
                 cryRpt.Load(Application.StartupPath & "\Report\rptTBJ_Penerimaan_List.rpt")
-                cryRpt.RecordSelectionFormula = "{TBJ_Nasabah_Q.Tgl_Simpan} IN #" & dtDari.Value.Date.ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture) & "# TO #" & dtSampai.Value.Date.ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture) & "#"
+                cryRpt.RecordSelectionFormula = "{TBJ_Nasabah_Q.Tgl_Simpan} IN #" & Reports_General.FormulaDate(dtDari.Value.Date) & "# TO #" & Reports_General.FormulaDate(dtSampai.Value.Date) & "#"
                 'call function to send parameter
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
@@ -180,7 +180,7 @@ Partial Public Class Reports_WithDate
                 cryRpt.Close()
                 'Laporan Jatuh Tempo
                 cryRpt.Load(Application.StartupPath & "\Report\rptTBJ_Penarikan_List.rpt")
-                cryRpt.RecordSelectionFormula = "{TBJ_Transaksi.Tgl_Trx} IN #" & dtDari.Value.Date.ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture) & "# TO #" & dtSampai.Value.Date.ToString("yyyy/MM/dd", System.Globalization.CultureInfo.InvariantCulture) & "#"
+                cryRpt.RecordSelectionFormula = "{TBJ_Transaksi.Tgl_Trx} IN #" & Reports_General.FormulaDate(dtDari.Value.Date) & "# TO #" & Reports_General.FormulaDate(dtSampai.Value.Date) & "#"
                 'call function to send parameter
                 GET_PARAMETER()
                 GET_DATE_PARAMETER()
