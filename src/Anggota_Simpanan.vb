@@ -82,6 +82,8 @@ Public Class Anggota_Simpanan
                     CONN.Close()
                     CEK_Simpanan()
                 Else
+                    txtNama.Text = ""
+                    txtSaldo_Lalu.Text = ""
                     MsgBox("Anggota tidak ditemukan. Masukkan kembali Nomor Anggota, atau tekan F5 untuk mencari.", MsgBoxStyle.Exclamation)
                     CONN.Close()
                 End If
