@@ -63,7 +63,7 @@ Public Class InstalmentTests
                Dim f As PB_Penyesuaian = Forms.PB_Penyesuaian
                Enter(f, "txtNo_Rek", "00000001")
                f.DG.CurrentCell = f.DG.Rows(0).Cells(2)
-               f.GetType.GetMethod("DG_CellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, New DataGridViewCellEventArgs(2, 0)})
+               Handle(f, "DG_CellDoubleClick", New DataGridViewCellEventArgs(2, 0))
            End Sub)
         Assert.Equal(1, Table("SELECT * FROM PIUTANG_B_Header WHERE No_Trx='P1'").Rows.Count)
     End Sub
@@ -82,7 +82,7 @@ Public Class InstalmentTests
                ' A cell cleared by hand holds a null (Mono's grid keeps the old value, so it is set here).
                f.DG.CurrentCell = f.DG.Rows(0).Cells("Bunga")
                f.DG.CurrentCell.Value = DBNull.Value
-               f.GetType.GetMethod("DG_CellEndEdit", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, Nothing})
+               Handle(f, "DG_CellEndEdit", Nothing)
            End Sub)
         Dim Bill As DataRow = Table("SELECT Pokok,Bunga,Denda,Jumlah FROM PB_Multi_Payment WHERE No_Rek='00000001'").Rows(0)
         Assert.Equal(0D, CDec(Bill("Bunga")))

@@ -195,7 +195,7 @@ Public Class SavingsTests
                    .Show()
                    .txtKolektor.Text = "K01"
                    .CEK_Kolektor()
-                   .GetType.GetMethod("DG_CellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Forms.TBS_Transaksi_Kolektif, {Nothing, Nothing})
+                   Handle(Forms.TBS_Transaksi_Kolektif, "DG_CellDoubleClick", Nothing)
                    .btnBatal.Enabled = True
                    .btnBatal.PerformClick()
                    .txtNo_Rek.Text = "00000001"

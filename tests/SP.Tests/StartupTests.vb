@@ -130,7 +130,7 @@ Public Class StartupTests
         Settings.Backup = Path.Combine(Folder, "KSP.Bak")
         File.WriteAllText(Settings.Backup, "lama")
         Answer(MsgBoxResult.Cancel)
-        UI(Sub() GetType(MDI_Parent).GetMethod("MDI_Parent_FormClosing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Forms.MDI_Parent, {Nothing, New FormClosingEventArgs(CloseReason.UserClosing, False)}))
+        UI(Sub() Handle(Forms.MDI_Parent, "MDI_Parent_FormClosing", New FormClosingEventArgs(CloseReason.UserClosing, False)))
         Assert.True(File.Exists(Settings.Backup))
     End Sub
 End Class

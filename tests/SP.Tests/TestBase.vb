@@ -139,7 +139,12 @@ Public MustInherit Class TestBase
     ''' <summary>Presses Enter in a box (after typing Text, when given) by running the form's own KeyDown handler of that box.</summary>
     Protected Shared Sub Enter(ByVal f As Form, ByVal Box As String, Optional ByVal Text As String = Nothing)
         If Text IsNot Nothing Then f.Controls.Find(Box, True)(0).Text = Text
-        f.GetType.GetMethod(Box & "_KeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, New KeyEventArgs(Keys.Enter)})
+        Handle(f, Box & "_KeyDown", New KeyEventArgs(Keys.Enter))
+    End Sub
+
+    ''' <summary>Runs the form's own private event handler of that name, with no sender.</summary>
+    Protected Shared Sub Handle(ByVal f As Form, ByVal Handler As String, ByVal e As EventArgs)
+        f.GetType.GetMethod(Handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {Nothing, e})
     End Sub
 
     ''' <summary>The rows of a SELECT, read through the program's own DTCreate.</summary>
