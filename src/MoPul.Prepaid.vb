@@ -204,7 +204,6 @@ Partial Public Class MoPul
         If response_code = "00" Or response_code = "05" Or response_code = "39" Or response_code = "201" Then
             Book_Trx(tr_id, Kode, HPP, Harga)
         End If
-        If PaymentResponse = "" Then PaymentResponse = "Kode " & response_code
         Return PaymentResponse
     End Function
 

@@ -364,6 +364,9 @@ Partial Public Class MoPul
                 tr_id = ""
             End Try
 
+            ' A code missing from the response table shows the code itself, and no earlier table.
+            InquiryResult = Nothing
+            Result = "Kode " & response_code
             Dim dr As DataRow()
             dr = dtResponse.Select("Code='" & response_code & "'")
 
@@ -442,6 +445,8 @@ Partial Public Class MoPul
             Save_Pending_Postpaid(ref_id_pending, "PENDING")
         Else
             tr_id = ""
+            ' A code missing from the response table answers with the code, not an earlier answer.
+            PaymentResponse = "Kode " & response_code
             Dim dr As DataRow()
             dr = dtResponse.Select("Code='" & response_code & "'")
             For Each drv As DataRow In dr
@@ -517,6 +522,8 @@ Partial Public Class MoPul
 
         Else
             tr_id = ""
+            ' A code missing from the response table answers with the code, not an earlier answer.
+            PaymentResponse = "Kode " & response_code
             Dim dr As DataRow()
             dr = dtResponse.Select("Code='" & response_code & "'")
             For Each drv As DataRow In dr

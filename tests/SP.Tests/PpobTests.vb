@@ -126,4 +126,16 @@ Public Class PpobTests
            End Sub)
         Assert.Equal("Versi 99 Tersedia. Update Sekarang? Perbaikan", Shown)
     End Sub
+
+    ''' <summary>A status check answered with a code that the response table lacks gives that code.</summary>
+    <Fact>
+    Public Sub Status_Check_With_An_Unlisted_Code_Answers_With_The_Code()
+        Exec("DELETE FROM MoPulPostpaidResponse WHERE Code='06'")
+        Dim Reply As String = Nothing
+        UI(Sub()
+               Forms.MoPul.Show()
+               Reply = Forms.MoPul.Cek_StatusPostpaid("R1")
+           End Sub)
+        Assert.Equal("Kode 06", Reply)
+    End Sub
 End Class
