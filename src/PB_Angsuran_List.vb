@@ -221,6 +221,8 @@ Public Class PB_Angsuran_List
       Cmd.ExecuteNonQuery()
       CONN.Close()
     Catch ex As Exception
+      HapusGagal = True
+      MsgBox(Reflection.MethodBase.GetCurrentMethod.Name & " " & ex.Message, MsgBoxStyle.Critical)
       CONN.Close()
     End Try
   End Sub
@@ -256,7 +258,7 @@ Public Class PB_Angsuran_List
     End Try
   End Sub
   ''' <summary>
-  ''' Column 13 holds the TBS_Transaksi number, and errors are swallowed.
+  ''' Column 13 holds the TBS_Transaksi number.
   ''' </summary>
   Public Sub DELETE_TBS()
     Dim Cmd As New SqlClient.SqlCommand
@@ -267,8 +269,11 @@ Public Class PB_Angsuran_List
     End With
     Try
       Cmd.ExecuteNonQuery()
+      CONN.Close()
     Catch ex As Exception
-
+      HapusGagal = True
+      MsgBox(Reflection.MethodBase.GetCurrentMethod.Name & " " & ex.Message, MsgBoxStyle.Critical)
+      CONN.Close()
     End Try
   End Sub
   ''' <summary>
@@ -345,6 +350,8 @@ Public Class PB_Angsuran_List
       Cmd.ExecuteNonQuery()
       CONN.Close()
     Catch ex As Exception
+      HapusGagal = True
+      MsgBox(Reflection.MethodBase.GetCurrentMethod.Name & " " & ex.Message, MsgBoxStyle.Critical)
       CONN.Close()
     End Try
   End Sub

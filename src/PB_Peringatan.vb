@@ -54,6 +54,10 @@ Public Class PB_Peringatan
                 Else
                     txtKurang.Text = Format(CDec(0), "###,##0")
                 End If
+                ' The shortfall is part of the total, as the other parts are in their TextChanged.
+                Kurang = txtKurang.Text
+                Jumlah = Pokok + Bunga + Denda + Kurang
+                txtJumlah.Text = Format(CDec(Jumlah), "###,##0")
                 btnPrint.Focus()
                 CONN.Close()
             Catch ex As Exception
@@ -125,9 +129,9 @@ Public Class PB_Peringatan
             ' recomputed with zero instead of failing to convert.
             txtPokok.Text = 0
         End If
+        ' A part that is not a number yet, such as a lone "-", leaves the total as it was.
+        If Not IsNumeric(txtPokok.Text) Then Exit Sub
 
-        ' Implicit text-to-Double conversion: the field must hold a number, or the conversion
-        ' throws.
         Pokok = txtPokok.Text
         ' The total is recalculated from the stored parts on every edit, e.g. 1,000,000 + 50,000 +
         ' 10,000 + 0 = "1,060,000".
@@ -146,6 +150,7 @@ Public Class PB_Peringatan
         If txtBunga.Text = "" Then
             txtBunga.Text = 0
         End If
+        If Not IsNumeric(txtBunga.Text) Then Exit Sub
 
         Bunga = txtBunga.Text
 
@@ -163,6 +168,7 @@ Public Class PB_Peringatan
         If txtDenda.Text = "" Then
             txtDenda.Text = 0
         End If
+        If Not IsNumeric(txtDenda.Text) Then Exit Sub
 
         Denda = txtDenda.Text
 

@@ -109,4 +109,44 @@ Public Class InstalmentTests
            End Sub)
         Assert.Contains("rptPB_Header.rpt", Shown)
     End Sub
+
+    ''' <summary>The warning letter's total holds the shortfall, and a lone "-" in a part leaves it as it was.</summary>
+    <Fact>
+    Public Sub Peringatan_Total_Holds_The_Shortfall()
+        Pinjaman(3)
+        Exec("INSERT INTO PIUTANG_B_Kurang VALUES('K1','00000001',1,'" & Date.Today.ToString("yyyy-MM-dd") & "',15000,0)")
+        UI(Sub()
+               Dim f As PB_Peringatan = Forms.PB_Peringatan
+               f.Show()
+               f.txtNo_Rek.Text = "00000001"
+               Handle(f, "txtNoRek_KeyDown", New KeyEventArgs(Keys.Enter))
+               Dim Total As String = Format(CDec(CDbl(f.txtPokok.Text) + CDbl(f.txtBunga.Text) + CDbl(f.txtDenda.Text) + 15000), "###,##0")
+               Assert.Equal(Total, f.txtJumlah.Text)
+               f.txtPokok.Text = "-"
+               Assert.Equal(Total, f.txtJumlah.Text)
+           End Sub)
+    End Sub
+
+    ''' <summary>A receipt whose savings row cannot be deleted is not reported as deleted.</summary>
+    <Fact>
+    Public Sub Receipt_Delete_With_A_Refused_Savings_Delete_Is_Not_Reported_Done()
+        Pinjaman(2)
+        Dim Hari As String = Date.Today.ToString("yyyy-MM-dd")
+        Exec("INSERT INTO PIUTANG_B_Header (No_Trx,No_Rek,No_Angsuran,Tgl_Bayar,Tgl_Angsuran,Pokok,Bunga,Denda,Jumlah,Jurnal_ID,Keterangan,User_ID,TBS_ID,Kas_ID) VALUES('R1','00000001',1,'" &
+             Hari & "','" & Hari & "',100000,24000,0,124000,'Auto','Angsuran','admin','S1','1101')")
+        Exec("INSERT INTO TBS_Transaksi VALUES('S1','00000009','" & Hari & "','2001',124000,0,0,'Angsuran','Auto','admin','1101',NULL)")
+        Exec("CREATE TRIGGER Tabungan_Terkunci BEFORE DELETE ON TBS_Transaksi BEGIN SELECT RAISE(ABORT, 'Tabungan terkunci'); END")
+        Editing = True
+        UI(Sub()
+               Forms.MDI_Parent.mnuPB_Transaksi.PerformClick()
+               With Forms.PB_Angsuran_List
+                   .chkAllCabang.Checked = True
+                   .btnRefresh.PerformClick()
+                   .DG.CurrentCell = .DG.Rows(0).Cells(0)
+               End With
+               Handle(Forms.PB_Angsuran_List, "DG_KeyDown", New KeyEventArgs(Keys.Delete))
+           End Sub)
+        Assert.Contains(Messages, Function(m) m.Contains("Tabungan terkunci"))
+        Assert.DoesNotContain("Data Terhapus.", Messages)
+    End Sub
 End Class
