@@ -3,6 +3,7 @@ Imports System.Data.SqlClient
 ''' This lookup window returns an account number to the screen that opened it, chosen by StatusAkun.
 ''' </summary>
 Public Class Find_Account
+    Dim strSQLAwal As String
 
 
     ''' <summary>
@@ -331,6 +332,9 @@ Public Class Find_Account
         End If
 
 
+        ' The search keeps this choice of accounts.
+        strSQLAwal = strSQLAkun.Replace(" Order By KodeAkun", "")
+
         ' The query must be chosen before loading. Formatting needs the bound columns, so it runs
         ' after binding.
         SELECT_Akun()
@@ -366,7 +370,7 @@ Public Class Find_Account
     End Sub
 
     Private Sub txtCari_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCari.TextChanged
-        strSQLAkun = "Select * From Akun_Daftar_Q Where NamaAkun Like '%' + @Cari + '%' Order By KodeAkun"
+        strSQLAkun = "Select * From (" & strSQLAwal & ") Akun Where NamaAkun Like '%' + @Cari + '%' Order By KodeAkun"
 
         SELECT_Akun()
         DG_AKUN()

@@ -167,9 +167,10 @@ Public Class Saldo_Awal
         End If
     End Sub
 
-    Private Sub Saldo_Awal_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub Saldo_Awal_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If Balance > 0 Or Balance < 0 Then
             MsgBox("Saldo Awal Belum Balance. Form Tidak Bisa Ditutup", MsgBoxStyle.Critical)
+            e.Cancel = True
         End If
     End Sub
 

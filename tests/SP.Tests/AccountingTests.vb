@@ -190,4 +190,38 @@ Public Class AccountingTests
             Settings.DefaultKas = Kas
         End Try
     End Sub
+
+    <Fact>
+    Public Sub Saldo_Awal_Stays_Open_While_Unbalanced()
+        Exec("UPDATE Akun_Daftar SET Saldo_Awal=1000 WHERE KodeAkun='1101'")
+        Dim f As Saldo_Awal = Nothing
+        UI(Sub()
+               f = Forms.Saldo_Awal
+               f.Show()
+               f.Close()
+           End Sub)
+        Assert.Contains(Messages, Function(m) m.Contains("Form Tidak Bisa Ditutup"))
+        Assert.False(f.IsDisposed)
+    End Sub
+
+    ''' <summary>A search in the lookup of a cash entry's cash side lists only the cash accounts.</summary>
+    <Fact>
+    Public Sub Find_Account_Search_Keeps_The_Cash_Accounts()
+        Dim Listed As New List(Of String)
+        UI(Sub()
+               With Forms.Transaksi_Kas_Masuk
+                   .Status = "New"
+                   .Show()
+                   .cmbPosisi.Text = "Debet"
+                   .btnCari.PerformClick()
+               End With
+               Forms.Find_Account.txtCari.Text = "a"
+               For Each r As DataGridViewRow In Forms.Find_Account.DGAkun.Rows
+                   Listed.Add(CStr(r.Cells(3).Value))
+               Next
+           End Sub)
+        Dim Kas = Table("SELECT KodeAkun FROM Akun_Daftar WHERE CF=1 AND NamaAkun LIKE '%a%' ORDER BY KodeAkun").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)))
+        Assert.NotEmpty(Listed)
+        Assert.Equal(Kas, Listed)
+    End Sub
 End Class
