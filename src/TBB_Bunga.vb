@@ -193,6 +193,8 @@ Public Class TBB_Bunga
         Catch ex As Exception
             MsgBox("Program Error" & vbNewLine & Err.Description)
             CONN.Close()
+            Me.Cursor = Cursors.Default
+            btnTutup.Enabled = True
         End Try
     End Sub
     ''' <summary>
@@ -281,6 +283,8 @@ Public Class TBB_Bunga
             cmd.ExecuteNonQuery()
         Catch ex As Exception
             MsgBox(System.Reflection.MethodInfo.GetCurrentMethod.Name & " " & ex.Message, MsgBoxStyle.Critical)
+            ' The run stops here and is not reported as a success.
+            Throw
         End Try
     End Sub
     ''' <summary>

@@ -133,4 +133,17 @@ Public Class TermSavingsTests
         Assert.Equal(1, Saved.Rows.Count)
         Assert.Equal(9999000D, Saved.Rows(0)(0))
     End Sub
+
+    <Fact>
+    Public Sub TBB_Interest_Run_With_A_Failed_Insert_Is_Not_Reported_Done()
+        Dim Buka As String = Tgl(GetFirstDayOfMonth(Today).AddMonths(-1))
+        Exec("INSERT INTO TBB_Nasabah (No_Rek,No_ID,Jenis,Suku_Bunga,Premi,Tgl_Buka,JW,JT,Saldo_Awal,Aktif,Jurnal_ID) VALUES('00000002','N1','Umum',1,50000," & Buka & ",12," & Tgl(Today.AddMonths(6)) & ",3000000,1,'000')")
+        Exec("CREATE TRIGGER Bunga_Gagal BEFORE INSERT ON TBB_Transaksi BEGIN SELECT RAISE(ABORT, 'Koneksi putus'); END")
+        UI(Sub()
+               Forms.MDI_Parent.mnuTBBBunga.PerformClick()
+               Forms.TBB_Bunga.btnSimpan.PerformClick()
+           End Sub)
+        Assert.Contains(Messages, Function(m) m.Contains("Koneksi putus"))
+        Assert.DoesNotContain(Messages, Function(m) m.Contains("Sukses"))
+    End Sub
 End Class
