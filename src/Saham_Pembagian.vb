@@ -157,13 +157,15 @@ Public Class Saham_Pembagian
                 ' Column positions follow the VALUES order used in BAGIKAN_SHU; index 5 holds the
                 ' NoTrx given to the savings credit.
                 TRANSSIMPANAN = row(5)
-                JRNO = row(6)
 
                 Dim Cmd2 As New SqlCommand
                 With Cmd2
                     .Connection = CONN.Open
-                    .CommandText = "DELETE FROM Anggota_Simpanan WHERE NoTrx=@NoTrx"
+                    ' The credit's journal number is in its own Jurnal_ID once Proses Jurnal has run.
+                    .CommandText = "SELECT Jurnal_ID FROM Anggota_Simpanan WHERE NoTrx=@NoTrx"
                     .Parameters.AddWithValue("@NoTrx", TRANSSIMPANAN)
+                    JRNO = .ExecuteScalar() & ""
+                    .CommandText = "DELETE FROM Anggota_Simpanan WHERE NoTrx=@NoTrx"
                     .ExecuteNonQuery()
                     ' Cleared so @NoTrx does not stay on the command; the Jurnal_Head delete then
                     ' reuses @No_Trx as it is.

@@ -181,7 +181,14 @@ Public Class Wilayah
             ' selected in the grid.
             .CommandText = "DELETE FROM Wilayah WHERE Kode=@Kode"
             .Parameters.AddWithValue("@Kode", txtKode.Text)
-            .ExecuteNonQuery()
+            Try
+                .ExecuteNonQuery()
+            Catch ex As Exception
+                ' A refused delete keeps the region on screen.
+                MsgBox(System.Reflection.MethodBase.GetCurrentMethod().Name & " " & ex.Message, MsgBoxStyle.Critical)
+                CONN.Close()
+                Exit Sub
+            End Try
         End With
         SELECT_Wilayah()
         DG_Wilayah()

@@ -111,4 +111,42 @@ Public Class MembersTests
         End Using
         Assert.Equal("Perbaikan", Shown)
     End Sub
+
+    <Fact>
+    Public Sub Region_Delete_Refused_Is_Shown_And_The_Region_Kept()
+        Exec("CREATE TRIGGER Wilayah_Dipakai BEFORE DELETE ON Wilayah BEGIN SELECT RAISE(ABORT, 'Wilayah dipakai'); END")
+        UI(Sub()
+               With Forms.Wilayah
+                   .Show()
+                   .txtKode.Text = "01"
+                   .btnHapus.PerformClick()
+                   Assert.Equal("01", .txtKode.Text)
+               End With
+           End Sub)
+        Assert.Contains(Messages, Function(m) m.Contains("Wilayah dipakai"))
+        Assert.Equal(1, Table("SELECT * FROM Wilayah WHERE Kode='01'").Rows.Count)
+    End Sub
+
+    ''' <summary>Cancelling a year's SHU split removes the journal that Proses Jurnal made of its savings credit.</summary>
+    <Fact>
+    Public Sub SHU_Cancel_Removes_The_Journal_Of_Its_Credit()
+        Exec("INSERT INTO Anggota_Daftar (NoAnggota,Nama,Alamat) VALUES(7,'Wayan','Jl. Kenanga 3')")
+        Exec("INSERT INTO Anggota_Simpanan VALUES('A1','" & Date.Today.ToString("yyyy-MM-dd") & "',7,500000,0,0,'J')")
+        Dim Jurnal As String = Nothing
+        UI(Sub()
+               With Forms.Saham_Pembagian
+                   .Show()
+                   .txtSimpanan.Text = "1000000"
+                   .txtJasa.Text = "0"
+                   .btnBagi.PerformClick()
+               End With
+               Forms.Proses_Jurnal.Show()
+               Forms.Proses_Jurnal.btnProses.PerformClick()
+           End Sub)
+        Jurnal = Table("SELECT Jurnal_ID FROM Anggota_Simpanan WHERE NoTrx<>'A1'").Rows(0)(0)
+        Assert.Equal(1, Table("SELECT * FROM Jurnal_Head WHERE No_Trx=" & Jurnal).Rows.Count)
+        UI(Sub() Forms.Saham_Pembagian.btnBatal.PerformClick())
+        Assert.Equal(0, Table("SELECT * FROM Jurnal_Head WHERE No_Trx=" & Jurnal).Rows.Count)
+        Assert.Equal(0, Table("SELECT * FROM Jurnal_Detail WHERE No_Trx=" & Jurnal).Rows.Count)
+    End Sub
 End Class
