@@ -385,13 +385,13 @@ Public Class TBS_Transaksi_Kolektif
         If Normal_Post = "Debet" Then
             txtNominal.ForeColor = Color.Red
 
-            ' Balance limits apply only to debits other than Penutupan, and only once the new
-            ' balance falls under TBS_Saldo_Minimum. The held amount is checked first. Pengendapan
-            ' is checked only when nothing is held or the balance stays at or above the held
-            ' amount.
+            ' Balance limits apply only to debits other than Penutupan, once the new balance falls
+            ' under TBS_Saldo_Minimum, the held amount or Pengendapan. The held amount is checked
+            ' first. Pengendapan is checked only when nothing is held or the balance stays at or
+            ' above the held amount.
             Saldo = Saldo_Lalu - Nominal
             If cboJenis.Text <> "Penutupan" Then
-                If Saldo < My.Settings.TBS_Saldo_Minimum Then
+                If Saldo < My.Settings.TBS_Saldo_Minimum Or Saldo < Locked_Saldo Or Saldo < Pengendapan Then
                     If Saldo < Locked_Saldo And Locked_Saldo > 0 Then
                         MsgBox("Penarikan melebihi saldo terkunci sebagai jaminan. Saldo terkecil yang terkunci adalah Rp. " & Format(CDec(Locked_Saldo), "###,##0") & ". Jumlah penarikan akan disesuaikan.")
                         ' Lowers the withdrawal to what leaves the held amount in place. Previous

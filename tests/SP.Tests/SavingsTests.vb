@@ -210,4 +210,22 @@ Public Class SavingsTests
         ' Only the number reserved for the next entry is left without an account.
         Assert.Equal(1, Table("SELECT No_Trx FROM TBS_Transaksi WHERE No_Rek IS NULL").Rows.Count)
     End Sub
+
+    <Fact>
+    Public Sub Collector_Withdrawal_Above_The_Minimum_Keeps_The_Guarantee()
+        Accounts()
+        Exec("INSERT INTO TBS_Jaminan VALUES('00000001','P1',60000)")
+        Dim Nominal As String = Nothing
+        UI(Sub()
+               With Forms.TBS_Transaksi_Kolektif
+                   .Status = "New"
+                   .Show()
+                   .cboJenis.SelectedValue = "2001"
+                   Enter(Forms.TBS_Transaksi_Kolektif, "txtNo_Rek", "00000001")
+                   .txtNominal.Text = "50000"
+                   Nominal = .txtNominal.Text
+               End With
+           End Sub)
+        Assert.Equal(Format(40000D, "###,##0"), Nominal)
+    End Sub
 End Class
